@@ -6,18 +6,6 @@ Partial Module DB_exe
 
 
 
-    ''' <summary>
-    ''' OleDb binds "?" placeholders by position, not by name, so the values must be passed in
-    ''' exactly the order their placeholders appear in s_SQL. The parameters are cleared first so
-    ''' values from the previous statement never carry over.
-    ''' </summary>
-    Private Sub EX_SetCommand(ByVal s_SQL As String, ByVal ParamArray o_Values() As Object)
-        EX_command_1.Parameters.Clear()
-        EX_command_1.CommandText = s_SQL
-        For Each o_Value As Object In o_Values
-            EX_command_1.Parameters.AddWithValue("?", o_Value)
-        Next
-    End Sub
 
 
     '##########################################################################################################################
