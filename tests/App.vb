@@ -1,0 +1,88 @@
+Imports Kurkulator
+
+''' <summary>
+''' Starts the program the way a user does, on fresh copies of the shipped databases, and answers the
+''' modal windows (message boxes and the program's own dialogs) that a click opens.
+''' </summary>
+Friend Module App
+  Public ReadOnly Messages As New Collections.Generic.List(Of String)
+  Private ReadOnly ar_Answers As New Collections.Generic.Queue(Of Action(Of Form))
+  Private ReadOnly ar_Seen As New Collections.Generic.HashSet(Of Form)
+  Private WithEvents o_Timer As New Timer With {.Interval = 30}
+
+  Public ReadOnly Property Folder As String
+    Get
+      Return Application.StartupPath & IO.Path.DirectorySeparatorChar
+    End Get
+  End Property
+
+  ''' <summary>The two databases made anew from the schema that ships beside Kurkulator.exe.</summary>
+  Public Sub FreshDatabases()
+    o_DB_Connect.Close()
+    o_KRP_Connect.Close()
+    For Each s_Dir As String In {"Database/db_FILES/ELEMENT_SH", "Database/db_FILES/ELEMENT_FILES", "Database/db_FILES/DETAL_SH", "Database/Korpus/Korp_img"}
+      IO.Directory.CreateDirectory(Folder & s_Dir)
+    Next
+    MakeDatabase(Folder & "Database/Katalog_1.mdb", Folder & "Database/Katalog_1.sql")
+    MakeDatabase(Folder & "Database/Korpus/Korpus.mdb", Folder & "Database/Korpus.sql")
+  End Sub
+
+  Private Sub MakeDatabase(ByVal s_File As String, ByVal s_Schema As String)
+    IO.File.Delete(s_File)
+    Dim o_Info As New ProcessStartInfo("sqlite3", """" & s_File & """") With {.RedirectStandardInput = True, .UseShellExecute = False}
+    Using o_Proc As Process = Process.Start(o_Info)
+      Dim ar_Bytes() As Byte = IO.File.ReadAllBytes(s_Schema)
+      o_Proc.StandardInput.BaseStream.Write(ar_Bytes, 0, ar_Bytes.Length)
+      o_Proc.StandardInput.Close()
+      o_Proc.WaitForExit()
+    End Using
+  End Sub
+
+  ''' <summary>The main window, new, shown on fresh databases.</summary>
+  Public Function Start() As frm1
+    Kurkulator.My.MyProject.Forms.frm1 = Nothing
+    FreshDatabases()
+    Dim o_Main As frm1 = Kurkulator.My.MyProject.Forms.frm1
+    o_Main.Show()
+    Application.DoEvents()
+    Return o_Main
+  End Function
+
+  ''' <summary>
+  ''' Runs act. Each modal window it opens goes, in turn, to the next of answers; one with no answer
+  ''' left is closed. The text of each message box is kept in Messages.
+  ''' </summary>
+  Public Sub Answering(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form))
+    Messages.Clear()
+    ar_Answers.Clear()
+    For Each o_Answer As Action(Of Form) In answers
+      ar_Answers.Enqueue(o_Answer)
+    Next
+    o_Timer.Start()
+    Try
+      act()
+    Finally
+      o_Timer.Stop()
+    End Try
+    Assert.True(ar_Answers.Count = 0, ar_Answers.Count & " window(s) expected did not open; messages: " & String.Join(" | ", Messages))
+  End Sub
+
+  Public ReadOnly Yes As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Yes
+  Public ReadOnly Ok As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
+
+  ''' <summary>An answer that hands the dialog, as its own type, to act.</summary>
+  Public Function Dialog(Of T As Form)(ByVal act As Action(Of T)) As Action(Of Form)
+    Return Sub(f) act(DirectCast(f, T))
+  End Function
+
+  Private Sub o_Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles o_Timer.Tick
+    For Each o_Form As Form In Application.OpenForms.Cast(Of Form).ToList
+      If o_Form.Modal AndAlso o_Form.Visible AndAlso ar_Seen.Add(o_Form) Then
+        Dim o_Text As Reflection.FieldInfo = o_Form.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If o_Text IsNot Nothing Then Messages.Add(CStr(o_Text.GetValue(o_Form)))
+        If ar_Answers.Count > 0 Then ar_Answers.Dequeue()(o_Form) Else o_Form.DialogResult = DialogResult.Cancel
+        Exit For
+      End If
+    Next
+  End Sub
+End Module
