@@ -295,6 +295,7 @@ Partial Public Class frm1
         ' missing, CBool of Nothing is False, and nothing is saved.
         If CBool(ht_PUB_tmp("set_edit")) = True Then
 
+            ht_PUB_EX.Clear()
             ht_PUB_EX("EL_IN") = Me.i_ELEM_Sel
             ht_PUB_EX("EL_TEXT") = ht_PUB_tmp("txt_note_edit")
 

@@ -180,6 +180,7 @@ Partial Public Class frm1
         ' Nothing, which counts as False here, so nothing is saved.
         If ht_PUB_tmp.Item("set_edit") Then
 
+            ht_PUB_EX.Clear()
             ht_PUB_EX.Item("EL_IN") = i_ELEM_Sel
 
             ht_PUB_EX.Item("DET_IN") = i_DETAL_Sel

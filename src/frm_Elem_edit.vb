@@ -104,6 +104,7 @@ Public Class frm_ELEM_edit
             Exit Sub
         End If
 
+        ht_PUB_EX.Clear()
         ' el_in 0 means the item is new; any other value updates that item.
         If ht_PUB_tmp.Item("el_in") = 0 Then
             'Создание НОВОГО эл
