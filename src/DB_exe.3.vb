@@ -198,7 +198,7 @@ Partial Module DB_exe
     End Function
 
     ''' <summary>
-    ''' Deletes the Tree row TR1_IN together with the key list that Set_Node2_sColl gives for it.
+    ''' Deletes the Tree row TR1_IN together with the key list that Set_Node1_sColl gives for it.
     ''' Each Element filed under any of those keys is deleted first, one at a time through
     ''' DBpr__ELEMENT_DELETE.
     ''' </summary>
@@ -213,10 +213,10 @@ Partial Module DB_exe
         Try
             ' The level is raised while elements are deleted one at a time.
             i_OPER_UROVEN = i_OPER_UROVEN + 1
-            Call Set_Node2_sColl(ht_PUB_EX.Item("TR1_IN"), False)
+            Call Set_Node1_sColl(ht_PUB_EX.Item("TR1_IN"), False)
 
             Dim s_Node1_niz As String = ""
-            ' The key list is read from col_Node1_niz and i_N1_niz_count after Set_Node2_sColl
+            ' The key list is read from col_Node1_niz and i_N1_niz_count after Set_Node1_sColl
             ' runs for the node being deleted, so that call must come first.
             For i As Integer = 0 To i_N1_niz_count - 1
                 s_Node1_niz = s_Node1_niz & ", " & col_Node1_niz(i)
