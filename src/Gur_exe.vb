@@ -140,9 +140,9 @@ Module Gur_exe
         DB_exe.ht_PUB_EX("DET_CNT") = ht_PUB_tmp("det_cnt_1_new")
         DB_exe.ht_PUB_EX("DET_CNT_0") = ht_PUB_tmp("det_cnt_0")
         DB_exe.ht_PUB_EX("DET_CNT_EDIT") = ht_PUB_tmp("det_cnt_1_oper")
-        ' The sign of det_count_1 picks issue (4) or receipt (3); the value is appended with its
+        ' The sign of det_cnt_1_oper picks issue (4) or receipt (3); the value is appended with its
         ' sign after the save.
-        If ht_PUB_tmp("det_count_1") < 0 Then
+        If ht_PUB_tmp("det_cnt_1_oper") < 0 Then
             i_TY = 4
             s_ZAP = "Расход. Деталь(пакет) : N " & DB_exe.ht_PUB_EX("DET_IN") & " {" & ht_PUB_tmp("det_name_full") & "} "
         Else
@@ -154,7 +154,7 @@ Module Gur_exe
         b_Save = DBpr__DETAL_EDIT(0)
         If b_Save = True Then
             DB_exe.ht_PUB_EX("ERR_COMENT") = ""
-            s_ZAP = s_ZAP & ht_PUB_tmp("det_count_1")
+            s_ZAP = s_ZAP & ht_PUB_tmp("det_cnt_1_oper")
 
             GUR_REC_ADD()
         End If
