@@ -428,7 +428,7 @@ Module Gur_exe
         DB_exe.ht_PUB_EX("TR2_IN") = 0
         DB_exe.ht_PUB_EX("EL_IN") = 0
         DB_exe.ht_PUB_EX("DET_IN") = 0
-        s_D_Name_F = "Удаление 200"
+        DB_exe.ht_PUB_EX("DET_NAME_F") = "Удаление 200"
         DB_exe.ht_PUB_EX("DET_PRICE") = 0
         DB_exe.ht_PUB_EX("DET_CNT_0") = 0
         DB_exe.ht_PUB_EX("DET_CNT_EDIT") = 0
