@@ -208,7 +208,7 @@ Public Class frm_DETAL_log
 
         If b_F_din_ON Then
 
-            SQL_IN = SQL_IN & "AND Dl_det_in = " & ht_PUB_tmp.Item("det_in")
+            SQL_IN = SQL_IN & "AND Dl_det_in = " & ht_PUB_tmp.Item("det_in") & " "
 
             c_BT_fin.Text = "Включен"
             c_BT_fin.BackColor = Color.HotPink
