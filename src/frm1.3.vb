@@ -460,7 +460,7 @@ Partial Public Class frm1
             End While
             db_Reader_2.Close()
 
-            s_price = FormatNumber(d_sum_el.ToString, 2, True)
+            s_price = FormatNumber(d_sum_el.ToString, 2, True, , TriState.False)
             ' Commas become dots, so a comma decimal separator such as "11,50" is written into the
             ' SQL as "11.50".
             s_price = Replace(s_price, ",", ".")
