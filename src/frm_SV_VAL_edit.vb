@@ -384,7 +384,7 @@ Public Class frm_SV_VAL_edit
             Case 0 ' *** ЧИСЛО
 
                 If Len(s_YS_x) = 0 Then
-                    ht_PUB_EX.Item("SV_VAL_X") = VariantType.Null
+                    ht_PUB_EX.Item("SV_VAL_X") = DBNull.Value
                 Else
                     If IsNumeric(s_YS_x) Then
                         ht_PUB_EX.Item("SV_VAL_X") = CDbl(s_YS_x)
