@@ -293,7 +293,7 @@ Partial Module DB_exe
     End Function
 
     ''' <summary>
-    ''' Renumbers m_pr as 1..N within the MR_UN group in the order the rows are read. Example:
+    ''' Renumbers m_pr as 1..N within the MR_UN group in m_pr order. Example:
     ''' priorities 2, 7, 9 become 1, 2, 3. With no rows the update loop does not run.
     ''' </summary>
     Private Sub DBpr__MR_SPR_RESORT()
@@ -329,7 +329,7 @@ Partial Module DB_exe
         ReDim ar_NUM(i_count_zap)
 
         EX_command_1.CommandText = "SELECT * FROM " & ht_PUB_EX("MR_SPR_TABL") &
-                " WHERE m_un = '" & Replace(ht_PUB_EX("MR_UN") & "", "'", "''") & "' "
+                " WHERE m_un = '" & Replace(ht_PUB_EX("MR_UN") & "", "'", "''") & "' ORDER BY m_pr "
 
         EX_Reader_1 = EX_command_1.ExecuteReader
 
