@@ -212,6 +212,7 @@ Partial Public Class frm1
         Next
 
         c_LV_elem_SET()
+        sub_MR_read()
         c_LV_det_SET()
 
         pr_Set_MR()
