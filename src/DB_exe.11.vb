@@ -646,4 +646,48 @@ Partial Module DB_exe
     End Function
     '-- Конец Изменение - Ед.Измерения  
 
+    '-- Удаление - Ед.Измерения  
+    Public Function DBpr__UNIT_DELETE(ByVal sh_EXP1 As Short) As Boolean
+
+        Dim b_ret As Boolean = True
+
+        ht_PUB_EX("ERR_COMENT") = ""
+        DB__LOG_FILE_WriteText(1, "UNIT. DELETE ", "", "")
+
+        If HT_KEY_inspect("U_IN") = False Then
+            b_ret = False
+            DB__LOG_FILE_WriteText(8, "", "", "") : Exit Function
+        End If
+
+        Try
+            EX_SetCommand("DELETE FROM Unit WHERE u_in = ?", ht_PUB_EX("U_IN"))
+
+            i_Rec_cnt = EX_command_1.ExecuteNonQuery()
+
+            If i_Rec_cnt > 0 Then
+                DB__LOG_FILE_WriteText(3, "Unit", "DELETE RECORD", i_Rec_cnt.ToString)
+                DB__LOG_FILE_WriteText(4, "u_in", ht_PUB_EX("U_IN"), s_INSP_T1)
+            Else
+                b_ret = False
+                ht_PUB_EX("ERR_COMENT") = "ERR-011 - Не удалось удалить запись."
+            End If
+
+        Catch ex As Exception
+            b_ret = False
+            ht_PUB_EX("ERR_COMENT") = "ERR-100 - \ DBpr__UNIT_DELETE \" & ex.Message
+
+        Finally
+            EX_command_1.Parameters.Clear()
+            If b_ret = True Then
+                DB__LOG_FILE_WriteText(9, "", "", "")
+            Else
+                DB__LOG_FILE_WriteText(8, "", "", "")
+            End If
+        End Try
+
+        Return b_ret
+
+    End Function
+    '-- Конец Удаление - Ед.Измерения  
+
 End Module

@@ -192,6 +192,25 @@ Public Class frm_SPR_unit
         End Select
 
     End Sub
+    Private Sub c_bt_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_bt_Cancel.Click
+        i_REGIM = 0             'выход из режима без сохранения
+        sb_TXT_POP()
+        frm_REG_set()
+    End Sub
+
+    Private Sub c_bt_Delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_bt_Delete.Click
+        If MsgBox(" Точно удалить ? ", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+            ht_PUB_EX.Clear()
+            ht_PUB_EX("U_IN") = i_U_SEL
+            b_USV = DBpr__UNIT_DELETE(0)
+            If b_USV Then
+            Else
+                MessageBox.Show(ht_PUB_EX("ERR_COMENT"), "ОШИБКА !", MessageBoxButtons.OK)
+            End If
+        End If
+        sb_TXT_POP()
+        sb_LV_Unit_POP()
+    End Sub
     Private Function fn_ADD_NEW_save() As Boolean                                       '   добавление новой величины
         Dim b_L_NEW As Boolean = True
 
