@@ -366,9 +366,14 @@ Public Class DetailTests
     Dim o_None As TreeNode = o_Main.c_tv_2.Nodes.Find("n-1", True)(0)
     Assert.Equal("Не указанно", o_None.Text)
     o_Main.c_tv_1.SelectedNode = o_Main.c_tv_1.Nodes(0)
+    ' The places tree, on its tab, as a user clicks it.
+    o_Main.TabPage2.Parent.Focus()
+    DirectCast(o_Main.TabPage2.Parent, TabControl).SelectedTab = o_Main.TabPage2
     o_Main.c_tv_2.SelectedNode = o_None
+    Assert.Equal(1, o_Main.c_LV_elem.Items.Count)
     o_Main.c_LV_elem.Focus()
     o_Main.c_LV_elem.Items(0).Focused = True
+    o_Main.c_LV_elem.Items(0).Selected = False
     o_Main.c_LV_elem.Items(0).Selected = True
     Application.DoEvents()
     Assert.Equal("Не указанно", o_Main.c_LV_det.Items(0).SubItems(4).Text)
