@@ -92,7 +92,9 @@ Public Class DetailTests
       .frm_ELEM_edit = Nothing
       .frm_TV_Edit = Nothing
     End With
+    o_Failure = Nothing
     App.Answering(act, answers)
+    If o_Failure IsNot Nothing Then Throw New Exception("In a dialog: " & o_Failure.Message, o_Failure)
   End Sub
 
   ''' <summary>
@@ -100,8 +102,18 @@ Public Class DetailTests
   ''' (a place picker, a message box) are answered too.
   ''' </summary>
   Private Shared Function Later(Of T As Form)(ByVal act As Action(Of T)) As Action(Of Form)
-    Return Sub(f) f.BeginInvoke(Sub() act(DirectCast(f, T)))
+    Return Sub(f) f.BeginInvoke(Sub()
+                                  Try
+                                    act(DirectCast(f, T))
+                                  Catch ex As Exception
+                                    ' A failed check closes the dialog; Run throws it again.
+                                    If o_Failure Is Nothing Then o_Failure = ex
+                                    f.DialogResult = DialogResult.Cancel
+                                  End Try
+                                End Sub)
   End Function
+
+  Private Shared o_Failure As Exception
 
   ''' <summary>The answer for frm_TREE_select: picks the node of that name and saves.</summary>
   Private Shared Function PickPlace(ByVal s_Name As String) As Action(Of Form)
@@ -266,40 +278,46 @@ Public Class DetailTests
   End Sub
 
   <Fact>
-  Public Sub Journal_browses_filters_by_detail_type_and_text_and_deletes_a_row()
+  Public Sub Journal_browses_pages_filters_by_detail_type_and_text_and_deletes_a_row()
     Dim o_Main As frm1 = StartWithElement()
     AddDetail(o_Main, "10k", "1")
     Receive(o_Main, Function(f) f.bt_Pl_1)
     AddDetail(o_Main, "4k7", "1")
+    ' 500 older entries of another detail, so the journal has a second page.
+    Sql("WITH RECURSIVE c(x) AS (SELECT 101 UNION ALL SELECT x + 1 FROM c WHERE x < 600) " &
+        "INSERT INTO Detal_LOG (dl_in, dl_time, dl_type, dl_det_in, dl_det_name, dl_cnt_0, dl_cnt_edit, dl_cnt_new, dl_zap, dl_note) " &
+        "SELECT x, '2020-01-01', 3, 9, 'old', 0, 1, 1, 'old', '' FROM c")
 
     SelectDetail(o_Main, 0)
     Run(Sub() o_Main.c_Bt_Det_Gurnal.PerformClick(),
-                  Later(Of frm_DETAL_log)(Sub(f)
-                                                 ' Opens on the selected detail only, newest first.
-                                                 Assert.Equal("2", f.c_lb_sel.Text)
-                                                 Assert.Equal("3", f.c_lb_all.Text)
-                                                 Assert.Equal("3", f.c_LV_log.Items(0).SubItems(2).Text)
-                                                 Assert.True(f.c_bt_P1.Visible)
-                                                 Assert.False(f.c_bt_P2.Visible)
-                                                 f.c_BT_fin.PerformClick()
-                                                 Assert.Equal(3, f.c_LV_log.Items.Count)
-                                                 f.c_CB0.Checked = True
-                                                 Assert.Equal("R4k7|R10k", f.c_LV_log.Items(0).SubItems(4).Text & "|" & f.c_LV_log.Items(1).SubItems(4).Text)
-                                                 f.c_CB0.Checked = False
-                                                 f.c_tb_Dtxt.Text = "4k"
-                                                 f.c_BT_ftxt.PerformClick()
-                                                 Assert.Equal(1, f.c_LV_log.Items.Count)
-                                                 f.c_BT_ftxt.PerformClick()
-                                                 Assert.Equal(3, f.c_LV_log.Items.Count)
-                                                 f.c_LV_log.Focus()
-                                                 f.c_LV_log.Items(0).Focused = True
-                                                 f.c_LV_log.Items(0).Selected = True
-                                                 GetType(frm_DETAL_log).GetMethod("c_LV_log_KeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.c_LV_log, New KeyEventArgs(Keys.Delete)})
-                                                 Assert.Equal(2, f.c_LV_log.Items.Count)
-                                                 Assert.Equal("2", f.c_lb_all.Text)
-                                                 f.c_bt_LQuit.PerformClick()
-                                               End Sub))
-    Assert.Equal("1,3", Types())
+        Later(Of frm_DETAL_log)(Sub(f)
+                                  ' Opens on the selected detail only, newest first.
+                                  Assert.Equal("2", f.c_lb_sel.Text)
+                                  Assert.Equal("503", f.c_lb_all.Text)
+                                  Assert.Equal("3", f.c_LV_log.Items(0).SubItems(2).Text)
+                                  Assert.False(f.c_bt_P2.Visible)
+                                  f.c_BT_fin.PerformClick()
+                                  Assert.Equal(500, f.c_LV_log.Items.Count)
+                                  Assert.True(f.c_bt_P2.Visible)
+                                  f.c_bt_P2.PerformClick()
+                                  Assert.Equal(3, f.c_LV_log.Items.Count)
+                                  f.c_bt_P1.PerformClick()
+                                  f.c_CB0.Checked = True
+                                  Assert.Equal("R4k7|R10k", f.c_LV_log.Items(0).SubItems(4).Text & "|" & f.c_LV_log.Items(1).SubItems(4).Text)
+                                  f.c_CB0.Checked = False
+                                  f.c_tb_Dtxt.Text = "4k"
+                                  f.c_BT_ftxt.PerformClick()
+                                  Assert.Equal(1, f.c_LV_log.Items.Count)
+                                  f.c_LV_log.Focus()
+                                  f.c_LV_log.Items(0).Focused = True
+                                  f.c_LV_log.Items(0).Selected = True
+                                  GetType(frm_DETAL_log).GetMethod("c_LV_log_KeyUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.c_LV_log, New KeyEventArgs(Keys.Delete)})
+                                  Assert.Equal(0, f.c_LV_log.Items.Count)
+                                  Assert.Equal("502", f.c_lb_all.Text)
+                                  f.c_bt_LQuit.PerformClick()
+                                End Sub))
+    Assert.Equal(502, CInt(Sql("SELECT Count(*) FROM Detal_LOG")))
+    Assert.Equal(0, CInt(Sql("SELECT Count(*) FROM Detal_LOG WHERE dl_det_name = 'R4k7'")))
   End Sub
 
   <Fact>
