@@ -49,7 +49,7 @@ Public Class DetailTests
 
   ''' <summary>
   ''' Fresh databases, a category "R" saved by frm_TV_Edit as the tree menu opens it, and an element "R"
-  ''' added with c_Bt_El_add; the element is selected with the place "Склад".
+  ''' added with c_Bt_El_add; the element is selected, the place "Склад" being the one the window starts on.
   ''' </summary>
   Private Shared Function StartWithElement() As frm1
     App.Start()
@@ -66,7 +66,6 @@ Public Class DetailTests
     ht_PUB_tmp.Clear()
     Dim o_Main As frm1 = Restart()
     o_Main.c_tv_1.SelectedNode = o_Main.c_tv_1.Nodes(0)
-    o_Main.c_tv_2.SelectedNode = o_Main.c_tv_2.Nodes(0)
     Run(Sub() o_Main.c_Bt_El_add.PerformClick(),
                   Later(Of frm_ELEM_edit)(Sub(f)
                                                  f.c_tb_E_name.Focus()
