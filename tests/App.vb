@@ -42,18 +42,44 @@ Friend Module App
   Public Function Start() As frm1
     Kurkulator.My.MyProject.Forms.frm1 = Nothing
     FreshDatabases()
+    Return Restart()
+  End Function
+
+  ''' <summary>The main window closed and started again on the same databases.</summary>
+  Public Function Restart() As frm1
+    Kurkulator.My.MyProject.Forms.frm1 = Nothing
     Dim o_Main As frm1 = Kurkulator.My.MyProject.Forms.frm1
     o_Main.Show()
     Application.DoEvents()
     Return o_Main
   End Function
 
+  ''' <summary>One value read, or the rows changed, by SQL run through the program's own command.</summary>
+  Public Function Sql(ByVal s_Sql As String, ByVal ParamArray ar_Values() As Object) As Object
+    Dim o_Cmd As Object = db_M1_command
+    o_Cmd.Parameters.Clear()
+    o_Cmd.CommandText = s_Sql
+    For Each o_Value As Object In ar_Values
+      o_Cmd.Parameters.AddWithValue("?", o_Value)
+    Next
+    Try
+      If s_Sql.StartsWith("SELECT") Then Return o_Cmd.ExecuteScalar()
+      Return o_Cmd.ExecuteNonQuery()
+    Finally
+      o_Cmd.Parameters.Clear()
+    End Try
+  End Function
+
   ''' <summary>
-  ''' Runs act. Each modal window it opens goes, in turn, to the next of answers; one with no answer
-  ''' left is closed. The text of each message box is kept in Messages.
+  ''' Runs act. Each modal window it opens goes, in turn, to the next of answers, which runs once the
+  ''' window is up, so that the windows an answer opens are answered too; a window with no answer left
+  ''' is closed. A failed check inside an answer closes its window and fails the test. The text of each
+  ''' message box is kept in Messages.
   ''' </summary>
   Public Sub Answering(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form))
     Messages.Clear()
+    ar_Seen.Clear()
+    o_Failure = Nothing
     ar_Answers.Clear()
     For Each o_Answer As Action(Of Form) In answers
       ar_Answers.Enqueue(o_Answer)
@@ -64,6 +90,7 @@ Friend Module App
     Finally
       o_Timer.Stop()
     End Try
+    If o_Failure IsNot Nothing Then Throw New Exception("In a dialog: " & o_Failure.Message, o_Failure)
     Assert.True(ar_Answers.Count = 0, ar_Answers.Count & " window(s) expected did not open; messages: " & String.Join(" | ", Messages))
   End Sub
 
@@ -75,12 +102,28 @@ Friend Module App
     Return Sub(f) act(DirectCast(f, T))
   End Function
 
+  Private o_Failure As Exception
+
   Private Sub o_Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles o_Timer.Tick
+    ' A dialog the program closes is only hidden, and may be shown again.
+    ar_Seen.RemoveWhere(Function(f) Not f.Visible)
     For Each o_Form As Form In Application.OpenForms.Cast(Of Form).ToList
       If o_Form.Modal AndAlso o_Form.Visible AndAlso ar_Seen.Add(o_Form) Then
         Dim o_Text As Reflection.FieldInfo = o_Form.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         If o_Text IsNot Nothing Then Messages.Add(CStr(o_Text.GetValue(o_Form)))
-        If ar_Answers.Count > 0 Then ar_Answers.Dequeue()(o_Form) Else o_Form.DialogResult = DialogResult.Cancel
+        If ar_Answers.Count = 0 Then
+          o_Form.DialogResult = DialogResult.Cancel
+        Else
+          Dim o_Answer As Action(Of Form) = ar_Answers.Dequeue()
+          o_Form.BeginInvoke(Sub()
+                               Try
+                                 o_Answer(o_Form)
+                               Catch ex As Exception
+                                 If o_Failure Is Nothing Then o_Failure = ex
+                                 o_Form.DialogResult = DialogResult.Cancel
+                               End Try
+                             End Sub)
+        End If
         Exit For
       End If
     Next

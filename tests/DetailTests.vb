@@ -6,20 +6,6 @@ Imports Kurkulator
 ''' </summary>
 Public Class DetailTests
 
-  ''' <summary>One value read through the program's own command.</summary>
-  Private Shared Function Sql(ByVal s_Sql As String, ByVal ParamArray ar_Values() As Object) As Object
-    Dim o_Cmd As Object = db_M1_command
-    o_Cmd.Parameters.Clear()
-    o_Cmd.CommandText = s_Sql
-    For Each o_Value As Object In ar_Values
-      o_Cmd.Parameters.AddWithValue("?", o_Value)
-    Next
-    Dim o_Result As Object
-    If s_Sql.StartsWith("SELECT") Then o_Result = o_Cmd.ExecuteScalar() Else o_Result = o_Cmd.ExecuteNonQuery()
-    o_Cmd.Parameters.Clear()
-    Return o_Result
-  End Function
-
   ''' <summary>The journal's types, oldest first, e.g. "1,3,2".</summary>
   Private Shared Function Types() As String
     Dim o_Cmd As Object = db_M1_command
@@ -35,16 +21,7 @@ Public Class DetailTests
   End Function
 
   Private Shared Function LastZap() As String
-    Return CStr(Sql("SELECT dl_zap FROM Detal_LOG ORDER BY dl_in DESC"))
-  End Function
-
-  ''' <summary>Closes the main window and starts it again on the same databases.</summary>
-  Private Shared Function Restart() As frm1
-    Kurkulator.My.MyProject.Forms.frm1 = Nothing
-    Dim o_Main As frm1 = Kurkulator.My.MyProject.Forms.frm1
-    o_Main.Show()
-    Application.DoEvents()
-    Return o_Main
+    Return CStr(App.Sql("SELECT dl_zap FROM Detal_LOG ORDER BY dl_in DESC"))
   End Function
 
   ''' <summary>
@@ -58,16 +35,16 @@ Public Class DetailTests
     ht_PUB_tmp("TV_in") = 0
     ht_PUB_tmp("TV_in_par") = 0
     ht_PUB_tmp("TV_tab") = 1
-    Run(Sub() Kurkulator.My.MyProject.Forms.frm_TV_Edit.ShowDialog(),
-                  Later(Of frm_TV_Edit)(Sub(f)
+    App.Answering(Sub() Kurkulator.My.MyProject.Forms.frm_TV_Edit.ShowDialog(),
+                  App.Dialog(Of frm_TV_Edit)(Sub(f)
                                                f.c_tb_node.Text = "R"
                                                f.c_bt_ESave.PerformClick()
                                              End Sub))
     ht_PUB_tmp.Clear()
-    Dim o_Main As frm1 = Restart()
+    Dim o_Main As frm1 = App.Restart()
     o_Main.c_tv_1.SelectedNode = o_Main.c_tv_1.Nodes(0)
-    Run(Sub() o_Main.c_Bt_El_add.PerformClick(),
-                  Later(Of frm_ELEM_edit)(Sub(f)
+    App.Answering(Sub() o_Main.c_Bt_El_add.PerformClick(),
+                  App.Dialog(Of frm_ELEM_edit)(Sub(f)
                                                  f.c_tb_E_name.Focus()
                                                  f.c_tb_E_name.Text = "R"
                                                  f.c_tb_E_note.Focus()
@@ -77,48 +54,11 @@ Public Class DetailTests
     Return o_Main
   End Function
 
-  ''' <summary>
-  ''' App.Answering, each of the program's dialogs made anew first: a dialog shown before is only hidden
-  ''' by its Close, so the next opening shows a new one as the program's first opening does.
-  ''' </summary>
-  Private Shared Sub Run(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form))
-    With Kurkulator.My.MyProject.Forms
-      .frm_DETAL_edit = Nothing
-      .frm_DETAL_ex = Nothing
-      .frm_DETAL_select = Nothing
-      .frm_DETAL_log = Nothing
-      .frm_TREE_select = Nothing
-      .frm_ELEM_edit = Nothing
-      .frm_TV_Edit = Nothing
-    End With
-    o_Failure = Nothing
-    App.Answering(act, answers)
-    If o_Failure IsNot Nothing Then Throw New Exception("In a dialog: " & o_Failure.Message, o_Failure)
-  End Sub
-
-  ''' <summary>
-  ''' An answer that acts on the dialog once the answer has returned, so the windows it opens in turn
-  ''' (a place picker, a message box) are answered too.
-  ''' </summary>
-  Private Shared Function Later(Of T As Form)(ByVal act As Action(Of T)) As Action(Of Form)
-    Return Sub(f) f.BeginInvoke(Sub()
-                                  Try
-                                    act(DirectCast(f, T))
-                                  Catch ex As Exception
-                                    ' A failed check closes the dialog; Run throws it again.
-                                    If o_Failure Is Nothing Then o_Failure = ex
-                                    f.DialogResult = DialogResult.Cancel
-                                  End Try
-                                End Sub)
-  End Function
-
-  Private Shared o_Failure As Exception
-
   ''' <summary>The answer for frm_TREE_select: picks the node of that name and saves.</summary>
   Private Shared Function PickPlace(ByVal s_Name As String) As Action(Of Form)
-    Return Later(Of frm_TREE_select)(Sub(f)
+    Return App.Dialog(Of frm_TREE_select)(Sub(f)
                                             f.c_tv_Kat_S.ExpandAll()
-                                            Dim o_Node As TreeNode = f.c_tv_Kat_S.Nodes.Find("n" & CStr(Sql("SELECT tr_in FROM Tree2 WHERE tr_name = ?", s_Name)), True)(0)
+                                            Dim o_Node As TreeNode = f.c_tv_Kat_S.Nodes.Find("n" & CStr(App.Sql("SELECT tr_in FROM Tree2 WHERE tr_name = ?", s_Name)), True)(0)
                                             f.c_tv_Kat_S.SelectedNode = o_Node
                                             f.c_bt_ESave.PerformClick()
                                           End Sub)
@@ -133,8 +73,8 @@ Public Class DetailTests
 
   ''' <summary>A new detail "R" + s_Name priced s_Price at the place "Склад", through c_Bt_Det_Add.</summary>
   Private Shared Sub AddDetail(ByVal o_Main As frm1, ByVal s_Name As String, ByVal s_Price As String)
-    Run(Sub() o_Main.c_Bt_Det_Add.PerformClick(),
-                  Later(Of frm_DETAL_edit)(Sub(f)
+    App.Answering(Sub() o_Main.c_Bt_Det_Add.PerformClick(),
+                  App.Dialog(Of frm_DETAL_edit)(Sub(f)
                                                   TypeInto(f.c_tb_DET_name, s_Name, f.c_tb_D_note)
                                                   TypeInto(f.c_tb_D_price, s_Price, f.c_tb_Korp)
                                                   f.c_bt_Tree_SEL.PerformClick()
@@ -145,8 +85,8 @@ Public Class DetailTests
 
   ''' <summary>Quantity dialog (c_Bt_Det_cnt) on the selected detail: the step buttons clicked, then Save.</summary>
   Private Shared Sub Receive(ByVal o_Main As frm1, ByVal ParamArray ar_Steps() As Func(Of frm_DETAL_ex, Button))
-    Run(Sub() o_Main.c_Bt_Det_cnt.PerformClick(),
-                  Later(Of frm_DETAL_ex)(Sub(f)
+    App.Answering(Sub() o_Main.c_Bt_Det_cnt.PerformClick(),
+                  App.Dialog(Of frm_DETAL_ex)(Sub(f)
                                                 For Each o_Step In ar_Steps
                                                   o_Step(f).PerformClick()
                                                 Next
@@ -174,20 +114,20 @@ Public Class DetailTests
     Assert.Equal("R10k", o_Main.c_LV_det.Items(0).SubItems(1).Text)
     Assert.Equal("Склад", o_Main.c_LV_det.Items(0).SubItems(4).Text)
     Assert.Equal("12,30", o_Main.c_LV_det.Items(0).SubItems(5).Text)
-    Assert.Equal(12.3D, CDec(Sql("SELECT det_price FROM Detal")))
+    Assert.Equal(12.3D, CDec(App.Sql("SELECT det_price FROM Detal")))
     Assert.Equal("1", Types())
     Assert.Contains("Деталь : N 1  {R10k} . Место: {Склад} . Цана: {12.3}", LastZap())
 
     SelectDetail(o_Main, 0)
-    Run(Sub() DoubleClickDetail(o_Main),
-                  Later(Of frm_DETAL_edit)(Sub(f)
+    App.Answering(Sub() DoubleClickDetail(o_Main),
+                  App.Dialog(Of frm_DETAL_edit)(Sub(f)
                                                   Assert.Equal("12,30", f.c_tb_D_price.Text)
                                                   TypeInto(f.c_tb_DET_name, "4k7", f.c_tb_D_note)
                                                   TypeInto(f.c_tb_D_price, "7.5", f.c_tb_Korp)
                                                   f.c_bt_ESave.PerformClick()
                                                 End Sub))
     Assert.Equal("R4k7", o_Main.c_LV_det.Items(0).SubItems(1).Text)
-    Assert.Equal(7.5D, CDec(Sql("SELECT det_price FROM Detal")))
+    Assert.Equal(7.5D, CDec(App.Sql("SELECT det_price FROM Detal")))
     Assert.Equal("1,2", Types())
     Assert.Contains("{R4k7} <- {R10k} . Цена: {7,5} <- {12,3}", LastZap())
   End Sub
@@ -198,14 +138,14 @@ Public Class DetailTests
     AddDetail(o_Main, "10k", "2")
     Receive(o_Main, Function(f) f.bt_Pl_1, Function(f) f.bt_Pl_1)
 
-    Run(Sub() o_Main.c_Bt_Det_Delete.PerformClick(), App.Yes)
+    App.Answering(Sub() o_Main.c_Bt_Det_Delete.PerformClick(), App.Yes)
 
     Assert.Equal("Удалить ДЕТАЛЬ ?!", App.Messages(0))
     Assert.Equal(0, o_Main.c_LV_det.Items.Count)
-    Assert.Equal(0, CInt(Sql("SELECT Count(*) FROM Detal")))
+    Assert.Equal(0, CInt(App.Sql("SELECT Count(*) FROM Detal")))
     Assert.Equal("1,3,8", Types())
     Assert.Equal("Удаление пакета. Деталь(пакет) : N 1 {R10k} . 2 шт.", LastZap())
-    Assert.Equal(-2.0, CDbl(Sql("SELECT dl_cnt_edit FROM Detal_LOG WHERE dl_type = 8")))
+    Assert.Equal(-2.0, CDbl(App.Sql("SELECT dl_cnt_edit FROM Detal_LOG WHERE dl_type = 8")))
   End Sub
 
   <Fact>
@@ -213,8 +153,8 @@ Public Class DetailTests
     Dim o_Main As frm1 = StartWithElement()
     AddDetail(o_Main, "10k", "12,3")
 
-    Run(Sub() o_Main.c_Bt_Det_cnt.PerformClick(),
-                  Later(Of frm_DETAL_ex)(Sub(f)
+    App.Answering(Sub() o_Main.c_Bt_Det_cnt.PerformClick(),
+                  App.Dialog(Of frm_DETAL_ex)(Sub(f)
                                                 Assert.Equal("Изменение количества", f.Text)
                                                 f.bt_Pl_10.PerformClick()
                                                 f.bt_Pl_1.PerformClick()
@@ -225,11 +165,11 @@ Public Class DetailTests
                                               End Sub))
 
     Assert.Equal("12", o_Main.c_LV_det.Items(0).SubItems(2).Text)
-    Assert.Equal(12.0, CDbl(Sql("SELECT det_count FROM Detal")))
+    Assert.Equal(12.0, CDbl(App.Sql("SELECT det_count FROM Detal")))
     Assert.Equal("1,3", Types())
-    Assert.Equal("first lot", CStr(Sql("SELECT dl_note FROM Detal_LOG WHERE dl_type = 3")))
-    Assert.Equal(12.0, CDbl(Sql("SELECT dl_cnt_edit FROM Detal_LOG WHERE dl_type = 3")))
-    Assert.Equal(12.0, CDbl(Sql("SELECT dl_cnt_new FROM Detal_LOG WHERE dl_type = 3")))
+    Assert.Equal("first lot", CStr(App.Sql("SELECT dl_note FROM Detal_LOG WHERE dl_type = 3")))
+    Assert.Equal(12.0, CDbl(App.Sql("SELECT dl_cnt_edit FROM Detal_LOG WHERE dl_type = 3")))
+    Assert.Equal(12.0, CDbl(App.Sql("SELECT dl_cnt_new FROM Detal_LOG WHERE dl_type = 3")))
   End Sub
 
   <Fact>
@@ -239,8 +179,8 @@ Public Class DetailTests
     Receive(o_Main, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_1, Function(f) f.bt_Pl_1)
 
     ' Split: 4 of 12 into a new batch at the same place.
-    Run(Sub() o_Main.c_Bt_Det_Do.PerformClick(),
-                  Later(Of frm_DETAL_ex)(Sub(f)
+    App.Answering(Sub() o_Main.c_Bt_Det_Do.PerformClick(),
+                  App.Dialog(Of frm_DETAL_ex)(Sub(f)
                                                 Assert.Equal("Перемещение деталей", f.Text)
                                                 For i = 1 To 4
                                                   f.bt_Pl_1.PerformClick()
@@ -249,29 +189,29 @@ Public Class DetailTests
                                                 f.c_bt_ESave.PerformClick()
                                               End Sub))
     Assert.Equal("8|4", o_Main.c_LV_det.Items(0).SubItems(2).Text & "|" & o_Main.c_LV_det.Items(1).SubItems(2).Text)
-    Assert.Equal(12.3D, CDec(Sql("SELECT det_price FROM Detal WHERE det_in = 2")))
+    Assert.Equal(12.3D, CDec(App.Sql("SELECT det_price FROM Detal WHERE det_in = 2")))
     Assert.Equal("1,3,1,6", Types())
     Assert.Contains("Разделение. Деталь(пакет) : N 1", LastZap())
 
     ' Merge: all of the new batch back into the first one, chosen in frm_DETAL_select.
     SelectDetail(o_Main, 1)
-    Run(Sub() o_Main.c_Bt_Det_Do.PerformClick(),
-                  Later(Of frm_DETAL_ex)(Sub(f)
+    App.Answering(Sub() o_Main.c_Bt_Det_Do.PerformClick(),
+                  App.Dialog(Of frm_DETAL_ex)(Sub(f)
                                                 Assert.True(f.c_bt_Det_SEL.Enabled)
                                                 f.c_bt_Det_SEL.PerformClick()
                                                 Assert.Equal("Склад \ пакет 1", f.c_lb_DP_Mesto2.Text)
                                                 f.bt_PL_all.PerformClick()
                                                 f.c_bt_ESave.PerformClick()
                                               End Sub),
-                  Later(Of frm_DETAL_select)(Sub(f)
+                  App.Dialog(Of frm_DETAL_select)(Sub(f)
                                                     Assert.Equal(1, f.c_LV_det.Items.Count)
                                                     f.c_LV_det.Focus()
                                                     f.c_LV_det.Items(0).Focused = True
                                                     f.c_LV_det.Items(0).Selected = True
                                                     f.c_bt_ds_YES.PerformClick()
                                                   End Sub))
-    Assert.Equal(12.0, CDbl(Sql("SELECT det_count FROM Detal WHERE det_in = 1")))
-    Assert.Equal(0.0, CDbl(Sql("SELECT det_count FROM Detal WHERE det_in = 2")))
+    Assert.Equal(12.0, CDbl(App.Sql("SELECT det_count FROM Detal WHERE det_in = 1")))
+    Assert.Equal(0.0, CDbl(App.Sql("SELECT det_count FROM Detal WHERE det_in = 2")))
     Assert.Equal("1,3,1,6,6,6", Types())
     Assert.Contains("Перенос из этого пакета. Деталь(пакет) : N 2", LastZap())
   End Sub
@@ -283,13 +223,13 @@ Public Class DetailTests
     Receive(o_Main, Function(f) f.bt_Pl_1)
     AddDetail(o_Main, "4k7", "1")
     ' 500 older entries of another detail, so the journal has a second page.
-    Sql("WITH RECURSIVE c(x) AS (SELECT 101 UNION ALL SELECT x + 1 FROM c WHERE x < 600) " &
+    App.Sql("WITH RECURSIVE c(x) AS (SELECT 101 UNION ALL SELECT x + 1 FROM c WHERE x < 600) " &
         "INSERT INTO Detal_LOG (dl_in, dl_time, dl_type, dl_det_in, dl_det_name, dl_cnt_0, dl_cnt_edit, dl_cnt_new, dl_zap, dl_note) " &
         "SELECT x, '2020-01-01', 3, 9, 'old', 0, 1, 1, 'old', '' FROM c")
 
     SelectDetail(o_Main, 0)
-    Run(Sub() o_Main.c_Bt_Det_Gurnal.PerformClick(),
-        Later(Of frm_DETAL_log)(Sub(f)
+    App.Answering(Sub() o_Main.c_Bt_Det_Gurnal.PerformClick(),
+        App.Dialog(Of frm_DETAL_log)(Sub(f)
                                   ' Opens on the selected detail only, newest first.
                                   Assert.Equal("2", f.c_lb_sel.Text)
                                   Assert.Equal("503", f.c_lb_all.Text)
@@ -315,15 +255,15 @@ Public Class DetailTests
                                   Assert.Equal("502", f.c_lb_all.Text)
                                   f.c_bt_LQuit.PerformClick()
                                 End Sub))
-    Assert.Equal(502, CInt(Sql("SELECT Count(*) FROM Detal_LOG")))
-    Assert.Equal(0, CInt(Sql("SELECT Count(*) FROM Detal_LOG WHERE dl_det_name = 'R4k7'")))
+    Assert.Equal(502, CInt(App.Sql("SELECT Count(*) FROM Detal_LOG")))
+    Assert.Equal(0, CInt(App.Sql("SELECT Count(*) FROM Detal_LOG WHERE dl_det_name = 'R4k7'")))
   End Sub
 
   <Fact>
   Public Sub Detail_dialog_refuses_a_price_that_is_not_a_number_and_a_missing_place()
     Dim o_Main As frm1 = StartWithElement()
-    Run(Sub() o_Main.c_Bt_Det_Add.PerformClick(),
-                  Later(Of frm_DETAL_edit)(Sub(f)
+    App.Answering(Sub() o_Main.c_Bt_Det_Add.PerformClick(),
+                  App.Dialog(Of frm_DETAL_edit)(Sub(f)
                                                   TypeInto(f.c_tb_D_price, "abc", f.c_tb_Korp)
                                                   Assert.Equal(Drawing.Color.Salmon, f.c_tb_D_price.BackColor)
                                                   f.c_bt_ESave.PerformClick()
@@ -332,7 +272,7 @@ Public Class DetailTests
                                                   f.c_bt_ECancel.PerformClick()
                                                 End Sub))
     Assert.Equal({"Проверь цифры !", " Укажите место !"}, App.Messages.ToArray)
-    Assert.Equal(0, CInt(Sql("SELECT Count(*) FROM Detal")))
+    Assert.Equal(0, CInt(App.Sql("SELECT Count(*) FROM Detal")))
     Assert.Equal("", Types())
   End Sub
 
@@ -342,8 +282,8 @@ Public Class DetailTests
     AddDetail(o_Main, "10k", "1")
 
     ' Issue below zero: the minus steps are off at 0 and a zero change writes nothing.
-    Run(Sub() o_Main.c_Bt_Det_cnt.PerformClick(),
-                  Later(Of frm_DETAL_ex)(Sub(f)
+    App.Answering(Sub() o_Main.c_Bt_Det_cnt.PerformClick(),
+                  App.Dialog(Of frm_DETAL_ex)(Sub(f)
                                                 Assert.False(f.bt_Min_1.Enabled)
                                                 f.bt_Min_1.PerformClick()
                                                 Assert.Equal("0", f.с_lb_cnt1_oper.Text)
@@ -352,8 +292,8 @@ Public Class DetailTests
     Assert.Equal("1", Types())
 
     Receive(o_Main, Function(f) f.bt_Pl_1, Function(f) f.bt_Pl_1)
-    Run(Sub() o_Main.c_Bt_Det_Do.PerformClick(),
-                  Later(Of frm_DETAL_ex)(Sub(f)
+    App.Answering(Sub() o_Main.c_Bt_Det_Do.PerformClick(),
+                  App.Dialog(Of frm_DETAL_ex)(Sub(f)
                                                 ' More than there is: the plus steps stop at the stock.
                                                 f.bt_PL_all.PerformClick()
                                                 Assert.False(f.bt_Pl_1.Enabled)
@@ -367,7 +307,7 @@ Public Class DetailTests
                                                 f.c_bt_ECancel.PerformClick()
                                               End Sub))
     Assert.Equal({"Место назначения не изменилось. Операция бесполезна.", "Не указано количество для переноса. Создать пакет с нулевым количеством ?"}, App.Messages.ToArray)
-    Assert.Equal(1, CInt(Sql("SELECT Count(*) FROM Detal")))
+    Assert.Equal(1, CInt(App.Sql("SELECT Count(*) FROM Detal")))
     Assert.Equal("1,3", Types())
   End Sub
 
@@ -376,10 +316,10 @@ Public Class DetailTests
     Dim o_Main As frm1 = StartWithElement()
     AddDetail(o_Main, "10k", "1")
     Receive(o_Main, Function(f) f.bt_Pl_1)
-    Sql("UPDATE Detal SET det_tr2_in = 99")
+    App.Sql("UPDATE Detal SET det_tr2_in = 99")
 
-    o_Main = Restart()
-    Assert.Equal(-1, CInt(Sql("SELECT det_tr2_in FROM Detal")))
+    o_Main = App.Restart()
+    Assert.Equal(-1, CInt(App.Sql("SELECT det_tr2_in FROM Detal")))
     Dim o_None As TreeNode = o_Main.c_tv_2.Nodes.Find("n-1", True)(0)
     Assert.Equal("Не указанно", o_None.Text)
     o_Main.c_tv_1.SelectedNode = o_Main.c_tv_1.Nodes(0)
@@ -395,18 +335,18 @@ Public Class DetailTests
     Application.DoEvents()
     Assert.Equal("Не указанно", o_Main.c_LV_det.Items(0).SubItems(4).Text)
 
-    Run(Sub() o_Main.c_Bt_Det_Do.PerformClick(),
-                  Later(Of frm_DETAL_ex)(Sub(f)
+    App.Answering(Sub() o_Main.c_Bt_Det_Do.PerformClick(),
+                  App.Dialog(Of frm_DETAL_ex)(Sub(f)
                                                 f.c_bt_M2_SEL.PerformClick()
                                                 f.bt_PL_all.PerformClick()
                                                 f.c_bt_ESave.PerformClick()
                                               End Sub),
                   PickPlace("Склад"))
-    Assert.Equal(1, CInt(Sql("SELECT det_tr2_in FROM Detal")))
+    Assert.Equal(1, CInt(App.Sql("SELECT det_tr2_in FROM Detal")))
     Assert.Equal("1,3,5", Types())
     Assert.Contains("Место: {Не указанно} --> {Склад}", LastZap())
 
-    o_Main = Restart()
+    o_Main = App.Restart()
     Assert.Equal(0, o_Main.c_tv_2.Nodes.Find("n-1", True).Length)
   End Sub
 
@@ -418,15 +358,15 @@ Public Class DetailTests
     AddDetail(o_Main, "4k7", "0,5")
     Receive(o_Main, Function(f) f.bt_Pl_1, Function(f) f.bt_Pl_1)
 
-    Assert.Equal(12, CInt(Sql("SELECT el_count FROM Element")))
-    Assert.Equal(124D, CDec(Sql("SELECT el_cost FROM Element")))
+    Assert.Equal(12, CInt(App.Sql("SELECT el_count FROM Element")))
+    Assert.Equal(124D, CDec(App.Sql("SELECT el_cost FROM Element")))
     Assert.Equal("12 дет. \  124.00", o_Main.c_LV_el_sved.Items(2).SubItems(2).Text)
     Assert.Equal("12", o_Main.c_LV_elem.Items(0).SubItems(2).Text)
 
     SelectDetail(o_Main, 0)
-    Run(Sub() o_Main.c_Bt_Det_Delete.PerformClick(), App.Yes)
-    Assert.Equal(2, CInt(Sql("SELECT el_count FROM Element")))
-    Assert.Equal(1D, CDec(Sql("SELECT el_cost FROM Element")))
+    App.Answering(Sub() o_Main.c_Bt_Det_Delete.PerformClick(), App.Yes)
+    Assert.Equal(2, CInt(App.Sql("SELECT el_count FROM Element")))
+    Assert.Equal(1D, CDec(App.Sql("SELECT el_cost FROM Element")))
     Assert.Equal("2 дет. \  1.00", o_Main.c_LV_el_sved.Items(2).SubItems(2).Text)
   End Sub
 End Class
