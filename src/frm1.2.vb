@@ -500,12 +500,16 @@ Partial Public Class frm1
 
         If c_tv_1.Focused Or c_tv_2.Focused Then
 
+            ' Under Mono the menu opens before NodeMouseClick, so the node under the mouse is
+            ' selected here, before its key is read.
             If c_tv_1.Focused Then
+                If Not IsNothing(c_tv_1.GetNodeAt(c_tv_1.PointToClient(Cursor.Position))) Then c_tv_1.SelectedNode = c_tv_1.GetNodeAt(c_tv_1.PointToClient(Cursor.Position))
                 'treeview1.focused
                 ht_PUB_tmp("TS_tabl") = "Tree"
                 ht_PUB_tmp("TREE") = c_tv_1
                 ht_PUB_tmp("Tr_in") = Mid(s_Node1_sel, 2)
             Else
+                If Not IsNothing(c_tv_2.GetNodeAt(c_tv_2.PointToClient(Cursor.Position))) Then c_tv_2.SelectedNode = c_tv_2.GetNodeAt(c_tv_2.PointToClient(Cursor.Position))
                 'treeview2.focused
                 ht_PUB_tmp("TS_tabl") = "Tree2"
                 ht_PUB_tmp("TREE") = c_tv_2

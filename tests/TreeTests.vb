@@ -26,7 +26,7 @@ Friend Module TreeTestDb
     Return o_Main
   End Function
 
-  ''' <summary>The tree menu opened on a node of a tree, as a right click does, then one of its items clicked.</summary>
+  ''' <summary>The tree menu opened by a right click on a node of a tree, then one of its items clicked.</summary>
   Public Sub TreeMenu(ByVal o_Main As frm1, ByVal o_Tree As TreeView, ByVal o_Node As TreeNode, ByVal o_Item As ToolStripMenuItem)
     ' The program reuses the default dialog instances; App.Answering answers a window only once, so each
     ' opening gets a new instance (its Load runs each time, as for a dialog shown again).
@@ -36,8 +36,14 @@ Friend Module TreeTestDb
     o_Tree.Focus()
     Application.DoEvents()
     Assert.True(o_Tree.Focused, o_Tree.Name & " has no focus")
-    o_Tree.SelectedNode = o_Node
-    o_Main.c_CM_tree.Show(o_Tree, New Drawing.Point(5, 5))
+    ' The right click: the mouse over the node (or below all nodes), then the menu opens there.
+    Dim o_At As New Drawing.Point(5, o_Tree.ClientSize.Height - 5)
+    If o_Node IsNot Nothing Then
+      o_Node.EnsureVisible()
+      o_At = New Drawing.Point(o_Node.Bounds.X + 3, o_Node.Bounds.Y + 3)
+    End If
+    Cursor.Position = o_Tree.PointToScreen(o_At)
+    o_Main.c_CM_tree.Show(o_Tree, o_At)
     o_Main.c_CM_tree.Close()
     o_Item.PerformClick()
   End Sub
