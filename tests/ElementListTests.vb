@@ -70,6 +70,8 @@ Public Class ElementListTests
 
   <Fact>
   Public Sub Marker_settings_are_made_once_and_a_wrong_value_is_put_right()
+    ' As in a new run of the program: no marker settings read yet.
+    ht_MR.Clear()
     App.Start()
     Assert.Equal(12, Sql("SELECT Count(*) FROM Setting WHERE Var_ <> 'DB_ver' AND Var_ <> 'P_EL_1set'"))
     Assert.Equal("-?-", Sql("SELECT Value_ FROM Setting WHERE Var_ = 'DM2_name'"))

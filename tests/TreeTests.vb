@@ -19,6 +19,8 @@ Friend Module TreeTestDb
   Public Function Restart() As frm1
     o_DB_Connect.Close()
     o_KRP_Connect.Close()
+    ' A new run of the program starts with no marker settings read.
+    ht_MR.Clear()
     Kurkulator.My.MyProject.Forms.frm1 = Nothing
     Dim o_Main As frm1 = Kurkulator.My.MyProject.Forms.frm1
     o_Main.Show()
