@@ -48,6 +48,10 @@ Friend Module App
   ''' <summary>The main window closed and started again on the same databases.</summary>
   Public Function Restart() As frm1
     Kurkulator.My.MyProject.Forms.frm1 = Nothing
+    o_DB_Connect.Close()
+    o_KRP_Connect.Close()
+    ' A new run of the program starts with no marker settings read.
+    ht_MR.Clear()
     Dim o_Main As frm1 = Kurkulator.My.MyProject.Forms.frm1
     o_Main.Show()
     Application.DoEvents()

@@ -1,39 +1,9 @@
 Imports Kurkulator
 
-''' <summary>Reads and writes the catalog through the program's own command, and restarts the main window.</summary>
+''' <summary>Trees and rows made for the tree and element list tests, and the tree menu clicked as a user does.</summary>
 Friend Module TreeTestDb
-  Public Function Sql(ByVal s_Sql As String, ByVal ParamArray ar_Values() As Object) As Object
-    Dim o_Cmd As Object = db_M1_command
-    o_Cmd.Parameters.Clear()
-    o_Cmd.CommandText = s_Sql
-    For Each o_Value As Object In ar_Values
-      o_Cmd.Parameters.AddWithValue("?", o_Value)
-    Next
-    Dim o_Result As Object
-    If s_Sql.StartsWith("SELECT") Then o_Result = o_Cmd.ExecuteScalar() Else o_Result = o_Cmd.ExecuteNonQuery()
-    o_Cmd.Parameters.Clear()
-    Return o_Result
-  End Function
-
-  ''' <summary>Closes the main window and starts it again on the same databases, as a user does.</summary>
-  Public Function Restart() As frm1
-    o_DB_Connect.Close()
-    o_KRP_Connect.Close()
-    ' A new run of the program starts with no marker settings read.
-    ht_MR.Clear()
-    Kurkulator.My.MyProject.Forms.frm1 = Nothing
-    Dim o_Main As frm1 = Kurkulator.My.MyProject.Forms.frm1
-    o_Main.Show()
-    Application.DoEvents()
-    Return o_Main
-  End Function
-
   ''' <summary>The tree menu opened by a right click on a node of a tree, then one of its items clicked.</summary>
   Public Sub TreeMenu(ByVal o_Main As frm1, ByVal o_Tree As TreeView, ByVal o_Node As TreeNode, ByVal o_Item As ToolStripMenuItem)
-    ' The program reuses the default dialog instances; App.Answering answers a window only once, so each
-    ' opening gets a new instance (its Load runs each time, as for a dialog shown again).
-    Kurkulator.My.MyProject.Forms.frm_TV_Edit = Nothing
-    Kurkulator.My.MyProject.Forms.frm_TREE_select = Nothing
     ShowTree(o_Tree)
     o_Tree.Focus()
     Application.DoEvents()
@@ -61,35 +31,6 @@ Friend Module TreeTestDb
     f.c_bt_ESave.PerformClick()
     If f.Visible Then f.DialogResult = DialogResult.Cancel
   End Sub
-
-  ''' <summary>
-  ''' Runs act from inside an answer of App.Answering and hands the one modal window it opens to answer (App's
-  ''' timer does not tick again while its own answer runs). Returns the text when that window is a message box.
-  ''' </summary>
-  Public Function Inner(ByVal act As Action, ByVal answer As Action(Of Form)) As String
-    Dim s_Text As String = Nothing
-    Dim ar_Before As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList
-    Dim o_Timer As New Timer With {.Interval = 30}
-    AddHandler o_Timer.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                 If f.Modal AndAlso f.Visible AndAlso Not ar_Before.Contains(f) Then
-                                   o_Timer.Stop()
-                                   Dim o_Field As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                                   If o_Field IsNot Nothing Then s_Text = CStr(o_Field.GetValue(f))
-                                   answer(f)
-                                   Exit For
-                                 End If
-                               Next
-                             End Sub
-    o_Timer.Start()
-    Try
-      act()
-    Finally
-      o_Timer.Stop()
-      o_Timer.Dispose()
-    End Try
-    Return s_Text
-  End Function
 
   Public Function Names(ByVal o_List As ListView) As String
     Return String.Join(",", o_List.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems(1).Text))
@@ -186,18 +127,17 @@ Public Class TreeTests
     Assert.Equal("Полка", Node(o_Main.c_tv_2, 8).Text)
     Assert.Equal(1, Sql("SELECT Count(*) FROM Tree2 WHERE Tr_in = 8 AND Tr_name = 'Полка' AND Tr_in_parent = 1"))
 
-    Dim s_Refused As String = Nothing
     Dim b_Open As Boolean
     ' Renaming it to an existing name under the same place, in small letters, is refused and the dialog stays open.
     App.Answering(Sub() TreeMenu(o_Main, o_Main.c_tv_2, Node(o_Main.c_tv_2, 8), o_Main.KM_TR_edit),
                   App.Dialog(Of frm_TV_Edit)(Sub(f)
                                                f.c_tb_node.Text = "шкаф"
-                                               s_Refused = Inner(Sub() f.c_bt_ESave.PerformClick(), App.Ok)
+                                               f.c_bt_ESave.PerformClick()
                                                b_Open = f.Visible
                                                f.c_tb_node.Text = "Полка 1"
                                                SaveNode(f)
-                                             End Sub))
-    Assert.Contains("ERR-009", s_Refused)
+                                             End Sub), App.Ok)
+    Assert.Contains("ERR-009", App.Messages(0))
     Assert.True(b_Open)
     Assert.Equal("Полка 1", Node(o_Main.c_tv_2, 8).Text)
     Assert.Equal(0, Sql("SELECT Count(*) FROM Tree2 WHERE Tr_name = 'шкаф' AND Tr_in <> 7"))
@@ -215,14 +155,14 @@ Public Class TreeTests
                   App.Dialog(Of frm_TV_Edit)(Sub(f)
                                                s_Old = f.c_tb_node.Text & "/" & f.c_lb_rod.Text
                                                f.c_tb_node.Text = "Резисторы SMD"
-                                               Inner(Sub() f.c_bt_M2_SEL.PerformClick(),
-                                                     App.Dialog(Of frm_TREE_select)(Sub(t)
-                                                                                      t.c_tv_Kat_S.SelectedNode = t.c_tv_Kat_S.Nodes.Find("n1", True)(0)
-                                                                                      t.c_bt_ESave.PerformClick()
-                                                                                    End Sub))
+                                               f.c_bt_M2_SEL.PerformClick()
                                                s_New = f.c_lb_rod.Text
                                                SaveNode(f)
-                                             End Sub))
+                                             End Sub),
+                  App.Dialog(Of frm_TREE_select)(Sub(t)
+                                                   t.c_tv_Kat_S.SelectedNode = t.c_tv_Kat_S.Nodes.Find("n1", True)(0)
+                                                   t.c_bt_ESave.PerformClick()
+                                                 End Sub))
     Assert.Equal("Пассивные", s_New)
     Assert.Equal("Резисторы/Активные", s_Old)
     Assert.Equal("Пассивные", Node(o_Main.c_tv_1, 3).Parent.Text)
