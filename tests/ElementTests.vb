@@ -91,6 +91,9 @@ Public Class ElementTests
   End Function
 
   Private Shared Function StartWithElement(ByVal s_Name As String) As frm1
+    ' The marker settings are read once into ht_MR, which outlives a main window; the Setting rows
+    ' of a fresh database are only made when ht_MR lacks them.
+    ht_MR.Clear()
     Dim o_Main As frm1 = App.Start()
     NewCategory(o_Main, "Resistors")
     Answer(Sub() o_Main.c_Bt_El_add.PerformClick(), Fill(s_Name, "metal film"))
