@@ -128,6 +128,7 @@ Partial Public Class frm1
         ' Marker rows show " - " instead of an empty value.
         c_LV_det_sved.Items(6).SubItems(2).Text = " - "
         c_LV_det_sved.Items(7).SubItems(2).Text = " - "
+        c_rt_DET_text.Text = ""
 
         s_DETAL_KRP_name = ""
 
