@@ -137,34 +137,41 @@ Public Class ElementTests
   End Sub
 
   <Fact>
-  Public Sub Element_is_deleted_only_when_confirmed()
+  Public Sub Element_is_deleted_with_its_detail_only_when_confirmed()
     Dim o_Main As frm1 = StartWithElement("R1 10k")
+    NewDetail(o_Main)
+    Note(o_Main, "c_rt_DET_text_DoubleClick", "reel of 4000")
     Answer(Sub() o_Main.c_Bt_El_Delete.PerformClick(), Sub(m) m.DialogResult = DialogResult.No)
     Assert.Equal(1, CInt(Scalar("SELECT Count(*) FROM Element")))
 
     Answer(Sub() o_Main.c_Bt_El_Delete.PerformClick(), App.Yes)
     Assert.Contains("Точно удальть", App.Messages(0))
     Assert.Equal(0, CInt(Scalar("SELECT Count(*) FROM Element")))
+    Assert.Equal(0, CInt(Scalar("SELECT Count(*) FROM Detal")))
+    Assert.Equal(1, CInt(Scalar("SELECT Count(*) FROM Detal_LOG WHERE dl_type = 8")))
     Assert.Equal(0, o_Main.c_LV_elem.Items.Count)
+    Assert.Equal(0, o_Main.c_LV_det.Items.Count)
+    Assert.Equal("", o_Main.c_rt_DET_text.Text)
+  End Sub
+
+  ''' <summary>A description typed in the note editor that the double-click handler opens.</summary>
+  Private Shared Sub Note(ByVal o_Main As frm1, ByVal s_Handler As String, ByVal s_Text As String)
+    Answer(Sub() Raise(o_Main, s_Handler, EventArgs.Empty),
+           App.Dialog(Of frm_NOTE_edit)(Sub(f)
+                                          f.c_RT_edit.Text = s_Text
+                                          f.Button2.PerformClick()
+                                        End Sub))
   End Sub
 
   <Fact>
   Public Sub Descriptions_of_element_and_detail_are_edited()
     Dim o_Main As frm1 = StartWithElement("C1 100n")
-    Answer(Sub() Raise(o_Main, "c_rt_EL_text_DoubleClick", EventArgs.Empty),
-           App.Dialog(Of frm_NOTE_edit)(Sub(f)
-                                          f.c_RT_edit.Text = "Ceramic X7R 50V "
-                                          f.Button2.PerformClick()
-                                        End Sub))
+    Note(o_Main, "c_rt_EL_text_DoubleClick", "Ceramic X7R 50V ")
     Assert.Equal("Ceramic X7R 50V", Scalar("SELECT El_text FROM Element"))
     Assert.Equal("Ceramic X7R 50V", o_Main.c_rt_EL_text.Text)
 
     NewDetail(o_Main)
-    Answer(Sub() Raise(o_Main, "c_rt_DET_text_DoubleClick", EventArgs.Empty),
-           App.Dialog(Of frm_NOTE_edit)(Sub(f)
-                                          f.c_RT_edit.Text = "reel of 4000"
-                                          f.Button2.PerformClick()
-                                        End Sub))
+    Note(o_Main, "c_rt_DET_text_DoubleClick", "reel of 4000")
     Assert.Equal("reel of 4000", Scalar("SELECT det_text FROM Detal"))
     Assert.Equal("reel of 4000", o_Main.c_rt_DET_text.Text)
   End Sub
