@@ -43,10 +43,10 @@ Public Class ElementTests
   Private Shared Sub NewCategory(ByVal o_Main As frm1, ByVal s_Name As String)
     o_Main.c_tv_1.Focus()
     Answer(Sub() o_Main.KM_TR_new.PerformClick(),
-                  App.Dialog(Of frm_TV_Edit)(Sub(f)
-                                               f.c_tb_node.Text = s_Name
-                                               f.c_bt_ESave.PerformClick()
-                                             End Sub))
+           App.Dialog(Of frm_TV_Edit)(Sub(f)
+                                        f.c_tb_node.Text = s_Name
+                                        f.c_bt_ESave.PerformClick()
+                                      End Sub))
   End Sub
 
   Private Shared o_Dlg As Form
@@ -111,10 +111,10 @@ Public Class ElementTests
     ' Double-click on the row opens the same dialog on the stored element.
     Dim s_Shown As String = Nothing
     Answer(Sub() Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty),
-                  Sub(f)
-                    s_Shown = DirectCast(f, frm_ELEM_edit).c_tb_E_name.Text
-                    Fill("R1 4.7k", "carbon")(f)
-                  End Sub)
+           Sub(f)
+             s_Shown = DirectCast(f, frm_ELEM_edit).c_tb_E_name.Text
+             Fill("R1 4.7k", "carbon")(f)
+           End Sub)
     Assert.Equal("R1 10k", s_Shown)
     Assert.Equal(1, CInt(Scalar("SELECT Count(*) FROM Element")))
     Assert.Equal("R1 4.7k", Scalar("SELECT El_name FROM Element"))
