@@ -6,35 +6,9 @@ Imports Kurkulator
 ''' </summary>
 Public Class ElementTests
 
-  ''' <summary>One value read from Katalog_1 through the program's own shared command.</summary>
-  Private Shared Function Scalar(ByVal s_Sql As String) As Object
-    Dim o_Com As Object = DB_exe.EX_command_1
-    o_Com.Parameters.Clear()
-    o_Com.CommandText = s_Sql
-    Return o_Com.ExecuteScalar()
-  End Function
-
   ''' <summary>Runs a private handler of a form that has no click path (double-click, mouse click).</summary>
   Private Shared Sub Raise(ByVal o_Form As Form, ByVal s_Handler As String, ByVal e As EventArgs)
     o_Form.GetType.GetMethod(s_Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(o_Form, {Nothing, e})
-  End Sub
-
-  ''' <summary>
-  ''' The program's dialogs are default instances that stay alive after they close; the answering
-  ''' helper takes each window once, so each action gets new ones.
-  ''' </summary>
-  Private Shared Sub Answer(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form))
-    With Kurkulator.My.MyProject.Forms
-      .frm_ELEM_edit = Nothing
-      .frm_NOTE_edit = Nothing
-      .frm_Spr_uk = Nothing
-      .frm_SPR_Svoistva = Nothing
-      .frm_SV_VAL_edit = Nothing
-      .frm_TV_Edit = Nothing
-      .frm_DETAL_edit = Nothing
-      .frm_TREE_select = Nothing
-    End With
-    App.Answering(act, answers)
   End Sub
 
   Private Shared ReadOnly e_Mouse As New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)
@@ -42,7 +16,7 @@ Public Class ElementTests
   ''' <summary>A category made through the tree's context menu, as a user makes the first one.</summary>
   Private Shared Sub NewCategory(ByVal o_Main As frm1, ByVal s_Name As String)
     o_Main.c_tv_1.Focus()
-    Answer(Sub() o_Main.KM_TR_new.PerformClick(),
+    App.Answering(Sub() o_Main.KM_TR_new.PerformClick(),
            App.Dialog(Of frm_TV_Edit)(Sub(f)
                                         f.c_tb_node.Text = s_Name
                                         f.c_bt_ESave.PerformClick()
@@ -91,41 +65,38 @@ Public Class ElementTests
   End Function
 
   Private Shared Function StartWithElement(ByVal s_Name As String) As frm1
-    ' The marker settings are read once into ht_MR, which outlives a main window; the Setting rows
-    ' of a fresh database are only made when ht_MR lacks them.
-    ht_MR.Clear()
     Dim o_Main As frm1 = App.Start()
     NewCategory(o_Main, "Resistors")
-    Answer(Sub() o_Main.c_Bt_El_add.PerformClick(), Fill(s_Name, "metal film"))
+    App.Answering(Sub() o_Main.c_Bt_El_add.PerformClick(), Fill(s_Name, "metal film"))
     Return o_Main
   End Function
 
   <Fact>
   Public Sub Element_is_added_and_then_edited()
     Dim o_Main As frm1 = StartWithElement("  R1 10k  ")
-    Assert.Equal("R1 10k", Scalar("SELECT El_name FROM Element"))
-    Assert.Equal("metal film", Scalar("SELECT El_note FROM Element"))
+    Assert.Equal("R1 10k", App.Sql("SELECT El_name FROM Element"))
+    Assert.Equal("metal film", App.Sql("SELECT El_note FROM Element"))
     Assert.Equal("R1 10k", o_Main.c_LV_elem.Items(0).SubItems(1).Text)
     Assert.Equal("Resistors", o_Main.c_LV_el_sved.Items(1).SubItems(2).Text)
 
     ' Double-click on the row opens the same dialog on the stored element.
     Dim s_Shown As String = Nothing
-    Answer(Sub() Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty),
+    App.Answering(Sub() Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty),
            Sub(f)
              s_Shown = DirectCast(f, frm_ELEM_edit).c_tb_E_name.Text
              Fill("R1 4.7k", "carbon")(f)
            End Sub)
     Assert.Equal("R1 10k", s_Shown)
-    Assert.Equal(1, CInt(Scalar("SELECT Count(*) FROM Element")))
-    Assert.Equal("R1 4.7k", Scalar("SELECT El_name FROM Element"))
-    Assert.Equal("carbon", Scalar("SELECT El_note FROM Element"))
+    Assert.Equal(1, CInt(App.Sql("SELECT Count(*) FROM Element")))
+    Assert.Equal("R1 4.7k", App.Sql("SELECT El_name FROM Element"))
+    Assert.Equal("carbon", App.Sql("SELECT El_note FROM Element"))
     Assert.Equal("R1 4.7k", o_Main.c_LV_elem.Items(0).SubItems(1).Text)
     Assert.Equal("carbon", o_Main.c_LV_el_sved.Items(3).SubItems(2).Text)
   End Sub
 
   ''' <summary>A detail of the selected element, its place picked in the dialog's places tree.</summary>
   Private Shared Sub NewDetail(ByVal o_Main As frm1)
-    Answer(Sub() o_Main.c_Bt_Det_Add.PerformClick(),
+    App.Answering(Sub() o_Main.c_Bt_Det_Add.PerformClick(),
            App.Dialog(Of frm_DETAL_edit)(Sub(f) f.BeginInvoke(Sub()
                                                                 f.c_bt_Tree_SEL.PerformClick()
                                                                 f.c_bt_ESave.PerformClick()
@@ -141,14 +112,14 @@ Public Class ElementTests
     Dim o_Main As frm1 = StartWithElement("R1 10k")
     NewDetail(o_Main)
     Note(o_Main, "c_rt_DET_text_DoubleClick", "reel of 4000")
-    Answer(Sub() o_Main.c_Bt_El_Delete.PerformClick(), Sub(m) m.DialogResult = DialogResult.No)
-    Assert.Equal(1, CInt(Scalar("SELECT Count(*) FROM Element")))
+    App.Answering(Sub() o_Main.c_Bt_El_Delete.PerformClick(), Sub(m) m.DialogResult = DialogResult.No)
+    Assert.Equal(1, CInt(App.Sql("SELECT Count(*) FROM Element")))
 
-    Answer(Sub() o_Main.c_Bt_El_Delete.PerformClick(), App.Yes)
+    App.Answering(Sub() o_Main.c_Bt_El_Delete.PerformClick(), App.Yes)
     Assert.Contains("Точно удальть", App.Messages(0))
-    Assert.Equal(0, CInt(Scalar("SELECT Count(*) FROM Element")))
-    Assert.Equal(0, CInt(Scalar("SELECT Count(*) FROM Detal")))
-    Assert.Equal(1, CInt(Scalar("SELECT Count(*) FROM Detal_LOG WHERE dl_type = 8")))
+    Assert.Equal(0, CInt(App.Sql("SELECT Count(*) FROM Element")))
+    Assert.Equal(0, CInt(App.Sql("SELECT Count(*) FROM Detal")))
+    Assert.Equal(1, CInt(App.Sql("SELECT Count(*) FROM Detal_LOG WHERE dl_type = 8")))
     Assert.Equal(0, o_Main.c_LV_elem.Items.Count)
     Assert.Equal(0, o_Main.c_LV_det.Items.Count)
     Assert.Equal("", o_Main.c_rt_DET_text.Text)
@@ -156,7 +127,7 @@ Public Class ElementTests
 
   ''' <summary>A description typed in the note editor that the double-click handler opens.</summary>
   Private Shared Sub Note(ByVal o_Main As frm1, ByVal s_Handler As String, ByVal s_Text As String)
-    Answer(Sub() Raise(o_Main, s_Handler, EventArgs.Empty),
+    App.Answering(Sub() Raise(o_Main, s_Handler, EventArgs.Empty),
            App.Dialog(Of frm_NOTE_edit)(Sub(f)
                                           f.c_RT_edit.Text = s_Text
                                           f.Button2.PerformClick()
@@ -167,12 +138,12 @@ Public Class ElementTests
   Public Sub Descriptions_of_element_and_detail_are_edited()
     Dim o_Main As frm1 = StartWithElement("C1 100n")
     Note(o_Main, "c_rt_EL_text_DoubleClick", "Ceramic X7R 50V ")
-    Assert.Equal("Ceramic X7R 50V", Scalar("SELECT El_text FROM Element"))
+    Assert.Equal("Ceramic X7R 50V", App.Sql("SELECT El_text FROM Element"))
     Assert.Equal("Ceramic X7R 50V", o_Main.c_rt_EL_text.Text)
 
     NewDetail(o_Main)
     Note(o_Main, "c_rt_DET_text_DoubleClick", "reel of 4000")
-    Assert.Equal("reel of 4000", Scalar("SELECT det_text FROM Detal"))
+    Assert.Equal("reel of 4000", App.Sql("SELECT det_text FROM Detal"))
     Assert.Equal("reel of 4000", o_Main.c_rt_DET_text.Text)
   End Sub
 
@@ -186,7 +157,7 @@ Public Class ElementTests
       ht_PUB_EX("MR_TXT") = s_Km & " stock"
       Assert.True(DBpr__MR_SPR_NEW(0), CStr(ht_PUB_EX("ERR_COMENT")))
     Next
-    Answer(Sub() o_Menu.PerformClick(), App.Dialog(Of frm_Spr_uk)(Sub(f)
+    App.Answering(Sub() o_Menu.PerformClick(), App.Dialog(Of frm_Spr_uk)(Sub(f)
                                                                  f.c_cb_UK_set.Checked = True
                                                                  f.c_Bt_OK.PerformClick()
                                                                End Sub))
@@ -204,14 +175,14 @@ Public Class ElementTests
     Dim o_Main As frm1 = StartWithElement("C1 100n")
     NewMarker(o_Main, "EM1", "Marker_E", o_Main.menu_2_2)
     Assert.True(o_Main.c_Bt_UE1.Visible)
-    Answer(Sub() o_Main.c_Bt_UE1.PerformClick(), Mark)
-    Assert.Equal(2, CInt(Scalar("SELECT mr_in FROM Element_MR WHERE ed_in = 1")))
+    App.Answering(Sub() o_Main.c_Bt_UE1.PerformClick(), Mark)
+    Assert.Equal(2, CInt(App.Sql("SELECT mr_in FROM Element_MR WHERE ed_in = 1")))
     Assert.Equal("OLD", o_Main.c_LV_el_sved.Items(4).SubItems(2).Text)
 
     NewDetail(o_Main)
     NewMarker(o_Main, "DM1", "Marker_D", o_Main.menu_2_4)
-    Answer(Sub() o_Main.c_Bt_UD1.PerformClick(), Mark)
-    Assert.Equal(2, CInt(Scalar("SELECT mr_in FROM Detal_MR WHERE ed_in = 1")))
+    App.Answering(Sub() o_Main.c_Bt_UD1.PerformClick(), Mark)
+    Assert.Equal(2, CInt(App.Sql("SELECT mr_in FROM Detal_MR WHERE ed_in = 1")))
     Assert.Equal("OLD", o_Main.c_LV_det_sved.Items(6).SubItems(2).Text)
   End Sub
 
@@ -232,7 +203,7 @@ Public Class ElementTests
     Assert.True(DBpr__SV_NEW(0), CStr(ht_PUB_EX("ERR_COMENT")))
 
     o_Main.c_TP_EL.SelectedIndex = 2
-    Answer(Sub() o_Main.c_bt_el_sv_add.PerformClick(),
+    App.Answering(Sub() o_Main.c_bt_el_sv_add.PerformClick(),
            App.Dialog(Of frm_SPR_Svoistva)(Sub(f)
                                              f.c_LV_sv.Items(0).Focused = True
                                              Raise(f, "c_LV_sv_MouseClick", e_Mouse)
@@ -254,31 +225,31 @@ Public Class ElementTests
   <Fact>
   Public Sub Property_is_attached_valued_and_removed()
     Dim o_Main As frm1 = StartWithProperty()
-    Assert.Equal(1, CInt(Scalar("SELECT Count(*) FROM Element_SV WHERE es_el_in = 1 AND es_sv_in = 1")))
+    Assert.Equal(1, CInt(App.Sql("SELECT Count(*) FROM Element_SV WHERE es_el_in = 1 AND es_sv_in = 1")))
     Assert.Equal("Vmax", o_Main.c_LV_el_sv.Items(0).SubItems(1).Text)
 
-    Answer(Sub() Raise(o_Main, "c_LV_el_sv_MouseDoubleClick", e_Mouse),
+    App.Answering(Sub() Raise(o_Main, "c_LV_el_sv_MouseDoubleClick", e_Mouse),
            App.Dialog(Of frm_SV_VAL_edit)(Values("10", "50.5", "100")))
-    Assert.Equal(50.5, CDbl(Scalar("SELECT es_val_x FROM Element_SV")))
+    Assert.Equal(50.5, CDbl(App.Sql("SELECT es_val_x FROM Element_SV")))
     Assert.Equal("10 - 50,5 - 100", o_Main.c_LV_el_sv.Items(0).SubItems(2).Text)
 
     o_Main.c_LV_el_sv.Items(0).Focused = True
     Raise(o_Main, "c_LV_el_sv_MouseClick", e_Mouse)
-    Answer(Sub() o_Main.c_bt_el_sv_del.PerformClick(), App.Yes)
-    Assert.Equal(0, CInt(Scalar("SELECT Count(*) FROM Element_SV")))
+    App.Answering(Sub() o_Main.c_bt_el_sv_del.PerformClick(), App.Yes)
+    Assert.Equal(0, CInt(App.Sql("SELECT Count(*) FROM Element_SV")))
     Assert.Equal(0, o_Main.c_LV_el_sv.Items.Count)
   End Sub
 
   <Fact>
   Public Sub Element_dialog_refuses_empty_duplicate_and_uncategorised_names()
     Dim o_Main As frm1 = StartWithElement("R1 10k")
-    Answer(Sub() o_Main.c_Bt_El_add.PerformClick(),
+    App.Answering(Sub() o_Main.c_Bt_El_add.PerformClick(),
            Refused(Of frm_ELEM_edit)(Sub(f) Typed(f, "   ", "empty"),
                                      Sub(f) Typed(f, "R1 10k", "same name")))
     Assert.Equal({"Введите наименование !", "ERR-009 - Дубликат. Элемент с таким наименованием существует."}, App.Messages)
 
-    Answer(Sub() o_Main.c_Bt_El_add.PerformClick(), Fill("C1 100n", ""))
-    Answer(Sub() Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty),
+    App.Answering(Sub() o_Main.c_Bt_El_add.PerformClick(), Fill("C1 100n", ""))
+    App.Answering(Sub() Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty),
            Refused(Of frm_ELEM_edit)(Sub(f) Typed(f, "R1 10k", "renamed onto the other")))
     Assert.Equal({"ERR-009 - Дубликат. Элемент с таким наименованием существует."}, App.Messages)
 
@@ -286,25 +257,25 @@ Public Class ElementTests
     ht_PUB_tmp.Clear()
     ht_PUB_tmp("el_in") = 0
     ht_PUB_tmp("el_Kat") = 0
-    Answer(Sub() Kurkulator.My.MyProject.Forms.frm_ELEM_edit.ShowDialog(),
+    App.Answering(Sub() Kurkulator.My.MyProject.Forms.frm_ELEM_edit.ShowDialog(),
            Refused(Of frm_ELEM_edit)(Sub(f) Typed(f, "L1 10u", "")))
     Assert.Equal({"Укажите категорию !"}, App.Messages)
     ht_PUB_tmp.Clear()
 
-    Assert.Equal({"R1 10k", "C1 100n"}, {Scalar("SELECT El_name FROM Element WHERE El_in = 1"), Scalar("SELECT El_name FROM Element WHERE El_in = 2")})
-    Assert.Equal(2, CInt(Scalar("SELECT Count(*) FROM Element")))
+    Assert.Equal({"R1 10k", "C1 100n"}, {App.Sql("SELECT El_name FROM Element WHERE El_in = 1"), App.Sql("SELECT El_name FROM Element WHERE El_in = 2")})
+    Assert.Equal(2, CInt(App.Sql("SELECT Count(*) FROM Element")))
   End Sub
 
   <Fact>
   Public Sub Value_dialog_refuses_text_and_misordered_range()
     Dim o_Main As frm1 = StartWithProperty()
-    Answer(Sub() Raise(o_Main, "c_LV_el_sv_MouseDoubleClick", e_Mouse),
+    App.Answering(Sub() Raise(o_Main, "c_LV_el_sv_MouseDoubleClick", e_Mouse),
            Refused(Of frm_SV_VAL_edit)(Values("60", "abc", "100"),
                                        Values("200", "", "100"),
                                        Values("10", "150", "100"),
                                        Values("60", "50", "100")))
     Assert.Equal({"Нужно ввести число.", "'МИНИМ' больше  'МАКС.'", "'НОМИНАЛ' больше  'МАКС.'", "'НОМИНАЛ' меньше  'МИНИМ.'"}, App.Messages)
-    Assert.Equal(0.0, CDbl(Scalar("SELECT es_val_max FROM Element_SV")))
+    Assert.Equal(0.0, CDbl(App.Sql("SELECT es_val_max FROM Element_SV")))
   End Sub
 
 End Class
