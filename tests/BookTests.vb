@@ -111,7 +111,11 @@ Public Class BookTests
   ' ---------------------------------------------------------------- 21. marker books
   <Fact>
   Public Sub Marker_book_sets_name_and_values_moves_edits_and_deletes_values()
+    ' The marker settings are read once a run; a new run on fresh databases starts without them.
+    ht_MR.Clear()
     Dim o_Main As frm1 = App.Start()
+    ' The menu reopens one marker window; App answers a window once, so this test takes a new one.
+    Kurkulator.My.MyProject.Forms.frm_Spr_uk = Nothing
     Dim s_AfterUp As String = "", s_AfterDown As String = ""
     Dim Value As Func(Of String, String, Action(Of Form)) =
       Function(s_Km, s_Txt) App.Dialog(Of frm_Spr_UK_edit)(Sub(d)
@@ -201,6 +205,7 @@ Public Class BookTests
                                                   Nested(Sub() f.c_b_New.PerformClick(), TxtAnswer("Mechanical"))
                                                   Nested(Sub() ClickRow(f, f.c_LV_ksv, 1, "c_LV_ksv_DoubleClick"), TxtAnswer("Mechanics"))
                                                   f.c_LV_ksv.Items(0).Focused = True
+                                                  f.c_LV_ksv.Items(0).Selected = True
                                                   Nested(Sub() f.c_b_DEL.PerformClick(), App.Yes)
                                                   s_Shown = Column(f.c_LV_ksv, 1)
                                                   f.c_b_N.PerformClick()
@@ -241,5 +246,146 @@ Public Class BookTests
     o_Main.Munu_exit.PerformClick()
     Application.DoEvents()
     Assert.False(o_Main.Visible)
+  End Sub
+
+  ' ---------------------------------------------------------------- refused input
+  <Fact>
+  Public Sub Enclosure_book_refuses_an_empty_name_and_a_name_already_used()
+    Dim o_Main As frm1 = App.Start()
+    Shown.Clear()
+    App.Answering(Sub() o_Main.menu_2_1.PerformClick(),
+                  App.Dialog(Of frm_SPR_korpus_2)(Sub(f)
+                                                    f.c_bt_KRP_new.PerformClick()
+                                                    f.c_tb_Name_1.Text = "SOT-23"
+                                                    f.c_tb_Name_2.Text = "TO-236"
+                                                    f.c_bt_SK_sel.PerformClick()
+                                                    f.c_bt_KRP_new.PerformClick()
+                                                    f.c_tb_Name_1.Text = "DIP-8"
+                                                    f.c_bt_SK_sel.PerformClick()
+                                                    ' Edit: a name of another entry, in any column and letter case.
+                                                    f.c_bt_KrpEdit.PerformClick()
+                                                    f.c_tb_Name_2.Text = "sot-23"
+                                                    Nested(Sub() f.c_bt_SK_sel.PerformClick())
+                                                    f.c_bt_SK_exit.PerformClick()
+                                                    ' New: no name, then a second name of another entry.
+                                                    f.c_bt_KRP_new.PerformClick()
+                                                    Nested(Sub() f.c_bt_SK_sel.PerformClick())
+                                                    f.c_tb_Name_1.Text = "to-236"
+                                                    Nested(Sub() f.c_bt_SK_sel.PerformClick())
+                                                    f.c_bt_SK_exit.PerformClick()
+                                                    f.c_bt_SK_exit.PerformClick()
+                                                  End Sub))
+    Assert.Equal({"Корпуc с именем  'sot-23'  есть в БД. ", "Нужно указать наименование корпуса", "Корпуc с именем  'to-236'  есть в БД. "}, Shown)
+    Assert.Equal(2L, CLng(Scalar(o_KRP_Connect, "SELECT Count(*) FROM Korp")))
+    Assert.Equal("", Scalar(o_KRP_Connect, "SELECT krp_name_2 FROM Korp WHERE krp_name = 'DIP-8'"))
+  End Sub
+
+  <Fact>
+  Public Sub Marker_book_refuses_an_empty_name_and_stays_open()
+    ' The marker settings are read once a run; a new run on fresh databases starts without them.
+    ht_MR.Clear()
+    Dim o_Main As frm1 = App.Start()
+    ' The menu reopens one marker window; App answers a window once, so this test takes a new one.
+    Kurkulator.My.MyProject.Forms.frm_Spr_uk = Nothing
+    Dim s_Before As Object = Scalar(o_DB_Connect, "SELECT Value_ FROM Setting WHERE Var_ = 'EM2_name'")
+    Dim b_Open As Boolean
+    Shown.Clear()
+    App.Answering(Sub() o_Main.menu_2_3.PerformClick(),
+                  App.Dialog(Of frm_Spr_uk)(Sub(f)
+                                              f.c_tb_UK_Name.Text = "  "
+                                              f.c_cb_UK_set.Checked = True
+                                              Nested(Sub() f.c_Bt_OK.PerformClick())
+                                              b_Open = f.Visible
+                                              f.c_bt_Cancel.PerformClick()
+                                            End Sub))
+    Assert.Equal({"Нужно указать наименование указателя!"}, Shown)
+    Assert.True(b_Open)
+    Assert.Equal(s_Before, Scalar(o_DB_Connect, "SELECT Value_ FROM Setting WHERE Var_ = 'EM2_name'"))
+  End Sub
+
+  <Fact>
+  Public Sub Property_editor_needs_a_group_a_symbol_a_description_and_a_chosen_group()
+    Dim o_Main As frm1 = App.Start()
+    Shown.Clear()
+    ' No group in the group book yet: the editor says so.
+    App.Answering(Sub() o_Main.menu_2_6.PerformClick(),
+                  App.Dialog(Of frm_SPR_Svoistva)(Sub(f)
+                                                    Nested(Sub() f.c_b_New.PerformClick())
+                                                    f.c_b_N.PerformClick()
+                                                  End Sub))
+    GroupAdd("Electrical")
+    ' The editor closed while loading keeps its answer; the next opening takes a new one.
+    Kurkulator.My.MyProject.Forms.frm_SPR_Sv_EDIT = Nothing
+    App.Answering(Sub() o_Main.menu_2_6.PerformClick(),
+                  App.Dialog(Of frm_SPR_Svoistva)(Sub(f)
+                                                    Nested(Sub() f.c_b_New.PerformClick(),
+                                                           App.Dialog(Of frm_SPR_Sv_EDIT)(Sub(d)
+                                                                                            Nested(Sub() d.c_b_Y.PerformClick())
+                                                                                            d.c_tb_simv.Text = "Ucc"
+                                                                                            Nested(Sub() d.c_b_Y.PerformClick())
+                                                                                            d.c_tb_text.Text = "supply voltage"
+                                                                                            Nested(Sub() d.c_b_Y.PerformClick())
+                                                                                            d.c_b_N.PerformClick()
+                                                                                          End Sub))
+                                                    f.c_b_N.PerformClick()
+                                                  End Sub))
+    Assert.Equal({"НУЖНО ДОБАВИТЬ КАК МИНИМУМ 1 ГРУППУ В СПРАВОЧНИК ГРУПП СВОЙСТВ. Добавление свойства навозможно!",
+                  "Введите обозначение свойства(параметра)", "Введите описание свойства(параметра)",
+                  "Укажите ГРУППУ свойства(параметра)"}, Shown)
+    Assert.Equal(0L, CLng(Scalar(o_DB_Connect, "SELECT Count(*) FROM Svoistva")))
+  End Sub
+
+  <Fact>
+  Public Sub Property_groups_refuse_reserved_and_taken_names_and_deleting_a_used_one_parks_its_properties()
+    Dim o_Main As frm1 = App.Start()
+    GroupAdd("Electrical")
+    GroupAdd("Mechanics")
+    ht_PUB_EX.Clear()
+    ht_PUB_EX("SV_NAME_K") = "Len"
+    ht_PUB_EX("SV_NAME_F") = "length"
+    ht_PUB_EX("SV_TYPE") = 1
+    ht_PUB_EX("SV_ED") = 1
+    ht_PUB_EX("U_SM") = "--"
+    ht_PUB_EX("K_MN") = 0
+    ht_PUB_EX("SK_IN") = 2
+    Assert.True(DBpr__SV_NEW(0))
+    Dim s_Shown As String = ""
+    Shown.Clear()
+    App.Answering(Sub() o_Main.menu_2_7.PerformClick(),
+                  App.Dialog(Of frm_SPR_Sv_kat)(Sub(f)
+                                                  Nested(Sub() f.c_b_New.PerformClick(), TxtAnswer(" не Указано "))
+                                                  Nested(Sub() f.c_b_New.PerformClick(), TxtAnswer("electrical"))
+                                                  Nested(Sub() ClickRow(f, f.c_LV_ksv, 1, "c_LV_ksv_DoubleClick"), TxtAnswer("Electrical"))
+                                                  f.c_LV_ksv.Items(1).Focused = True
+                                                  f.c_LV_ksv.Items(1).Selected = True
+                                                  Nested(Sub() f.c_b_DEL.PerformClick(), App.Yes)
+                                                  s_Shown = Column(f.c_LV_ksv, 1)
+                                                  f.c_b_N.PerformClick()
+                                                End Sub))
+    Assert.Equal({"Нельзя создать такую группу! Имя 'НЕ УКАЗАНО' зарезервированно! ", "ERR-009 - Дубликат. Такая группа есть ", "ERR-009 - Дубликат. Такая группа есть ", " Точно удалить ? "}, Shown)
+    Assert.Equal("Electrical,Не указано", s_Shown)
+    Assert.Equal(-1L, CLng(Scalar(o_DB_Connect, "SELECT sv_sk_in FROM Svoistva WHERE sv_name_k = 'Len'")))
+  End Sub
+
+  <Fact>
+  Public Sub Unit_book_refuses_empty_or_long_symbol_empty_name_and_a_symbol_in_use()
+    Dim o_Main As frm1 = App.Start()
+    Shown.Clear()
+    App.Answering(Sub() o_Main.menu_2_8.PerformClick(),
+                  App.Dialog(Of frm_SPR_unit)(Sub(f)
+                                                f.c_bt_New.PerformClick()
+                                                Nested(Sub() f.c_bt_Save.PerformClick())
+                                                f.c_tb_Usm.Text = "metre"
+                                                f.c_tb_Usm.Text = "metres"
+                                                Nested(Sub() f.c_bt_Save.PerformClick())
+                                                f.c_tb_Usm.Text = "m"
+                                                Nested(Sub() f.c_bt_Save.PerformClick())
+                                                f.c_tb_Usm.Text = "--"
+                                                f.c_tb_Uun.Text = "none"
+                                                Nested(Sub() f.c_bt_Save.PerformClick())
+                                                f.c_bt_Exit.PerformClick()
+                                              End Sub))
+    Assert.Equal({"Обозначение: пустой текст.", "Обозначение: длинный текст.", "Обозначение: Пустой текст.", "ERR-009 - Дубликат. Такая единица измерения существует "}, Shown)
+    Assert.Equal(1L, CLng(Scalar(o_DB_Connect, "SELECT Count(*) FROM Unit")))
   End Sub
 End Class
