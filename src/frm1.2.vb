@@ -7,14 +7,13 @@ Partial Public Class frm1
     Private Sub frm1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Основная процедура загрузки формы
         ' Заполнение глобальных переменных 
-        ' The separator is the platform's own: Image.FromFile (GDI+) takes no "\" under Mono.
-        s_PRG_path = Application.StartupPath & IO.Path.DirectorySeparatorChar
-        s_PRG_set_path = s_PRG_path & "SET" & IO.Path.DirectorySeparatorChar
-        s_DB_path = s_PRG_path & "Database" & IO.Path.DirectorySeparatorChar
+        s_PRG_path = Application.StartupPath & "\"
+        s_PRG_set_path = s_PRG_path & "SET\"
+        s_DB_path = s_PRG_path & "Database\"
         s_DB_name = "Katalog_1.mdb"
         s_DB_Connect_String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source = " & s_DB_path & s_DB_name
-        s_KRP_DB_path = s_DB_path & "Korpus" & IO.Path.DirectorySeparatorChar
-        s_KRP_PIC_path = s_KRP_DB_path & "Korp_img" & IO.Path.DirectorySeparatorChar
+        s_KRP_DB_path = s_DB_path & "Korpus\"
+        s_KRP_PIC_path = s_KRP_DB_path & "Korp_img\"
         s_KRP_DB_name = "Korpus.mdb"
         s_KRP_Connect_String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source = " & s_KRP_DB_path & s_KRP_DB_name
 
