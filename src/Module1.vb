@@ -119,7 +119,7 @@ Module Module1
         End If
         ' The placeholder from the settings folder is shown while the delete is retried. It is
         ' disposed again at the end, so the box ends up with no image.
-        co_PIC.Image = Image.FromFile(s_PRG_set_path + "PIC_NO1.png")
+        co_PIC.Image = Image.FromFile((s_PRG_set_path + "PIC_NO1.png").Replace("\"c, IO.Path.DirectorySeparatorChar))
         Application.DoEvents()
         Dim i5 As Int32 = 1
         ' The delete is tried up to 30 times, 200 ms apart (about 6 s). DoEvents lets the form go

@@ -76,7 +76,7 @@ Partial Public Class frm1
                         If IO.File.Exists(s_KRP_PIC_path & s_DB_File) Then
                             ' Image.FromFile keeps the file locked until the image is
                             ' disposed.
-                            c_pb_KRP.Image = Image.FromFile(s_KRP_PIC_path & s_DB_File)
+                            c_pb_KRP.Image = Image.FromFile((s_KRP_PIC_path & s_DB_File).Replace("\"c, IO.Path.DirectorySeparatorChar))
                         Else
                             c_pb_KRP.Image = Nothing
                         End If

@@ -124,7 +124,7 @@ Partial Public Class frm1
 
 
         If File.Exists(s_DB_E_pic_path & s_EF_t) Then
-            c_Pic_SH.Image = Image.FromFile(s_DB_E_pic_path & s_EF_t)
+            c_Pic_SH.Image = Image.FromFile((s_DB_E_pic_path & s_EF_t).Replace("\"c, IO.Path.DirectorySeparatorChar))
             ' This reads the row the caller's loop is on, so it must only be called from inside
             ' Elem_POP_SHEM's Read loop, before db_Reader_2 is closed.
             If IsDBNull(db_Reader_2("ish_note")) Then
@@ -487,7 +487,7 @@ Partial Public Class frm1
 
 
         If File.Exists(s_DB_D_pic_path & s_EF_t) Then
-            c_Pic_DF.Image = Image.FromFile(s_DB_D_pic_path & s_EF_t)
+            c_Pic_DF.Image = Image.FromFile((s_DB_D_pic_path & s_EF_t).Replace("\"c, IO.Path.DirectorySeparatorChar))
             ' Same rule as PICsh_show: db_Reader_2 must still be open and positioned on the
             ' photo's row from DET_POP_FOTO.
             If IsDBNull(db_Reader_2("dsh_note")) Then

@@ -30,7 +30,9 @@ Partial Public Class frm1
                 ' the file first keeps "not found" apart from "could not open".
                 If File.Exists(s_DB_FILES_path & v_FILE_name) = True Then
                     Try
-                        Process.Start(s_DB_FILES_path & v_FILE_name)
+                        ' Mono's shell execute does not pass a document on to xdg-open here, so under Mono
+                        ' xdg-open is started directly, with the path's "\" made "/".
+                        If IO.Path.DirectorySeparatorChar = "/"c Then Process.Start("xdg-open", """" & (s_DB_FILES_path & v_FILE_name).Replace("\"c, "/"c) & """") Else Process.Start(s_DB_FILES_path & v_FILE_name)
                     Catch
                         MsgBox("Не удалось открыть файл:  " & v_FILE_name)
                     End Try
@@ -41,8 +43,8 @@ Partial Public Class frm1
             Case "W"
                 Try
                     ' A web link is handed to the shell as it is, which opens it with the default
-                    ' handler.
-                    Process.Start(v_FILE_name)
+                    ' handler (under Mono, xdg-open, as for a file).
+                    If IO.Path.DirectorySeparatorChar = "/"c Then Process.Start("xdg-open", """" & v_FILE_name.Replace("\"c, "/"c) & """") Else Process.Start(v_FILE_name)
                 Catch
                     MsgBox("Некорректная ссылка :  " & v_FILE_name)
                 End Try
@@ -402,7 +404,7 @@ Partial Public Class frm1
         ' open it give different messages.
         If File.Exists(s_PRG_path & "\Help\Help1.pdf") = True Then
             Try
-                Process.Start(s_PRG_path & "\Help\Help1.pdf")
+                If IO.Path.DirectorySeparatorChar = "/"c Then Process.Start("xdg-open", """" & (s_PRG_path & "\Help\Help1.pdf").Replace("\"c, "/"c) & """") Else Process.Start(s_PRG_path & "\Help\Help1.pdf")
             Catch
                 MsgBox("Не удалось открыть файл:  " & s_PRG_path & "\Help\Help1.pdf")
             End Try

@@ -6,8 +6,8 @@
 Public Class frm_OPEN_IMG
 
     ''' <summary>
-    ''' Either "" for the drive list, or a folder path that always ends with "\", so a child name
-    ''' can be appended directly.
+    ''' Either "" for the drive list, or a folder path that always ends with the separator, so a
+    ''' child name can be appended directly.
     ''' </summary>
     Dim s_Path_A As String                  '= текущий относительный путь
     ''' <summary>
@@ -292,17 +292,18 @@ Public Class frm_OPEN_IMG
                     s_Path_A = (IO.Directory.GetParent(Mid(s_Path_A, 1, Len(s_Path_A) - 1))).FullName
                     Dim s_CH As String
                     s_CH = Mid(s_Path_A, Len(s_Path_A), 1)
-                    ' A parent that is a drive root, such as "C:\", already ends with "\" and must
-                    ' not get a second one.
-                    If s_CH = "\" Then
+                    ' A parent that is a drive root, such as "C:\" (or "/" under Mono), already ends
+                    ' with the separator and must not get a second one.
+                    If s_CH = IO.Path.DirectorySeparatorChar Then
                     Else
-                        s_Path_A = s_Path_A & "\"
+                        s_Path_A = s_Path_A & IO.Path.DirectorySeparatorChar
                     End If
                 End If
                 LV_FS_Populate()
             Case 2                                                      ' --- папка --- 
-                ' Appending "\" keeps the rule that s_Path_A ends with a separator.
-                s_Path_A = s_Path_A & c_LV_FS.FocusedItem.SubItems(0).Text & "\"
+                ' Appending the separator ("\" on Windows, "/" under Mono) keeps the rule that
+                ' s_Path_A ends with a separator.
+                s_Path_A = s_Path_A & c_LV_FS.FocusedItem.SubItems(0).Text & IO.Path.DirectorySeparatorChar
                 LV_FS_Populate()
         End Select
     End Sub
@@ -312,7 +313,7 @@ Public Class frm_OPEN_IMG
     '************************************************************************************
     Private Sub Show_PIC(s_PF As String)
         If IO.File.Exists(s_PF) = True Then
-            c_Pic_.Image = Drawing.Image.FromFile(s_PF)
+            c_Pic_.Image = Drawing.Image.FromFile(s_PF.Replace("\"c, IO.Path.DirectorySeparatorChar))
         Else
             If IsNothing(c_Pic_.Image) = False Then
                 c_Pic_.Image.Dispose()

@@ -55,7 +55,7 @@ Public Class frm_PIC_SHOW1
             ' The "_p" value is joined to the file name with no separator, so it must end in one:
             ' "dir\" and "a.jpg" give "dir\a.jpg".
             s_SHp = ht_PUB_tmp(i_bt_SEL.ToString + "_p") & ht_PUB_tmp(i_bt_SEL.ToString + "_f")
-            c_pb_Pic.Image = Image.FromFile(s_SHp)
+            c_pb_Pic.Image = Image.FromFile(s_SHp.Replace("\"c, IO.Path.DirectorySeparatorChar))
             c_lb_PS_Files.Text = ht_PUB_tmp(i_bt_SEL.ToString + "_f")
             c_lb_PS_Note.Text = ht_PUB_tmp(i_bt_SEL.ToString + "_n")
             cl_Button(i_bt_SEL.ToString).BackColor = Color.Orange

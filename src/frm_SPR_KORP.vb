@@ -643,15 +643,15 @@ Public Class frm_SPR_korp
         If i_Exe = 1 Or i_Exe = 3 Then                    ' net-kopki
             If s_File = "" Then
 
-                PIC_I.Image = Image.FromFile(s_PRG_set_path & "PIC_none.png")
+                PIC_I.Image = Image.FromFile((s_PRG_set_path & "PIC_none.png").Replace("\"c, IO.Path.DirectorySeparatorChar))
                 LB_INF.Text = "нет" : bt_DL.Enabled = False
             Else
                 If System.IO.File.Exists(s_KRP_PIC_path & s_File) Then ' файл найден
-                    PIC_I.Image = Image.FromFile(s_KRP_PIC_path & s_File)
+                    PIC_I.Image = Image.FromFile((s_KRP_PIC_path & s_File).Replace("\"c, IO.Path.DirectorySeparatorChar))
                     LB_INF.Text = s_File : bt_DL.Enabled = True
 
                 Else
-                    PIC_I.Image = Image.FromFile(s_PRG_set_path & "PIC_NO1.png")
+                    PIC_I.Image = Image.FromFile((s_PRG_set_path & "PIC_NO1.png").Replace("\"c, IO.Path.DirectorySeparatorChar))
                     LB_INF.Text = "не найден"
                 End If
                 ' For a stored name, the delete button depends only on mode 1. This overrides the

@@ -363,7 +363,7 @@ Public Class frm_SPR_korpus_2
                 c_Bt_PP2.BackColor = Color.Coral
                 sub_PIC_VIS(2)
             Case Else
-                c_Pic_b.Image = System.Drawing.Image.FromFile(s_PRG_set_path & "PIC_none.png")
+                c_Pic_b.Image = System.Drawing.Image.FromFile((s_PRG_set_path & "PIC_none.png").Replace("\"c, IO.Path.DirectorySeparatorChar))
                 c_Lb_FNb.Text = ""
                 c_Bt_PP1.BackColor = Color.Tan
                 c_Bt_PP2.BackColor = Color.Tan
@@ -401,7 +401,7 @@ Public Class frm_SPR_korpus_2
         ' An empty name shows the placeholder. Adding is allowed only in new or edit mode, and
         ' deleting is not, since there is nothing to delete.
         If s_PIC(i_Exe) = "" Then
-            c_pic.Image = System.Drawing.Image.FromFile(s_PRG_set_path & "PIC_none.png")
+            c_pic.Image = System.Drawing.Image.FromFile((s_PRG_set_path & "PIC_none.png").Replace("\"c, IO.Path.DirectorySeparatorChar))
             c_btDEL.Enabled = False
             c_fn.Text = ""
             Select Case i_SK_Reg_1 ' 0 show  1 new - del  2 edit - del 
@@ -421,7 +421,7 @@ Public Class frm_SPR_korpus_2
                     c_btDEL.Enabled = True
                 End If
             Else
-                c_pic.Image = System.Drawing.Image.FromFile(s_PRG_set_path & "PIC_NO1.png")
+                c_pic.Image = System.Drawing.Image.FromFile((s_PRG_set_path & "PIC_NO1.png").Replace("\"c, IO.Path.DirectorySeparatorChar))
                 c_fn.Text = ""
             End If
         End If
