@@ -486,8 +486,9 @@ DB_pr_EXT:
                     DB__LOG_FILE_WriteText(5, "ef_file", s_new_file, "")
                     DB__LOG_FILE_WriteText(5, "ef_type", "F", "")
                     '---------------------------------------------
-                    ' Копируем файл 
-                    My.Computer.FileSystem.CopyFile(ht_PUB_EX("A_FILE_PATH") & ht_PUB_EX("A_FILE_NAME"), s_DB_FILES_path + s_new_file, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+                    ' Копируем файл. FileIO.FileSystem.CopyFile is what My.Computer.FileSystem.CopyFile
+                    ' hands on to; under Mono the latter, with a UIOption, copies a directory instead.
+                    FileIO.FileSystem.CopyFile(ht_PUB_EX("A_FILE_PATH") & ht_PUB_EX("A_FILE_NAME"), s_DB_FILES_path + s_new_file, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
                     DB__LOG_FILE_WriteText(2, "Copy file: {" & ht_PUB_EX("A_FILE_PATH") & ht_PUB_EX("A_FILE_NAME") & "} --> {" & s_DB_FILES_path & s_new_file & "}", "", "")
                 Else
                     b_ret = False

@@ -415,7 +415,7 @@ Public Class frm_SPR_korpus_2
             ' A stored name whose file is missing shows a different placeholder and an empty file
             ' label.
             If System.IO.File.Exists(s_KRP_PIC_path & s_PIC(i_Exe)) Then
-                c_pic.Image = System.Drawing.Image.FromFile(s_KRP_PIC_path & s_PIC(i_Exe))
+                c_pic.Image = System.Drawing.Image.FromFile((s_KRP_PIC_path & s_PIC(i_Exe)).Replace("\"c, IO.Path.DirectorySeparatorChar))
                 c_fn.Text = s_PIC(i_Exe)
                 If i_SK_Reg_1 > 0 Then
                     c_btDEL.Enabled = True

@@ -1,0 +1,298 @@
+Imports System.Reflection
+Imports Kurkulator
+
+''' <summary>
+''' What the picture and file tests share: a main window on a category with two elements and a detail,
+''' pictures made on disk, the picker and the program's private handlers.
+''' </summary>
+Friend Module Pics
+  ''' <summary>Runs SQL through the program's own command; gives ExecuteScalar's value.</summary>
+  Public Function Sql(ByVal s_Text As String, ByVal ParamArray ar_Values() As Object) As Object
+    Dim o_Cmd As Object = EX_command_1
+    o_Cmd.CommandText = s_Text
+    o_Cmd.Parameters.Clear()
+    For Each o_V As Object In ar_Values
+      o_Cmd.Parameters.AddWithValue("?", o_V)
+    Next
+    Sql = o_Cmd.ExecuteScalar()
+    o_Cmd.Parameters.Clear()
+  End Function
+
+  ''' <summary>
+  ''' Fresh databases with category "Схемы", elements EL1 (1, with detail D1 = 1) and EL2 (2); the main
+  ''' window opened anew on them (as at the next start), the category chosen and EL1 selected.
+  ''' </summary>
+  Public Function MainOnEL1() As frm1
+    App.Start()
+    Sql("INSERT INTO Tree (Tr_in, Tr_name, Tr_in_parent, Tr_level) VALUES (1, 'Схемы', 0, 1)")
+    Sql("INSERT INTO Element (El_in, El_name, El_kat, El_count) VALUES (1, 'EL1', 1, 1)")
+    Sql("INSERT INTO Element (El_in, El_name, El_kat, El_count) VALUES (2, 'EL2', 1, 0)")
+    Sql("INSERT INTO Detal (det_in, det_el_in, det_name2, det_count, det_tr2_in) VALUES (1, 1, 'D1', 1, 1)")
+    Kurkulator.My.MyProject.Forms.frm1.Close()
+    Kurkulator.My.MyProject.Forms.frm1 = Nothing
+    Dim o_Main As frm1 = Kurkulator.My.MyProject.Forms.frm1
+    o_Main.Show()
+    Application.DoEvents()
+    o_Main.c_tv_1.SelectedNode = o_Main.c_tv_1.Nodes(0)
+    SelectElement(o_Main, "EL1")
+    Return o_Main
+  End Function
+
+  Public Sub SelectElement(ByVal o_Main As frm1, ByVal s_Name As String)
+    Dim o_It As ListViewItem = o_Main.c_LV_elem.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = s_Name)
+    o_It.Focused = True
+    o_It.Selected = True
+  End Sub
+
+  ''' <summary>A folder of its own under the temp folder, with a small PNG and JPG in it.</summary>
+  Public Function PictureFolder() As String
+    Dim s_Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "kurk_pics_" & Process.GetCurrentProcess.Id)
+    IO.Directory.CreateDirectory(s_Dir)
+    Using o_Bmp As New Drawing.Bitmap(8, 6)
+      o_Bmp.SetPixel(1, 1, Drawing.Color.Red)
+      o_Bmp.Save(IO.Path.Combine(s_Dir, "a.png"), Drawing.Imaging.ImageFormat.Png)
+      o_Bmp.Save(IO.Path.Combine(s_Dir, "b.jpg"), Drawing.Imaging.ImageFormat.Jpeg)
+    End Using
+    Return s_Dir
+  End Function
+
+  ''' <summary>Calls a form's private handler (for events with no click path: double-click, keys).</summary>
+  Public Sub Raise(ByVal o_Form As Object, ByVal s_Method As String, Optional ByVal o_Args As EventArgs = Nothing)
+    o_Form.GetType.GetMethod(s_Method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o_Form, {o_Form, If(o_Args, EventArgs.Empty)})
+  End Sub
+
+  ''' <summary>Focuses the picker's row with this text and double-clicks (1) or clicks (3) it.</summary>
+  Public Sub Row(ByVal f As frm_OPEN_IMG, ByVal s_Text As String, Optional ByVal b_Open As Boolean = True)
+    Dim o_It As ListViewItem = f.c_LV_FS.Items.Cast(Of ListViewItem).First(Function(i) i.Text = s_Text)
+    o_It.Focused = True
+    o_It.Selected = True
+    Raise(f, If(b_Open, "c_LV_FS_DoubleClick", "c_LV_FS_Click"))
+  End Sub
+
+  ''' <summary>The first failure inside a dialog's answer or steps (they run from its message loop).</summary>
+  Public Failure As Exception
+  Private ReadOnly ar_Answered As New Collections.Generic.List(Of Form)
+
+  ''' <summary>
+  ''' An answer like App.Dialog, but a failure in it is kept and its window closed, so the test fails
+  ''' (in Answer) instead of waiting on a window nobody closes.
+  ''' </summary>
+  Public Function Safe(Of T As Form)(ByVal act As Action(Of T)) As Action(Of Form)
+    Return Sub(f)
+             ar_Answered.Add(f)
+             Try
+               act(DirectCast(f, T))
+             Catch ex As Exception
+               If Failure Is Nothing Then Failure = ex
+               f.Close()
+             End Try
+           End Sub
+  End Function
+
+  ''' <summary>Steps to run from a dialog's own message loop, where the dialogs they open can be answered.</summary>
+  Public Sub Later(ByVal f As Form, ByVal act As Action)
+    f.BeginInvoke(Sub() Safe(Of Form)(Sub(x) act())(f))
+  End Sub
+
+  ''' <summary>
+  ''' App.Answering, then the failure kept by Safe or Later, if any. The program only hides some of its
+  ''' dialogs (frm_PIC_SHOW1, frm_FILES_SEL, frm_WWW_edit) and shows the same instance again, which
+  ''' App would not answer twice; so the answered ones are disposed, and the next is a new one.
+  ''' </summary>
+  Public Sub Answer(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form))
+    Failure = Nothing
+    Try
+      App.Answering(act, answers)
+    Catch ex As Exception When Failure IsNot Nothing
+    Finally
+      For Each o_Form As Form In ar_Answered
+        If Not o_Form.IsDisposed Then o_Form.Dispose()
+      Next
+      ar_Answered.Clear()
+    End Try
+    If Failure IsNot Nothing Then Throw New Exception("In a dialog: " & Failure.Message, Failure)
+  End Sub
+
+  ''' <summary>An answer for frm_OPEN_IMG mode 1: from the drive list down to s_File's folder, then picks it.</summary>
+  Public Function PickFromDisk(ByVal s_File As String) As Action(Of Form)
+    Return Safe(Of frm_OPEN_IMG)(
+      Sub(f)
+        Row(f, IO.Directory.GetLogicalDrives()(0))
+        For Each s_Part As String In IO.Path.GetDirectoryName(s_File).Split({IO.Path.DirectorySeparatorChar}, StringSplitOptions.RemoveEmptyEntries)
+          Row(f, s_Part)
+        Next
+        Row(f, IO.Path.GetFileName(s_File), False)
+        Assert.NotNull(f.c_Pic_.Image)
+        f.c_bt_Y.PerformClick()
+      End Sub)
+  End Function
+End Module
+
+Public Class PictureTests
+  <Fact>
+  Public Sub Element_pictures_add_reuse_caption_view_delete()
+    Dim s_Dir As String = PictureFolder()
+    Dim o_Main As frm1 = MainOnEL1()
+    o_Main.c_TP_EL.SelectedTab = o_Main.t_TPE_2
+    o_Main.c_bt_SH2.PerformClick()
+    Answer(Sub() o_Main.c_bt_SH_add.PerformClick(), PickFromDisk(IO.Path.Combine(s_Dir, "b.jpg")))
+    Dim s_File As String = Sql("SELECT ish_files FROM Element_SH WHERE ish_el_in = 1 AND ish_nom = 2")
+    Assert.True(IO.File.Exists(App.Folder & "Database/db_FILES/ELEMENT_SH/" & s_File))
+    Assert.NotNull(o_Main.c_Pic_SH.Image)
+
+    ' caption: double-click the box, type, Enter
+    Raise(o_Main, "c_txt_SH_note_DoubleClick")
+    o_Main.c_txt_SH_note.Text = "вид сверху"
+    Raise(o_Main, "c_txt_SH_note_KeyDown", New KeyEventArgs(Keys.Enter))
+    Assert.Equal("вид сверху", Sql("SELECT ish_note FROM Element_SH WHERE ish_el_in = 1 AND ish_nom = 2"))
+
+    ' the viewer shows it with its caption
+    Answer(Sub() Raise(o_Main, "c_Pic_SH_DoubleClick"), Safe(Of frm_PIC_SHOW1)(
+      Sub(f)
+        Assert.NotNull(f.c_pb_Pic.Image)
+        Assert.Equal("вид сверху", f.c_lb_PS_Note.Text)
+        f.Close()
+      End Sub))
+
+    ' EL2 reuses EL1's picture (mode 2 lists the other elements' pictures)
+    SelectElement(o_Main, "EL2")
+    o_Main.c_bt_SH1.PerformClick()
+    Answer(Sub() o_Main.c_bt_SH_sel.PerformClick(), Safe(Of frm_OPEN_IMG)(
+      Sub(f)
+        Assert.Equal({"EL1"}, f.c_LV_FS.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        Row(f, "EL1", False)
+        Assert.NotNull(f.c_Pic_.Image)
+        f.c_bt_Y.PerformClick()
+      End Sub))
+    Assert.Equal(s_File, Sql("SELECT ish_files FROM Element_SH WHERE ish_el_in = 2 AND ish_nom = 1"))
+    Assert.NotNull(o_Main.c_Pic_SH.Image)
+
+    ' delete it from EL1; EL2 keeps the file
+    SelectElement(o_Main, "EL1")
+    o_Main.c_bt_SH2.PerformClick()
+    Answer(Sub() o_Main.c_bt_SH_del.PerformClick(), App.Yes)
+    Assert.Equal(0L, CLng(Sql("SELECT Count(*) FROM Element_SH WHERE ish_el_in = 1")))
+    Assert.Null(o_Main.c_Pic_SH.Image)
+    Assert.True(IO.File.Exists(App.Folder & "Database/db_FILES/ELEMENT_SH/" & s_File))
+  End Sub
+
+  <Fact>
+  Public Sub Picker_goes_from_root_down_to_a_folder_and_back_up()
+    Dim s_Dir As String = PictureFolder()
+    IO.File.WriteAllText(IO.Path.Combine(s_Dir, "notes.txt"), "x")
+    Dim o_Main As frm1 = MainOnEL1()
+    o_Main.c_TP_EL.SelectedTab = o_Main.t_TPE_2
+    o_Main.c_bt_SH1.PerformClick()
+    Answer(Sub() o_Main.c_bt_SH_add.PerformClick(), Safe(Of frm_OPEN_IMG)(
+      Sub(f)
+        Dim Names As Func(Of String()) = Function() f.c_LV_FS.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray
+        Assert.Equal(IO.Directory.GetLogicalDrives(), Names())
+        Row(f, IO.Directory.GetLogicalDrives()(0))
+        Assert.Contains("tmp", Names())
+        Row(f, "tmp")
+        Row(f, IO.Path.GetFileName(s_Dir))
+        ' pictures only, after the way back
+        Assert.Equal({"...", "a.png", "b.jpg"}, Names().OrderBy(Function(s) s, StringComparer.Ordinal))
+        Row(f, "...")
+        Assert.Contains(IO.Path.GetFileName(s_Dir), Names())
+        Row(f, "...")
+        Assert.Contains("tmp", Names())
+        Row(f, "...")
+        Assert.Equal(IO.Directory.GetLogicalDrives(), Names())
+        ' a folder row is not a choice: the picker stays open
+        f.c_bt_N.PerformClick()
+      End Sub))
+    Assert.Equal(0L, CLng(Sql("SELECT Count(*) FROM Element_SH")))
+  End Sub
+
+  <Fact>
+  Public Sub Detail_photos_add_caption_view_delete()
+    Dim s_Dir As String = PictureFolder()
+    Dim o_Main As frm1 = MainOnEL1()
+    o_Main.c_LV_det.Items(0).Focused = True
+    o_Main.c_LV_det.Items(0).Selected = True
+    o_Main.c_TP_DET.SelectedTab = o_Main.t_TPD_4
+    o_Main.c_bt_DF3.PerformClick()
+    Answer(Sub() o_Main.c_bt_DF_add.PerformClick(), PickFromDisk(IO.Path.Combine(s_Dir, "a.png")))
+    Dim s_File As String = Sql("SELECT dsh_files FROM Detal_SH WHERE dsh_det_in = 1 AND dsh_nom = 3")
+    Assert.True(IO.File.Exists(App.Folder & "Database/db_FILES/DETAL_SH/" & s_File))
+    Assert.NotNull(o_Main.c_Pic_DF.Image)
+
+    Raise(o_Main, "c_txt_DF_note_DoubleClick")
+    o_Main.c_txt_DF_note.Text = "корпус"
+    Raise(o_Main, "c_txt_DF_note_KeyDown", New KeyEventArgs(Keys.Enter))
+    Assert.Equal("корпус", Sql("SELECT dsh_note FROM Detal_SH WHERE dsh_det_in = 1"))
+
+    Answer(Sub() Raise(o_Main, "c_Pic_DF_DoubleClick"), Safe(Of frm_PIC_SHOW1)(
+      Sub(f)
+        Assert.NotNull(f.c_pb_Pic.Image)
+        Assert.Equal(s_File, f.c_lb_PS_Files.Text)
+        f.Close()
+      End Sub))
+
+    o_Main.c_bt_DF3.PerformClick()
+    Answer(Sub() o_Main.c_bt_DF_del.PerformClick(), App.Yes)
+    Assert.Equal(0L, CLng(Sql("SELECT Count(*) FROM Detal_SH")))
+    Assert.False(IO.File.Exists(App.Folder & "Database/db_FILES/DETAL_SH/" & s_File))
+  End Sub
+
+  <Fact>
+  Public Sub Enclosure_pictures_attach_show_on_detail_and_remove()
+    Dim s_Dir As String = PictureFolder()
+    Dim o_Main As frm1 = MainOnEL1()
+    Dim Pick As Action(Of frm_SPR_korpus_2) = Sub(f)
+                                                f.c_LV_KORP.Items(0).Focused = True
+                                                Raise(f, "c_LV_KORP_Click")
+                                              End Sub
+    ' The book's own dialogs (picker, confirmation) open from its buttons, so its steps run Later, from
+    ' its message loop, where the next answers reach them.
+    Dim ar_Seen As New Collections.Generic.List(Of Object)
+    Answer(Sub() o_Main.menu_2_1.PerformClick(), Safe(Of frm_SPR_korpus_2)(
+      Sub(f) Later(f, Sub()
+                             f.c_bt_KRP_new.PerformClick()
+                             f.c_tb_Name_1.Text = "TO-92"
+                             f.c_bt_SK_sel.PerformClick()
+                             Pick(f)
+                             f.c_bt_KrpEdit.PerformClick()
+                             f.c_bt_NewPic_0.PerformClick()
+                             f.c_bt_NewPic_1.PerformClick()
+                             f.c_bt_SK_sel.PerformClick()
+                             ar_Seen.AddRange({f.c_Pic_s.Image IsNot Nothing, f.c_Lb_FNs.Text, f.c_Lb_FNb.Text})
+                             f.c_bt_SK_exit.PerformClick()
+                           End Sub)),
+      PickFromDisk(IO.Path.Combine(s_Dir, "a.png")), PickFromDisk(IO.Path.Combine(s_Dir, "b.jpg")))
+    Assert.Equal({True, "k_1_K0.png", "k_1_K1.jpg"}, ar_Seen)
+    Assert.True(IO.File.Exists(App.Folder & "Database/Korpus/Korp_img/k_1_K0.png"))
+    Assert.True(IO.File.Exists(App.Folder & "Database/Korpus/Korp_img/k_1_K1.jpg"))
+
+    ' the detail takes the enclosure (SK_Reg 1), shows its picture, and the viewer shows both
+    o_Main.c_TP_DET.SelectedTab = o_Main.t_TPD_2
+    Answer(Sub() o_Main.c_bt_KRP_sel.PerformClick(), Safe(Of frm_SPR_korpus_2)(
+      Sub(f)
+        Pick(f)
+        f.c_bt_SK_sel.PerformClick()
+      End Sub))
+    Assert.Equal("TO-92", Sql("SELECT det_krp FROM Detal WHERE det_in = 1"))
+    Assert.NotNull(o_Main.c_pb_KRP.Image)
+    Answer(Sub() Raise(o_Main, "c_pb_KRP_DoubleClick"), Safe(Of frm_PIC_SHOW1)(
+      Sub(f)
+        Assert.NotNull(f.c_pb_Pic.Image)
+        Assert.True(f.c_bt_PIC2.Visible)
+        f.c_bt_PIC2.PerformClick()
+        Assert.Equal("k_1_K1.jpg", f.c_lb_PS_Files.Text)
+        f.Close()
+      End Sub))
+
+    ' remove the small picture again: the file goes with it, and the detail shows none
+    Answer(Sub() o_Main.menu_2_1.PerformClick(), Safe(Of frm_SPR_korpus_2)(
+      Sub(f) Later(f, Sub()
+                             Pick(f)
+                             f.c_bt_KrpEdit.PerformClick()
+                             f.c_bt_DelPic_0.PerformClick()
+                             f.c_bt_SK_sel.PerformClick()
+                             f.c_bt_SK_exit.PerformClick()
+                           End Sub)), App.Yes)
+    Assert.False(IO.File.Exists(App.Folder & "Database/Korpus/Korp_img/k_1_K0.png"))
+    Assert.Null(o_Main.c_pb_KRP.Image)
+  End Sub
+End Class
