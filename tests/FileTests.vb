@@ -6,7 +6,7 @@ Public Class FileTests
   ''' starts); gives those arguments.
   ''' </summary>
   Private Shared Function Opened(ByVal act As Action) As String()
-    Dim s_Bin As String = IO.Path.Combine(IO.Path.GetTempPath(), "kurk_bin_" & Process.GetCurrentProcess.Id)
+    Dim s_Bin As String = IO.Path.Combine(IO.Path.GetTempPath(), "kurk_bin")
     Dim s_Log As String = IO.Path.Combine(s_Bin, "opened.txt")
     IO.Directory.CreateDirectory(s_Bin)
     IO.File.Delete(s_Log)

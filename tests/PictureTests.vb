@@ -7,15 +7,11 @@ Imports Kurkulator
 ''' </summary>
 Friend Module Pics
   ''' <summary>Runs SQL through the program's own command; gives ExecuteScalar's value.</summary>
-  Public Function Sql(ByVal s_Text As String, ByVal ParamArray ar_Values() As Object) As Object
+  Public Function Sql(ByVal s_Text As String) As Object
     Dim o_Cmd As Object = EX_command_1
     o_Cmd.CommandText = s_Text
     o_Cmd.Parameters.Clear()
-    For Each o_V As Object In ar_Values
-      o_Cmd.Parameters.AddWithValue("?", o_V)
-    Next
-    Sql = o_Cmd.ExecuteScalar()
-    o_Cmd.Parameters.Clear()
+    Return o_Cmd.ExecuteScalar()
   End Function
 
   ''' <summary>
@@ -46,7 +42,7 @@ Friend Module Pics
 
   ''' <summary>A folder of its own under the temp folder, with a small PNG and JPG in it.</summary>
   Public Function PictureFolder() As String
-    Dim s_Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "kurk_pics_" & Process.GetCurrentProcess.Id)
+    Dim s_Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "kurk_pics")
     IO.Directory.CreateDirectory(s_Dir)
     Using o_Bmp As New Drawing.Bitmap(8, 6)
       o_Bmp.SetPixel(1, 1, Drawing.Color.Red)
@@ -61,7 +57,7 @@ Friend Module Pics
     o_Form.GetType.GetMethod(s_Method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o_Form, {o_Form, If(o_Args, EventArgs.Empty)})
   End Sub
 
-  ''' <summary>Focuses the picker's row with this text and double-clicks (1) or clicks (3) it.</summary>
+  ''' <summary>Focuses the picker's row with this text and double-clicks it (or, b_Open False, clicks it).</summary>
   Public Sub Row(ByVal f As frm_OPEN_IMG, ByVal s_Text As String, Optional ByVal b_Open As Boolean = True)
     Dim o_It As ListViewItem = f.c_LV_FS.Items.Cast(Of ListViewItem).First(Function(i) i.Text = s_Text)
     o_It.Focused = True
@@ -191,7 +187,7 @@ Public Class PictureTests
         Assert.Contains("tmp", Names())
         Row(f, "tmp")
         Row(f, IO.Path.GetFileName(s_Dir))
-        ' pictures only, after the way back
+        ' the folder lists the way back and its pictures only
         Assert.Equal({"...", "a.png", "b.jpg"}, Names().OrderBy(Function(s) s, StringComparer.Ordinal))
         Row(f, "...")
         Assert.Contains(IO.Path.GetFileName(s_Dir), Names())
@@ -199,7 +195,6 @@ Public Class PictureTests
         Assert.Contains("tmp", Names())
         Row(f, "...")
         Assert.Equal(IO.Directory.GetLogicalDrives(), Names())
-        ' a folder row is not a choice: the picker stays open
         f.c_bt_N.PerformClick()
       End Sub))
     Assert.Equal(0L, CLng(Sql("SELECT Count(*) FROM Element_SH")))
