@@ -187,7 +187,7 @@ Partial Module DB_exe
                     DB__LOG_FILE_WriteText(4, "Es_el_in", ht_PUB_EX("EL_IN"), s_EL_Name)
                     DB__LOG_FILE_WriteText(4, "Es_sv_in", ht_PUB_EX("SV_IN"), s_ET_Name)
                     DB__LOG_FILE_WriteText(5, "Es_val_max", ht_PUB_EX("SV_VAL_MAX"), "")
-                    DB__LOG_FILE_WriteText(5, "Es_val_x", ht_PUB_EX("SV_VAL_X"), "")
+                    DB__LOG_FILE_WriteText(5, "Es_val_x", ht_PUB_EX("SV_VAL_X") & "", "")
                     DB__LOG_FILE_WriteText(5, "Es_val_min", ht_PUB_EX("SV_VAL_MIN"), "")
                     DB__LOG_FILE_WriteText(5, "Es_val_txt", ht_PUB_EX("SV_VAL_TXT"), "")
                     DB__LOG_FILE_WriteText(5, "Es_k_mn", ht_PUB_EX("K_MN"), s_K_MN)

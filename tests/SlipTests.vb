@@ -1,0 +1,426 @@
+Imports Kurkulator
+
+''' <summary>
+''' One test for each slip of the first commit that was mended in place, run through the job the slip
+''' broke: stale keys in descriptions, the category delete, issue journaling, the journal trim, the
+''' journal filters, an element cost of 1000 or more, an emptied number property, marker order,
+''' detail marker columns and the units book.
+''' </summary>
+Public Class SlipTests
+
+  ''' <summary>One value read (or a statement run) through the program's own command.</summary>
+  Private Shared Function Sql(ByVal s_Sql As String, ByVal ParamArray ar_Values() As Object) As Object
+    Dim o_Cmd As Object = db_M1_command
+    o_Cmd.Parameters.Clear()
+    o_Cmd.CommandText = s_Sql
+    For Each o_Value As Object In ar_Values
+      o_Cmd.Parameters.AddWithValue("?", o_Value)
+    Next
+    Dim o_Result As Object
+    If s_Sql.StartsWith("SELECT") Then o_Result = o_Cmd.ExecuteScalar() Else o_Result = o_Cmd.ExecuteNonQuery()
+    o_Cmd.Parameters.Clear()
+    Return o_Result
+  End Function
+
+  ''' <summary>Runs a private handler of a form that has no click path (double-click, key, menu opening).</summary>
+  Private Shared Sub Raise(ByVal o_Form As Form, ByVal s_Handler As String, ByVal e As EventArgs)
+    o_Form.GetType.GetMethod(s_Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(o_Form, {Nothing, e})
+  End Sub
+
+  ''' <summary>
+  ''' App.Answering, then the program's dialogs are made anew: a dialog closed after ShowDialog is only
+  ''' hidden, and App hands each window only once to an answer.
+  ''' </summary>
+  Private Shared Sub Ask(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form))
+    o_Error = Nothing
+    Try
+      App.Answering(act, answers)
+    Finally
+      Anew()
+    End Try
+    If o_Error IsNot Nothing Then Throw New Exception("In a dialog: " & o_Error.Message, o_Error)
+  End Sub
+
+  Private Shared o_Error As Exception
+
+  ''' <summary>
+  ''' An answer for a dialog that itself opens modal windows: it runs from the dialog's message loop,
+  ''' not inside App's timer tick (Mono raises no tick while one runs), so those windows are answered too.
+  ''' </summary>
+  Private Shared Function Later(Of T As Form)(ByVal act As Action(Of T)) As Action(Of Form)
+    Return Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
+                                                    Try
+                                                      act(DirectCast(f, T))
+                                                    Catch ex As Exception
+                                                      o_Error = ex
+                                                      f.Close()
+                                                    End Try
+                                                  End Sub))
+  End Function
+
+  Private Shared Sub Anew()
+    With Kurkulator.My.MyProject.Forms
+      .frm_ELEM_edit = Nothing : .frm_NOTE_edit = Nothing : .frm_DETAL_edit = Nothing : .frm_TREE_select = Nothing
+      .frm_DETAL_ex = Nothing : .frm_TV_Edit = Nothing : .frm_SV_VAL_edit = Nothing : .frm_SPR_Svoistva = Nothing
+      .frm_Spr_uk = Nothing : .frm_Spr_UK_edit = Nothing : .frm_DETAL_log = Nothing : .frm_SPR_unit = Nothing
+    End With
+  End Sub
+
+  Private Shared ReadOnly e_Mouse As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
+
+  Private Shared Function FindNode(ByVal o_Nodes As TreeNodeCollection, ByVal s_Text As String) As TreeNode
+    For Each o_Node As TreeNode In o_Nodes
+      If o_Node.Text = s_Text Then Return o_Node
+      Dim o_Found As TreeNode = FindNode(o_Node.Nodes, s_Text)
+      If o_Found IsNot Nothing Then Return o_Found
+    Next
+    Return Nothing
+  End Function
+
+  ''' <summary>A category made through the tree's context menu, under the selected one when s_Parent is given.</summary>
+  Private Shared Sub NewCategory(ByVal o_Main As frm1, ByVal s_Name As String, Optional ByVal s_Parent As String = Nothing)
+    o_Main.c_tv_1.Focus()
+    If s_Parent IsNot Nothing Then
+      o_Main.c_tv_1.SelectedNode = FindNode(o_Main.c_tv_1.Nodes, s_Parent)
+      Raise(o_Main, "c_CM_tree_Opening", New ComponentModel.CancelEventArgs)
+    End If
+    Ask(Sub() o_Main.KM_TR_new.PerformClick(),
+                  App.Dialog(Of frm_TV_Edit)(Sub(f)
+                                               f.c_tb_node.Text = s_Name
+                                               f.c_bt_ESave.PerformClick()
+                                             End Sub))
+  End Sub
+
+  Private Shared Sub SelectCategory(ByVal o_Main As frm1, ByVal s_Name As String)
+    o_Main.c_tv_1.SelectedNode = FindNode(o_Main.c_tv_1.Nodes, s_Name)
+    Application.DoEvents()
+  End Sub
+
+  ''' <summary>The element dialog filled as a user does: type, leave the box, save.</summary>
+  Private Shared Function FillElement(ByVal s_Name As String, ByVal s_Note As String) As Action(Of Form)
+    Return App.Dialog(Of frm_ELEM_edit)(Sub(f)
+                                          f.c_tb_E_name.Focus()
+                                          f.c_tb_E_name.Text = s_Name
+                                          f.c_tb_E_note.Focus()
+                                          f.c_tb_E_note.Text = s_Note
+                                          f.c_bt_ESave.Focus()
+                                          f.c_bt_ESave.PerformClick()
+                                        End Sub)
+  End Function
+
+  Private Shared Sub AddElement(ByVal o_Main As frm1, ByVal s_Name As String)
+    Ask(Sub() o_Main.c_Bt_El_add.PerformClick(), FillElement(s_Name, s_Name & " note"))
+  End Sub
+
+  ''' <summary>Fresh databases, a category "R" with the place "Склад", and one element "R" selected.</summary>
+  Private Shared Function StartWithElement() As frm1
+    Dim o_Main As frm1 = App.Start()
+    NewCategory(o_Main, "R")
+    SelectCategory(o_Main, "R")
+    o_Main.c_tv_2.SelectedNode = o_Main.c_tv_2.Nodes(0)
+    AddElement(o_Main, "R")
+    Return o_Main
+  End Function
+
+  Private Shared Sub SelectElement(ByVal o_Main As frm1, ByVal s_Name As String)
+    Dim o_Item As ListViewItem = o_Main.c_LV_elem.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = s_Name)
+    o_Main.c_LV_elem.Focus()
+    o_Item.Focused = True
+    o_Item.Selected = True
+    Application.DoEvents()
+  End Sub
+
+  ''' <summary>The note editor answered with a new text and saved.</summary>
+  Private Shared Function Note(ByVal s_Text As String) As Action(Of Form)
+    Return App.Dialog(Of frm_NOTE_edit)(Sub(f)
+                                          f.c_RT_edit.Text = s_Text
+                                          f.Button2.PerformClick()
+                                        End Sub)
+  End Function
+
+  Private Shared Sub TypeInto(ByVal o_Box As TextBox, ByVal s_Text As String, ByVal o_Next As Control)
+    o_Box.Focus()
+    o_Box.Text = s_Text
+    o_Next.Focus()
+  End Sub
+
+  ''' <summary>A new detail s_Name priced s_Price at the place "Склад", through c_Bt_Det_Add.</summary>
+  Private Shared Sub AddDetail(ByVal o_Main As frm1, ByVal s_Name As String, ByVal s_Price As String)
+    Ask(Sub() o_Main.c_Bt_Det_Add.PerformClick(),
+                  Later(Of frm_DETAL_edit)(Sub(f)
+                                                  TypeInto(f.c_tb_DET_name, s_Name, f.c_tb_D_note)
+                                                  TypeInto(f.c_tb_D_price, s_Price, f.c_tb_Korp)
+                                                  f.c_bt_Tree_SEL.PerformClick()
+                                                  f.c_bt_ESave.PerformClick()
+                                                End Sub),
+                  App.Dialog(Of frm_TREE_select)(Sub(f)
+                                                   f.c_tv_Kat_S.ExpandAll()
+                                                   f.c_tv_Kat_S.SelectedNode = FindNode(f.c_tv_Kat_S.Nodes, "Склад")
+                                                   f.c_bt_ESave.PerformClick()
+                                                 End Sub))
+  End Sub
+
+  ''' <summary>The quantity dialog (c_Bt_Det_cnt, det_exe 0) on the selected detail: steps clicked, then Save.</summary>
+  Private Shared Sub ChangeCount(ByVal o_Main As frm1, ByVal ParamArray ar_Steps() As Func(Of frm_DETAL_ex, Button))
+    Ask(Sub() o_Main.c_Bt_Det_cnt.PerformClick(),
+                  App.Dialog(Of frm_DETAL_ex)(Sub(f)
+                                                For Each o_Step In ar_Steps
+                                                  o_Step(f).PerformClick()
+                                                Next
+                                                f.c_bt_ESave.PerformClick()
+                                              End Sub))
+  End Sub
+
+  Private Shared Sub SelectDetail(ByVal o_Main As frm1, ByVal i_Row As Integer)
+    o_Main.c_LV_det.Focus()
+    o_Main.c_LV_det.Items(i_Row).Focused = True
+    o_Main.c_LV_det.Items(i_Row).Selected = True
+    Application.DoEvents()
+  End Sub
+
+  ''' <summary>Closes the main window and starts it again on the same databases.</summary>
+  Private Shared Function Restart() As frm1
+    Kurkulator.My.MyProject.Forms.frm1 = Nothing
+    Dim o_Main As frm1 = Kurkulator.My.MyProject.Forms.frm1
+    o_Main.Show()
+    Application.DoEvents()
+    Return o_Main
+  End Function
+
+  ' Slip 1: the description save took the keys an element edit had left in ht_PUB_EX, and the
+  ' element edit took those a description save had left.
+  <Fact>
+  Public Sub Element_description_save_after_editing_another_element_changes_only_its_text()
+    Dim o_Main As frm1 = StartWithElement()
+    AddElement(o_Main, "B")
+    SelectElement(o_Main, "R")
+    Ask(Sub() Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty), FillElement("A", "a note"))
+
+    SelectElement(o_Main, "B")
+    Ask(Sub() Raise(o_Main, "c_rt_EL_text_DoubleClick", EventArgs.Empty), Note("about B"))
+    Assert.Equal("about B", o_Main.c_rt_EL_text.Text)
+    Assert.Equal("B|B note|about B", Sql("SELECT El_name || '|' || El_note || '|' || El_text FROM Element WHERE El_name <> 'A'"))
+
+    SelectElement(o_Main, "A")
+    Ask(Sub() Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty), FillElement("A2", "a note"))
+    Assert.Equal(1, CInt(Sql("SELECT Count(*) FROM Element WHERE El_name = 'A2' AND El_text <> 'about B'")))
+  End Sub
+
+  ' Slip 1: the detail description save took the suffix, place, price and count of the detail saved before.
+  <Fact>
+  Public Sub Detail_description_save_after_another_detail_changes_only_its_text()
+    Dim o_Main As frm1 = StartWithElement()
+    AddDetail(o_Main, "10k", "2")
+    AddDetail(o_Main, "4k7", "3")
+
+    SelectDetail(o_Main, 0)
+    Ask(Sub() Raise(o_Main, "c_rt_DET_text_DoubleClick", EventArgs.Empty), Note("first"))
+    SelectDetail(o_Main, 1)
+    Ask(Sub() Raise(o_Main, "c_rt_DET_text_DoubleClick", EventArgs.Empty), Note("second"))
+
+    Assert.Equal("first", Sql("SELECT det_text FROM Detal WHERE det_in = 1"))
+    Assert.Equal("4k7|second", Sql("SELECT det_name2 || '|' || det_text FROM Detal WHERE det_in = 2"))
+    Assert.Equal(3D, CDec(Sql("SELECT det_price FROM Detal WHERE det_in = 2")))
+  End Sub
+
+  ' Slip 2: the category delete walked the places tree and used the key list of an earlier selection.
+  <Fact>
+  Public Sub Deleting_a_category_with_this_node_only_removes_its_subtree_and_elements()
+    Dim o_Main As frm1 = App.Start()
+    o_Main.c_tv_2.SelectedNode = o_Main.c_tv_2.Nodes(0)
+    NewCategory(o_Main, "P")
+    NewCategory(o_Main, "Q")
+    NewCategory(o_Main, "C", "P")
+    SelectCategory(o_Main, "C")
+    AddElement(o_Main, "E")
+    Assert.Equal(1, CInt(Sql("SELECT Count(*) FROM Element")))
+
+    o_Main.c_CBox1.Checked = True
+    SelectCategory(o_Main, "Q")
+    SelectCategory(o_Main, "P")
+    o_Main.c_tv_1.Focus()
+    Raise(o_Main, "c_CM_tree_Opening", New ComponentModel.CancelEventArgs)
+    Ask(Sub() o_Main.KM_TR_del.PerformClick(), App.Yes, App.Yes)
+
+    Assert.Equal(" Удалить категорию P ??? ", App.Messages(1))
+    Assert.Equal("Q", Sql("SELECT group_concat(Tr_name) FROM Tree WHERE Tr_in_parent >= 0"))
+    Assert.Equal(0, CInt(Sql("SELECT Count(*) FROM Element")))
+    Assert.Equal("Q", String.Join(",", o_Main.c_tv_1.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text)))
+  End Sub
+
+  ' Slips 3 and 5: an issue was journaled as a receipt without its amount; the journal's detail
+  ' filter ran into the next clause.
+  <Fact>
+  Public Sub Issue_is_journaled_with_its_amount_and_the_journal_filters_combine()
+    Dim o_Main As frm1 = StartWithElement()
+    AddDetail(o_Main, "10k", "2")
+    ChangeCount(o_Main, Function(f) f.bt_Pl_10)
+    ChangeCount(o_Main, Function(f) f.bt_Min_1, Function(f) f.bt_Min_1, Function(f) f.bt_Min_1)
+
+    Assert.Equal("7", o_Main.c_LV_det.Items(0).SubItems(2).Text)
+    Assert.Equal(4, CInt(Sql("SELECT dl_type FROM Detal_LOG ORDER BY dl_in DESC")))
+    Assert.Equal(-3.0, CDbl(Sql("SELECT dl_cnt_edit FROM Detal_LOG ORDER BY dl_in DESC")))
+    Assert.Equal("Расход. Деталь(пакет) : N 1 {R10k} -3", Sql("SELECT dl_zap FROM Detal_LOG ORDER BY dl_in DESC"))
+
+    Dim l_Shown As New Collections.Generic.List(Of String)
+    Ask(Sub() o_Main.c_Bt_Det_Gurnal.PerformClick(),
+                  App.Dialog(Of frm_DETAL_log)(Sub(f)
+                                                 Try
+                                                   l_Shown.Add(f.c_BT_fin.Text & " " & f.c_LV_log.Items.Count)
+                                                   f.c_CB3.Checked = True
+                                                   l_Shown.Add(String.Join(",", f.c_LV_log.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text)))
+                                                   f.c_tb_Dtxt.Text = "10k"
+                                                   f.c_BT_ftxt.PerformClick()
+                                                   l_Shown.Add(f.c_LV_log.Items.Count & " " & f.c_lb_sel.Text)
+                                                 Finally
+                                                   f.c_bt_LQuit.PerformClick()
+                                                 End Try
+                                               End Sub))
+    Assert.Equal({"Включен 3", "4", "1 1"}, l_Shown.ToArray)
+  End Sub
+
+  ' Slip 4: the trim entry written at start-up with more than 10000 journal rows had no name.
+  <Fact>
+  Public Sub Start_with_a_full_journal_trims_200_rows_and_journals_it()
+    App.Start()
+    Sql("INSERT INTO Detal_LOG (dl_in, dl_time, dl_type, dl_zap) WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 10001) SELECT i, Now(), 3, 'x' FROM n")
+
+    Kurkulator.My.MyProject.Forms.frm1 = Nothing
+    Ask(Sub() Kurkulator.My.MyProject.Forms.frm1.Show(), App.Ok, App.Ok)
+
+    Assert.Equal("Переполнение журнала! Удалено 200 записей.", App.Messages(1))
+    Assert.Equal(9802, CInt(Sql("SELECT Count(*) FROM Detal_LOG")))
+    Assert.Equal("10|Удаление 200|Переполнение: Удалено 200 старых записей.", Sql("SELECT dl_type || '|' || dl_det_name || '|' || dl_zap FROM Detal_LOG ORDER BY dl_in DESC"))
+  End Sub
+
+  ' Slip 6: a total of 1000 or more was written into the SQL with a digit group separator.
+  <Fact>
+  Public Sub Element_cost_of_1000_or_more_is_saved()
+    Dim o_Main As frm1 = StartWithElement()
+    AddDetail(o_Main, "10k", "12,5")
+    ChangeCount(o_Main, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10,
+                Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10)
+
+    Assert.Equal(1250D, CDec(Sql("SELECT el_cost FROM Element")))
+    Assert.Equal("100 дет. \  1250.00", o_Main.c_LV_el_sved.Items(2).SubItems(2).Text)
+  End Sub
+
+  ' Slip 7: an emptied number value was saved as 1 (VariantType.Null).
+  <Fact>
+  Public Sub Emptying_a_number_property_value_saves_null()
+    Dim o_Main As frm1 = StartWithElement()
+    ht_PUB_EX.Clear()
+    ht_PUB_EX("SK_NAME") = "Общие"
+    Assert.True(DBpr__SVGR__ADD(0))
+    ht_PUB_EX.Clear()
+    ht_PUB_EX("SV_NAME_K") = "R"
+    ht_PUB_EX("SV_NAME_F") = "Сопротивление"
+    ht_PUB_EX("SV_TYPE") = 0
+    ht_PUB_EX("SV_ED") = 1
+    ht_PUB_EX("U_SM") = "--"
+    ht_PUB_EX("K_MN") = 0
+    ht_PUB_EX("SK_IN") = 1
+    Assert.True(DBpr__SV_NEW(0), CStr(ht_PUB_EX("ERR_COMENT")))
+    o_Main.c_TP_EL.SelectedTab = o_Main.t_TPE_3
+    Application.DoEvents()
+
+    Ask(Sub() o_Main.c_bt_el_sv_add.PerformClick(),
+                  Later(Of frm_SPR_Svoistva)(Sub(f)
+                                                    f.c_LV_sv.Items(0).Focused = True
+                                                    Raise(f, "c_LV_sv_MouseClick", e_Mouse)
+                                                    f.c_b_Y.PerformClick()
+                                                  End Sub))
+    Dim SetValue = Sub(s_Value As String)
+                     o_Main.c_LV_el_sv.Items(0).Focused = True
+                     Ask(Sub() Raise(o_Main, "c_LV_el_sv_MouseDoubleClick", e_Mouse),
+                                   Later(Of frm_SV_VAL_edit)(Sub(f)
+                                                                    f.c_tb_VAL_x.Text = s_Value
+                                                                    f.c_b_Y.PerformClick()
+                                                                    If f.Visible Then f.Close()
+                                                                  End Sub))
+                   End Sub
+    SetValue("4,7")
+    Assert.Equal("4,7", o_Main.c_LV_el_sv.Items(0).SubItems(2).Text)
+    SetValue("")
+    Assert.True(App.Messages.Count = 0, String.Join(" | ", App.Messages))
+    Assert.Equal("_", o_Main.c_LV_el_sv.Items(0).SubItems(2).Text)
+    Assert.True(IsDBNull(Sql("SELECT es_val_x FROM Element_SV")))
+  End Sub
+
+  ' Slip 8: deleting a marker value renumbered the rest in key order, losing the order set with Up.
+  <Fact>
+  Public Sub Deleting_a_marker_value_keeps_the_order_set_with_up()
+    Dim o_Main As frm1 = App.Start()
+    Dim Value = Function(s_Name As String) App.Dialog(Of frm_Spr_UK_edit)(Sub(f)
+                                                                             f.c_tb_nk.Text = s_Name
+                                                                             f.c_tb_nf.Text = s_Name & " text"
+                                                                             f.c_b_Y.PerformClick()
+                                                                           End Sub)
+    Dim s_Order As String = ""
+    Ask(Sub() o_Main.menu_2_2.PerformClick(),
+                  Later(Of frm_Spr_uk)(Sub(f)
+                                              For i = 1 To 3
+                                                f.c_b_ADD.PerformClick()
+                                                Kurkulator.My.MyProject.Forms.frm_Spr_UK_edit = Nothing
+                                              Next
+                                              f.c_b_UP.PerformClick()
+                                              f.c_LV_UK.Items(0).Focused = True
+                                              f.c_b_REMOVE.PerformClick()
+                                              s_Order = String.Join(",", f.c_LV_UK.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(2).Text))
+                                              f.c_Bt_OK.PerformClick()
+                                            End Sub),
+                  Value("A"), Value("B"), Value("C"), App.Yes)
+    Assert.Equal("C,B", s_Order)
+    Assert.Equal("C1,B2", Sql("SELECT group_concat(m_km || m_pr) FROM (SELECT * FROM Marker_E ORDER BY m_pr)"))
+  End Sub
+
+  ' Slip 9: the detail list was built before the marker settings were read, so U1/U2 never showed.
+  <Fact>
+  Public Sub Detail_list_shows_the_marker_columns_that_are_switched_on()
+    Dim o_Main As frm1 = App.Start()
+    For Each o_Menu As ToolStripMenuItem In {o_Main.menu_2_4, o_Main.menu_2_5}
+      Ask(Sub() o_Menu.PerformClick(),
+                    App.Dialog(Of frm_Spr_uk)(Sub(f)
+                                                f.c_cb_UK_set.Checked = True
+                                                f.c_Bt_OK.PerformClick()
+                                              End Sub))
+    Next
+    ' A new run of the program starts with no marker settings read.
+    ht_MR.Clear()
+    o_Main = Restart()
+
+    Assert.Equal("in,ДЕТАЛЬ,Кол-во,Корпус,Место,Цена,Прим,U1,U2", String.Join(",", o_Main.c_LV_det.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text)))
+  End Sub
+
+  ' Slip 10: the units book had no Cancel and no Delete.
+  <Fact>
+  Public Sub Units_book_cancels_an_entry_and_deletes_a_unit()
+    Dim o_Main As frm1 = App.Start()
+    Dim l_Seen As New Collections.Generic.List(Of String)
+    Dim Rows = Function(f As frm_SPR_unit) String.Join(",", f.c_LV_Unit.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+    Ask(Sub() o_Main.menu_2_8.PerformClick(),
+                  Later(Of frm_SPR_unit)(Sub(f)
+                                                f.c_bt_New.PerformClick()
+                                                f.c_tb_Usm.Text = "V"
+                                                f.c_bt_Cancel.PerformClick()
+                                                l_Seen.Add(Rows(f) & " " & f.c_bt_Save.Enabled & " " & f.c_bt_New.Enabled & " " & f.c_tb_Usm.ReadOnly)
+
+                                                f.c_bt_New.PerformClick()
+                                                f.c_tb_Usm.Text = "V"
+                                                f.c_tb_Uun.Text = "вольт"
+                                                f.c_bt_Save.PerformClick()
+                                                l_Seen.Add(Rows(f))
+
+                                                f.c_LV_Unit.Items(1).Focused = True
+                                                Raise(f, "c_LV_Unit_MouseClick", e_Mouse)
+                                                f.c_bt_Delete.PerformClick()
+                                                l_Seen.Add(Rows(f) & " " & f.c_tb_Usm.Text)
+                                                f.c_bt_Exit.PerformClick()
+                                              End Sub),
+                  App.Yes)
+    Assert.Equal({"-- False True True", "--,V", "-- "}, l_Seen.ToArray)
+    Assert.Equal(" Точно удалить ? ", App.Messages(0))
+    Assert.Equal(1, CInt(Sql("SELECT Count(*) FROM Unit")))
+  End Sub
+
+End Class
