@@ -114,7 +114,7 @@ Public Class SlipTests
 
   ''' <summary>Fresh databases, a category "R" with the place "Склад", and one element "R" selected.</summary>
   Private Shared Function StartWithElement() As frm1
-    Dim o_Main As frm1 = App.Start()
+    Dim o_Main As frm1 = Start()
     NewCategory(o_Main, "R")
     SelectCategory(o_Main, "R")
     o_Main.c_tv_2.SelectedNode = o_Main.c_tv_2.Nodes(0)
@@ -178,6 +178,13 @@ Public Class SlipTests
     Application.DoEvents()
   End Sub
 
+  ''' <summary>App.Start with the shared tables empty, as in a new run of the program.</summary>
+  Private Shared Function Start() As frm1
+    ht_PUB_tmp.Clear()
+    ht_PUB_EX.Clear()
+    Return App.Start()
+  End Function
+
   ''' <summary>Closes the main window and starts it again on the same databases.</summary>
   Private Shared Function Restart() As frm1
     Kurkulator.My.MyProject.Forms.frm1 = Nothing
@@ -226,7 +233,7 @@ Public Class SlipTests
   ' Slip 2: the category delete walked the places tree and used the key list of an earlier selection.
   <Fact>
   Public Sub Deleting_a_category_with_this_node_only_removes_its_subtree_and_elements()
-    Dim o_Main As frm1 = App.Start()
+    Dim o_Main As frm1 = Start()
     o_Main.c_tv_2.SelectedNode = o_Main.c_tv_2.Nodes(0)
     NewCategory(o_Main, "P")
     NewCategory(o_Main, "Q")
@@ -282,7 +289,7 @@ Public Class SlipTests
   ' Slip 4: the trim entry written at start-up with more than 10000 journal rows had no name.
   <Fact>
   Public Sub Start_with_a_full_journal_trims_200_rows_and_journals_it()
-    App.Start()
+    Start()
     Sql("INSERT INTO Detal_LOG (dl_in, dl_time, dl_type, dl_zap) WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 10001) SELECT i, Now(), 3, 'x' FROM n")
 
     Kurkulator.My.MyProject.Forms.frm1 = Nothing
@@ -350,7 +357,7 @@ Public Class SlipTests
   ' Slip 8: deleting a marker value renumbered the rest in key order, losing the order set with Up.
   <Fact>
   Public Sub Deleting_a_marker_value_keeps_the_order_set_with_up()
-    Dim o_Main As frm1 = App.Start()
+    Dim o_Main As frm1 = Start()
     Dim Value = Function(s_Name As String) App.Dialog(Of frm_Spr_UK_edit)(Sub(f)
                                                                              f.c_tb_nk.Text = s_Name
                                                                              f.c_tb_nf.Text = s_Name & " text"
@@ -377,7 +384,7 @@ Public Class SlipTests
   ' Slip 9: the detail list was built before the marker settings were read, so U1/U2 never showed.
   <Fact>
   Public Sub Detail_list_shows_the_marker_columns_that_are_switched_on()
-    Dim o_Main As frm1 = App.Start()
+    Dim o_Main As frm1 = Start()
     For Each o_Menu As ToolStripMenuItem In {o_Main.menu_2_4, o_Main.menu_2_5}
       Ask(Sub() o_Menu.PerformClick(),
                     App.Dialog(Of frm_Spr_uk)(Sub(f)
@@ -395,7 +402,7 @@ Public Class SlipTests
   ' Slip 10: the units book had no Cancel and no Delete.
   <Fact>
   Public Sub Units_book_cancels_an_entry_and_deletes_a_unit()
-    Dim o_Main As frm1 = App.Start()
+    Dim o_Main As frm1 = Start()
     Dim l_Seen As New Collections.Generic.List(Of String)
     Dim Rows = Function(f As frm_SPR_unit) String.Join(",", f.c_LV_Unit.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
     Ask(Sub() o_Main.menu_2_8.PerformClick(),
