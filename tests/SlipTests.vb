@@ -178,10 +178,11 @@ Public Class SlipTests
     Application.DoEvents()
   End Sub
 
-  ''' <summary>App.Start with the shared tables empty, as in a new run of the program.</summary>
+  ''' <summary>App.Start with the shared tables and marker settings empty, as in a new run of the program.</summary>
   Private Shared Function Start() As frm1
     ht_PUB_tmp.Clear()
     ht_PUB_EX.Clear()
+    ht_MR.Clear()
     Return App.Start()
   End Function
 
@@ -388,6 +389,7 @@ Public Class SlipTests
     For Each o_Menu As ToolStripMenuItem In {o_Main.menu_2_4, o_Main.menu_2_5}
       Ask(Sub() o_Menu.PerformClick(),
                     App.Dialog(Of frm_Spr_uk)(Sub(f)
+                                                f.c_tb_UK_Name.Text = "Цвет"
                                                 f.c_cb_UK_set.Checked = True
                                                 f.c_Bt_OK.PerformClick()
                                               End Sub))
