@@ -226,7 +226,8 @@ Public Class SlipTests
     SelectDetail(o_Main, 1)
     Ask(Sub() Raise(o_Main, "c_rt_DET_text_DoubleClick", EventArgs.Empty), Note("second"))
 
-    Assert.Equal("first", Sql("SELECT det_text FROM Detal WHERE det_in = 1"))
+    Assert.Equal("10k|first", Sql("SELECT det_name2 || '|' || det_text FROM Detal WHERE det_in = 1"))
+    Assert.Equal(2D, CDec(Sql("SELECT det_price FROM Detal WHERE det_in = 1")))
     Assert.Equal("4k7|second", Sql("SELECT det_name2 || '|' || det_text FROM Detal WHERE det_in = 2"))
     Assert.Equal(3D, CDec(Sql("SELECT det_price FROM Detal WHERE det_in = 2")))
   End Sub
