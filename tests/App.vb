@@ -50,8 +50,10 @@ Friend Module App
     Kurkulator.My.MyProject.Forms.frm1 = Nothing
     o_DB_Connect.Close()
     o_KRP_Connect.Close()
-    ' A new run of the program starts with no marker settings read.
+    ' A new run of the program starts with no marker settings read and nothing handed between forms.
     ht_MR.Clear()
+    ht_PUB_tmp.Clear()
+    ht_PUB_EX.Clear()
     Dim o_Main As frm1 = Kurkulator.My.MyProject.Forms.frm1
     o_Main.Show()
     Application.DoEvents()
@@ -76,26 +78,38 @@ Friend Module App
 
   ''' <summary>
   ''' Runs act. Each modal window it opens goes, in turn, to the next of answers, which runs once the
-  ''' window is up, so that the windows an answer opens are answered too; a window with no answer left
-  ''' is closed. A failed check inside an answer closes its window and fails the test. The text of each
-  ''' message box is kept in Messages.
+  ''' window is up, so that the windows an answer opens are answered too, also by a call of Answering
+  ''' inside the answer; a window with no answer left is closed. A failed check inside an answer closes
+  ''' its window and fails the test. The text of each message box is kept in Messages.
   ''' </summary>
   Public Sub Answering(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form))
-    Messages.Clear()
-    ar_Seen.Clear()
-    o_Failure = Nothing
+    Dim ar_Outer() As Action(Of Form) = ar_Answers.ToArray
+    If i_Depth = 0 Then
+      Messages.Clear()
+      ar_Seen.Clear()
+      o_Failure = Nothing
+    End If
+    ' A dialog the program closes is only hidden, and may be shown again.
+    ar_Seen.RemoveWhere(Function(f) Not f.Visible)
     ar_Answers.Clear()
     For Each o_Answer As Action(Of Form) In answers
       ar_Answers.Enqueue(o_Answer)
     Next
+    i_Depth += 1
     o_Timer.Start()
     Try
       act()
     Finally
-      o_Timer.Stop()
+      i_Depth -= 1
+      If i_Depth = 0 Then o_Timer.Stop()
     End Try
-    If o_Failure IsNot Nothing Then Throw New Exception("In a dialog: " & o_Failure.Message, o_Failure)
-    Assert.True(ar_Answers.Count = 0, ar_Answers.Count & " window(s) expected did not open; messages: " & String.Join(" | ", Messages))
+    Dim i_Left As Integer = ar_Answers.Count
+    ar_Answers.Clear()
+    For Each o_Answer As Action(Of Form) In ar_Outer
+      ar_Answers.Enqueue(o_Answer)
+    Next
+    If i_Depth = 0 AndAlso o_Failure IsNot Nothing Then Throw New Exception("In a dialog: " & o_Failure.Message, o_Failure)
+    Assert.True(i_Left = 0, i_Left & " window(s) expected did not open; messages: " & String.Join(" | ", Messages))
   End Sub
 
   Public ReadOnly Yes As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Yes
@@ -107,6 +121,7 @@ Friend Module App
   End Function
 
   Private o_Failure As Exception
+  Private i_Depth As Integer
 
   Private Sub o_Timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles o_Timer.Tick
     ' A dialog the program closes is only hidden, and may be shown again.

@@ -6,35 +6,6 @@ Imports Kurkulator
 ''' </summary>
 Public Class BookTests
 
-  ''' <summary>
-  ''' Runs act from inside an answer and answers the modal windows it opens. Mono does not run a
-  ''' timer's Tick again while its handler runs, so App.Answering cannot reach a window opened from
-  ''' inside one of its answers. The texts of the message boxes go to Shown.
-  ''' </summary>
-  Private Shared ReadOnly Shown As New Collections.Generic.List(Of String)
-  Private Shared Sub Nested(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form))
-    Dim ar_Q As New Collections.Generic.Queue(Of Action(Of Form))(answers)
-    Dim ar_Old As New Collections.Generic.HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
-    Dim o_T As New Timer With {.Interval = 30}
-    AddHandler o_T.Tick, Sub()
-                           For Each o_F As Form In Application.OpenForms.Cast(Of Form).ToList
-                             If o_F.Modal AndAlso o_F.Visible AndAlso ar_Old.Add(o_F) Then
-                               Dim o_Text As Reflection.FieldInfo = o_F.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                               If o_Text IsNot Nothing Then Shown.Add(CStr(o_Text.GetValue(o_F)))
-                               If ar_Q.Count > 0 Then ar_Q.Dequeue()(o_F) Else o_F.DialogResult = DialogResult.Cancel
-                               Exit For
-                             End If
-                           Next
-                         End Sub
-    o_T.Start()
-    Try
-      act()
-    Finally
-      o_T.Stop()
-      o_T.Dispose()
-    End Try
-  End Sub
-
   ''' <summary>One value read from a database with the program's own command (late-bound).</summary>
   Private Shared Function Scalar(ByVal o_Conn As Object, ByVal s_SQL As String) As Object
     Dim o_Cmd As Object = db_M1_command
@@ -95,7 +66,7 @@ Public Class BookTests
                                                     f.c_tb_Name_3.Text = "PDIP-8"
                                                     f.c_bt_SK_sel.PerformClick()
                                                     s_AfterEdit = Column(f.c_LV_KORP, 3)
-                                                    Nested(Sub() f.c_bt_KrpDel.PerformClick(), App.Yes)
+                                                    App.Answering(Sub() f.c_bt_KrpDel.PerformClick(), App.Yes)
                                                     f.c_tb_SEARCH.Text = "to-2"
                                                     f.c_BT_ft.PerformClick()
                                                     s_Filtered = Column(f.c_LV_KORP, 1)
@@ -128,17 +99,17 @@ Public Class BookTests
                                               f.c_tb_UK_Name.Text = "Color"
                                               f.c_cb_UK_set.Checked = True
                                               f.c_cb_UK_type.Checked = True
-                                              Nested(Sub() f.c_b_ADD.PerformClick(), Value("RED", "red"))
-                                              Nested(Sub() f.c_b_ADD.PerformClick(), Value("GRN", "green"))
-                                              Nested(Sub() f.c_b_ADD.PerformClick(), Value("BLU", "blue"))
+                                              App.Answering(Sub() f.c_b_ADD.PerformClick(), Value("RED", "red"))
+                                              App.Answering(Sub() f.c_b_ADD.PerformClick(), Value("GRN", "green"))
+                                              App.Answering(Sub() f.c_b_ADD.PerformClick(), Value("BLU", "blue"))
                                               ' The last one added (BLU) is the current row.
                                               f.c_b_UP.PerformClick()
                                               s_AfterUp = Column(f.c_LV_UK, 2)
                                               f.c_b_DOWN.PerformClick()
                                               s_AfterDown = Column(f.c_LV_UK, 2)
-                                              Nested(Sub() ClickRow(f, f.c_LV_UK, 1, "c_LV_UK_DoubleClick"), Value("YEL", "yellow"))
+                                              App.Answering(Sub() ClickRow(f, f.c_LV_UK, 1, "c_LV_UK_DoubleClick"), Value("YEL", "yellow"))
                                               ClickRow(f, f.c_LV_UK, 0, "c_LV_UK_MouseClick")
-                                              Nested(Sub() f.c_b_REMOVE.PerformClick(), App.Yes)
+                                              App.Answering(Sub() f.c_b_REMOVE.PerformClick(), App.Yes)
                                               f.c_Bt_OK.PerformClick()
                                             End Sub))
     Assert.Equal("RED,BLU,GRN", s_AfterUp)
@@ -165,13 +136,13 @@ Public Class BookTests
                                                                   End Sub)
     App.Answering(Sub() o_Main.menu_2_6.PerformClick(),
                   App.Dialog(Of frm_SPR_Svoistva)(Sub(f)
-                                                    Nested(Sub() f.c_b_New.PerformClick(), Prop("Ucc", "supply voltage", 0))
-                                                    Nested(Sub() f.c_b_New.PerformClick(), Prop("Len", "length", 1))
+                                                    App.Answering(Sub() f.c_b_New.PerformClick(), Prop("Ucc", "supply voltage", 0))
+                                                    App.Answering(Sub() f.c_b_New.PerformClick(), Prop("Len", "length", 1))
                                                     s_All = Column(f.c_LV_sv, 2)
                                                     f.c_CBx_Ksv.SelectedIndex = 2
                                                     s_Group2 = Column(f.c_LV_sv, 2)
                                                     ClickRow(f, f.c_LV_sv, 0, "c_LV_sv_MouseClick")
-                                                    Nested(Sub() Raise(f, "c_LV_sv_DoubleClick"),
+                                                    App.Answering(Sub() Raise(f, "c_LV_sv_DoubleClick"),
                                                            App.Dialog(Of frm_SPR_Sv_EDIT)(Sub(d)
                                                                                             d.c_tb_text.Text = "body length"
                                                                                             d.c_b_Y.PerformClick()
@@ -186,7 +157,7 @@ Public Class BookTests
     App.Answering(Sub() o_Main.menu_2_6.PerformClick(),
                   App.Dialog(Of frm_SPR_Svoistva)(Sub(f)
                                                     ClickRow(f, f.c_LV_sv, 1, "c_LV_sv_MouseClick")
-                                                    Nested(Sub() f.c_b_DEL.PerformClick(), App.Yes)
+                                                    App.Answering(Sub() f.c_b_DEL.PerformClick(), App.Yes)
                                                     s_All = Column(f.c_LV_sv, 2)
                                                     f.c_b_N.PerformClick()
                                                   End Sub))
@@ -201,12 +172,12 @@ Public Class BookTests
     Dim s_Shown As String = ""
     App.Answering(Sub() o_Main.menu_2_7.PerformClick(),
                   App.Dialog(Of frm_SPR_Sv_kat)(Sub(f)
-                                                  Nested(Sub() f.c_b_New.PerformClick(), TxtAnswer("Electrical"))
-                                                  Nested(Sub() f.c_b_New.PerformClick(), TxtAnswer("Mechanical"))
-                                                  Nested(Sub() ClickRow(f, f.c_LV_ksv, 1, "c_LV_ksv_DoubleClick"), TxtAnswer("Mechanics"))
+                                                  App.Answering(Sub() f.c_b_New.PerformClick(), TxtAnswer("Electrical"))
+                                                  App.Answering(Sub() f.c_b_New.PerformClick(), TxtAnswer("Mechanical"))
+                                                  App.Answering(Sub() ClickRow(f, f.c_LV_ksv, 1, "c_LV_ksv_DoubleClick"), TxtAnswer("Mechanics"))
                                                   f.c_LV_ksv.Items(0).Focused = True
                                                   f.c_LV_ksv.Items(0).Selected = True
-                                                  Nested(Sub() f.c_b_DEL.PerformClick(), App.Yes)
+                                                  App.Answering(Sub() f.c_b_DEL.PerformClick(), App.Yes)
                                                   s_Shown = Column(f.c_LV_ksv, 1)
                                                   f.c_b_N.PerformClick()
                                                 End Sub))
@@ -237,12 +208,10 @@ Public Class BookTests
     Assert.Equal("millimeter|length", Scalar(o_DB_Connect, "SELECT u_un || '|' || u_txt FROM Unit WHERE u_sm = 'mm'"))
   End Sub
 
-  ' ---------------------------------------------------------------- 25. help, exit (about: AboutTests)
+  ' ---------------------------------------------------------------- 25. exit (help: FileTests, about: AboutTests)
   <Fact>
-  Public Sub Help_finds_its_file_and_exit_closes_the_main_window()
+  Public Sub Exit_closes_the_main_window()
     Dim o_Main As frm1 = App.Start()
-    App.Answering(Sub() o_Main.Menu_3_1.PerformClick())
-    Assert.DoesNotContain(App.Messages, Function(s) s.StartsWith("Не найден файл"))
     o_Main.Munu_exit.PerformClick()
     Application.DoEvents()
     Assert.False(o_Main.Visible)
@@ -252,7 +221,7 @@ Public Class BookTests
   <Fact>
   Public Sub Enclosure_book_refuses_an_empty_name_and_a_name_already_used()
     Dim o_Main As frm1 = App.Start()
-    Shown.Clear()
+    App.Messages.Clear()
     App.Answering(Sub() o_Main.menu_2_1.PerformClick(),
                   App.Dialog(Of frm_SPR_korpus_2)(Sub(f)
                                                     f.c_bt_KRP_new.PerformClick()
@@ -265,17 +234,17 @@ Public Class BookTests
                                                     ' Edit: a name of another entry, in any column and letter case.
                                                     f.c_bt_KrpEdit.PerformClick()
                                                     f.c_tb_Name_2.Text = "sot-23"
-                                                    Nested(Sub() f.c_bt_SK_sel.PerformClick())
+                                                    App.Answering(Sub() f.c_bt_SK_sel.PerformClick())
                                                     f.c_bt_SK_exit.PerformClick()
                                                     ' New: no name, then a second name of another entry.
                                                     f.c_bt_KRP_new.PerformClick()
-                                                    Nested(Sub() f.c_bt_SK_sel.PerformClick())
+                                                    App.Answering(Sub() f.c_bt_SK_sel.PerformClick())
                                                     f.c_tb_Name_1.Text = "to-236"
-                                                    Nested(Sub() f.c_bt_SK_sel.PerformClick())
+                                                    App.Answering(Sub() f.c_bt_SK_sel.PerformClick())
                                                     f.c_bt_SK_exit.PerformClick()
                                                     f.c_bt_SK_exit.PerformClick()
                                                   End Sub))
-    Assert.Equal({"Корпуc с именем  'sot-23'  есть в БД. ", "Нужно указать наименование корпуса", "Корпуc с именем  'to-236'  есть в БД. "}, Shown)
+    Assert.Equal({"Корпуc с именем  'sot-23'  есть в БД. ", "Нужно указать наименование корпуса", "Корпуc с именем  'to-236'  есть в БД. "}, App.Messages)
     Assert.Equal(2L, CLng(Scalar(o_KRP_Connect, "SELECT Count(*) FROM Korp")))
     Assert.Equal("", Scalar(o_KRP_Connect, "SELECT krp_name_2 FROM Korp WHERE krp_name = 'DIP-8'"))
   End Sub
@@ -289,16 +258,16 @@ Public Class BookTests
     Kurkulator.My.MyProject.Forms.frm_Spr_uk = Nothing
     Dim s_Before As Object = Scalar(o_DB_Connect, "SELECT Value_ FROM Setting WHERE Var_ = 'EM2_name'")
     Dim b_Open As Boolean
-    Shown.Clear()
+    App.Messages.Clear()
     App.Answering(Sub() o_Main.menu_2_3.PerformClick(),
                   App.Dialog(Of frm_Spr_uk)(Sub(f)
                                               f.c_tb_UK_Name.Text = "  "
                                               f.c_cb_UK_set.Checked = True
-                                              Nested(Sub() f.c_Bt_OK.PerformClick())
+                                              App.Answering(Sub() f.c_Bt_OK.PerformClick())
                                               b_Open = f.Visible
                                               f.c_bt_Cancel.PerformClick()
                                             End Sub))
-    Assert.Equal({"Нужно указать наименование указателя!"}, Shown)
+    Assert.Equal({"Нужно указать наименование указателя!"}, App.Messages)
     Assert.True(b_Open)
     Assert.Equal(s_Before, Scalar(o_DB_Connect, "SELECT Value_ FROM Setting WHERE Var_ = 'EM2_name'"))
   End Sub
@@ -306,32 +275,31 @@ Public Class BookTests
   <Fact>
   Public Sub Property_editor_needs_a_group_a_symbol_a_description_and_a_chosen_group()
     Dim o_Main As frm1 = App.Start()
-    Shown.Clear()
     ' No group in the group book yet: the editor says so.
     App.Answering(Sub() o_Main.menu_2_6.PerformClick(),
                   App.Dialog(Of frm_SPR_Svoistva)(Sub(f)
-                                                    Nested(Sub() f.c_b_New.PerformClick())
+                                                    App.Answering(Sub() f.c_b_New.PerformClick())
                                                     f.c_b_N.PerformClick()
                                                   End Sub))
+    Assert.Equal({"НУЖНО ДОБАВИТЬ КАК МИНИМУМ 1 ГРУППУ В СПРАВОЧНИК ГРУПП СВОЙСТВ. Добавление свойства навозможно!"}, App.Messages)
     GroupAdd("Electrical")
     ' The editor closed while loading keeps its answer; the next opening takes a new one.
     Kurkulator.My.MyProject.Forms.frm_SPR_Sv_EDIT = Nothing
     App.Answering(Sub() o_Main.menu_2_6.PerformClick(),
                   App.Dialog(Of frm_SPR_Svoistva)(Sub(f)
-                                                    Nested(Sub() f.c_b_New.PerformClick(),
+                                                    App.Answering(Sub() f.c_b_New.PerformClick(),
                                                            App.Dialog(Of frm_SPR_Sv_EDIT)(Sub(d)
-                                                                                            Nested(Sub() d.c_b_Y.PerformClick())
+                                                                                            App.Answering(Sub() d.c_b_Y.PerformClick())
                                                                                             d.c_tb_simv.Text = "Ucc"
-                                                                                            Nested(Sub() d.c_b_Y.PerformClick())
+                                                                                            App.Answering(Sub() d.c_b_Y.PerformClick())
                                                                                             d.c_tb_text.Text = "supply voltage"
-                                                                                            Nested(Sub() d.c_b_Y.PerformClick())
+                                                                                            App.Answering(Sub() d.c_b_Y.PerformClick())
                                                                                             d.c_b_N.PerformClick()
                                                                                           End Sub))
                                                     f.c_b_N.PerformClick()
                                                   End Sub))
-    Assert.Equal({"НУЖНО ДОБАВИТЬ КАК МИНИМУМ 1 ГРУППУ В СПРАВОЧНИК ГРУПП СВОЙСТВ. Добавление свойства навозможно!",
-                  "Введите обозначение свойства(параметра)", "Введите описание свойства(параметра)",
-                  "Укажите ГРУППУ свойства(параметра)"}, Shown)
+    Assert.Equal({"Введите обозначение свойства(параметра)", "Введите описание свойства(параметра)",
+                  "Укажите ГРУППУ свойства(параметра)"}, App.Messages)
     Assert.Equal(0L, CLng(Scalar(o_DB_Connect, "SELECT Count(*) FROM Svoistva")))
   End Sub
 
@@ -350,19 +318,19 @@ Public Class BookTests
     ht_PUB_EX("SK_IN") = 2
     Assert.True(DBpr__SV_NEW(0))
     Dim s_Shown As String = ""
-    Shown.Clear()
+    App.Messages.Clear()
     App.Answering(Sub() o_Main.menu_2_7.PerformClick(),
                   App.Dialog(Of frm_SPR_Sv_kat)(Sub(f)
-                                                  Nested(Sub() f.c_b_New.PerformClick(), TxtAnswer(" не Указано "))
-                                                  Nested(Sub() f.c_b_New.PerformClick(), TxtAnswer("electrical"))
-                                                  Nested(Sub() ClickRow(f, f.c_LV_ksv, 1, "c_LV_ksv_DoubleClick"), TxtAnswer("Electrical"))
+                                                  App.Answering(Sub() f.c_b_New.PerformClick(), TxtAnswer(" не Указано "))
+                                                  App.Answering(Sub() f.c_b_New.PerformClick(), TxtAnswer("electrical"))
+                                                  App.Answering(Sub() ClickRow(f, f.c_LV_ksv, 1, "c_LV_ksv_DoubleClick"), TxtAnswer("Electrical"))
                                                   f.c_LV_ksv.Items(1).Focused = True
                                                   f.c_LV_ksv.Items(1).Selected = True
-                                                  Nested(Sub() f.c_b_DEL.PerformClick(), App.Yes)
+                                                  App.Answering(Sub() f.c_b_DEL.PerformClick(), App.Yes)
                                                   s_Shown = Column(f.c_LV_ksv, 1)
                                                   f.c_b_N.PerformClick()
                                                 End Sub))
-    Assert.Equal({"Нельзя создать такую группу! Имя 'НЕ УКАЗАНО' зарезервированно! ", "ERR-009 - Дубликат. Такая группа есть ", "ERR-009 - Дубликат. Такая группа есть ", " Точно удалить ? "}, Shown)
+    Assert.Equal({"Нельзя создать такую группу! Имя 'НЕ УКАЗАНО' зарезервированно! ", "ERR-009 - Дубликат. Такая группа есть ", "ERR-009 - Дубликат. Такая группа есть ", " Точно удалить ? "}, App.Messages)
     Assert.Equal("Electrical,Не указано", s_Shown)
     Assert.Equal(-1L, CLng(Scalar(o_DB_Connect, "SELECT sv_sk_in FROM Svoistva WHERE sv_name_k = 'Len'")))
   End Sub
@@ -370,22 +338,22 @@ Public Class BookTests
   <Fact>
   Public Sub Unit_book_refuses_empty_or_long_symbol_empty_name_and_a_symbol_in_use()
     Dim o_Main As frm1 = App.Start()
-    Shown.Clear()
+    App.Messages.Clear()
     App.Answering(Sub() o_Main.menu_2_8.PerformClick(),
                   App.Dialog(Of frm_SPR_unit)(Sub(f)
                                                 f.c_bt_New.PerformClick()
-                                                Nested(Sub() f.c_bt_Save.PerformClick())
+                                                App.Answering(Sub() f.c_bt_Save.PerformClick())
                                                 f.c_tb_Usm.Text = "metre"
                                                 f.c_tb_Usm.Text = "metres"
-                                                Nested(Sub() f.c_bt_Save.PerformClick())
+                                                App.Answering(Sub() f.c_bt_Save.PerformClick())
                                                 f.c_tb_Usm.Text = "m"
-                                                Nested(Sub() f.c_bt_Save.PerformClick())
+                                                App.Answering(Sub() f.c_bt_Save.PerformClick())
                                                 f.c_tb_Usm.Text = "--"
                                                 f.c_tb_Uun.Text = "none"
-                                                Nested(Sub() f.c_bt_Save.PerformClick())
+                                                App.Answering(Sub() f.c_bt_Save.PerformClick())
                                                 f.c_bt_Exit.PerformClick()
                                               End Sub))
-    Assert.Equal({"Обозначение: пустой текст.", "Обозначение: длинный текст.", "Обозначение: Пустой текст.", "ERR-009 - Дубликат. Такая единица измерения существует "}, Shown)
+    Assert.Equal({"Обозначение: пустой текст.", "Обозначение: длинный текст.", "Обозначение: Пустой текст.", "ERR-009 - Дубликат. Такая единица измерения существует "}, App.Messages)
     Assert.Equal(1L, CLng(Scalar(o_DB_Connect, "SELECT Count(*) FROM Unit")))
   End Sub
 End Class

@@ -6,14 +6,6 @@ Imports Kurkulator
 ''' pictures made on disk, the picker and the program's private handlers.
 ''' </summary>
 Friend Module Pics
-  ''' <summary>Runs SQL through the program's own command; gives ExecuteScalar's value.</summary>
-  Public Function Sql(ByVal s_Text As String) As Object
-    Dim o_Cmd As Object = EX_command_1
-    o_Cmd.CommandText = s_Text
-    o_Cmd.Parameters.Clear()
-    Return o_Cmd.ExecuteScalar()
-  End Function
-
   ''' <summary>
   ''' Fresh databases with category "Схемы", elements EL1 (1, with detail D1 = 1) and EL2 (2); the main
   ''' window opened anew on them (as at the next start), the category chosen and EL1 selected.
@@ -24,11 +16,7 @@ Friend Module Pics
     Sql("INSERT INTO Element (El_in, El_name, El_kat, El_count) VALUES (1, 'EL1', 1, 1)")
     Sql("INSERT INTO Element (El_in, El_name, El_kat, El_count) VALUES (2, 'EL2', 1, 0)")
     Sql("INSERT INTO Detal (det_in, det_el_in, det_name2, det_count, det_tr2_in) VALUES (1, 1, 'D1', 1, 1)")
-    Kurkulator.My.MyProject.Forms.frm1.Close()
-    Kurkulator.My.MyProject.Forms.frm1 = Nothing
-    Dim o_Main As frm1 = Kurkulator.My.MyProject.Forms.frm1
-    o_Main.Show()
-    Application.DoEvents()
+    Dim o_Main As frm1 = App.Restart()
     o_Main.c_tv_1.SelectedNode = o_Main.c_tv_1.Nodes(0)
     SelectElement(o_Main, "EL1")
     Return o_Main

@@ -8,20 +8,6 @@ Imports Kurkulator
 ''' </summary>
 Public Class SlipTests
 
-  ''' <summary>One value read (or a statement run) through the program's own command.</summary>
-  Private Shared Function Sql(ByVal s_Sql As String, ByVal ParamArray ar_Values() As Object) As Object
-    Dim o_Cmd As Object = db_M1_command
-    o_Cmd.Parameters.Clear()
-    o_Cmd.CommandText = s_Sql
-    For Each o_Value As Object In ar_Values
-      o_Cmd.Parameters.AddWithValue("?", o_Value)
-    Next
-    Dim o_Result As Object
-    If s_Sql.StartsWith("SELECT") Then o_Result = o_Cmd.ExecuteScalar() Else o_Result = o_Cmd.ExecuteNonQuery()
-    o_Cmd.Parameters.Clear()
-    Return o_Result
-  End Function
-
   ''' <summary>Runs a private handler of a form that has no click path (double-click, key, menu opening).</summary>
   Private Shared Sub Raise(ByVal o_Form As Form, ByVal s_Handler As String, ByVal e As EventArgs)
     o_Form.GetType.GetMethod(s_Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(o_Form, {Nothing, e})
@@ -79,12 +65,7 @@ Public Class SlipTests
 
   ''' <summary>A category made through the tree's context menu, under the selected one when s_Parent is given.</summary>
   Private Shared Sub NewCategory(ByVal o_Main As frm1, ByVal s_Name As String, Optional ByVal s_Parent As String = Nothing)
-    o_Main.c_tv_1.Focus()
-    If s_Parent IsNot Nothing Then
-      o_Main.c_tv_1.SelectedNode = FindNode(o_Main.c_tv_1.Nodes, s_Parent)
-      Raise(o_Main, "c_CM_tree_Opening", New ComponentModel.CancelEventArgs)
-    End If
-    Ask(Sub() o_Main.KM_TR_new.PerformClick(),
+    Ask(Sub() TreeMenu(o_Main, o_Main.c_tv_1, If(s_Parent Is Nothing, Nothing, FindNode(o_Main.c_tv_1.Nodes, s_Parent)), o_Main.KM_TR_new),
                   App.Dialog(Of frm_TV_Edit)(Sub(f)
                                                f.c_tb_node.Text = s_Name
                                                f.c_bt_ESave.PerformClick()
@@ -114,7 +95,7 @@ Public Class SlipTests
 
   ''' <summary>Fresh databases, a category "R" with the place "Склад", and one element "R" selected.</summary>
   Private Shared Function StartWithElement() As frm1
-    Dim o_Main As frm1 = Start()
+    Dim o_Main As frm1 = App.Start()
     NewCategory(o_Main, "R")
     SelectCategory(o_Main, "R")
     o_Main.c_tv_2.SelectedNode = o_Main.c_tv_2.Nodes(0)
@@ -179,22 +160,6 @@ Public Class SlipTests
   End Sub
 
   ''' <summary>App.Start with the shared tables and marker settings empty, as in a new run of the program.</summary>
-  Private Shared Function Start() As frm1
-    ht_PUB_tmp.Clear()
-    ht_PUB_EX.Clear()
-    ht_MR.Clear()
-    Return App.Start()
-  End Function
-
-  ''' <summary>Closes the main window and starts it again on the same databases.</summary>
-  Private Shared Function Restart() As frm1
-    Kurkulator.My.MyProject.Forms.frm1 = Nothing
-    Dim o_Main As frm1 = Kurkulator.My.MyProject.Forms.frm1
-    o_Main.Show()
-    Application.DoEvents()
-    Return o_Main
-  End Function
-
   ' Slip 1: the description save took the keys an element edit had left in ht_PUB_EX, and the
   ' element edit took those a description save had left.
   <Fact>
@@ -207,11 +172,11 @@ Public Class SlipTests
     SelectElement(o_Main, "B")
     Ask(Sub() Raise(o_Main, "c_rt_EL_text_DoubleClick", EventArgs.Empty), Note("about B"))
     Assert.Equal("about B", o_Main.c_rt_EL_text.Text)
-    Assert.Equal("B|B note|about B", Sql("SELECT El_name || '|' || El_note || '|' || El_text FROM Element WHERE El_name <> 'A'"))
+    Assert.Equal("B|B note|about B", App.Sql("SELECT El_name || '|' || El_note || '|' || El_text FROM Element WHERE El_name <> 'A'"))
 
     SelectElement(o_Main, "A")
     Ask(Sub() Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty), FillElement("A2", "a note"))
-    Assert.Equal(1, CInt(Sql("SELECT Count(*) FROM Element WHERE El_name = 'A2' AND El_text <> 'about B'")))
+    Assert.Equal(1, CInt(App.Sql("SELECT Count(*) FROM Element WHERE El_name = 'A2' AND El_text <> 'about B'")))
   End Sub
 
   ' Slip 1: the detail description save took the suffix, place, price and count of the detail saved before.
@@ -226,34 +191,29 @@ Public Class SlipTests
     SelectDetail(o_Main, 1)
     Ask(Sub() Raise(o_Main, "c_rt_DET_text_DoubleClick", EventArgs.Empty), Note("second"))
 
-    Assert.Equal("10k|first", Sql("SELECT det_name2 || '|' || det_text FROM Detal WHERE det_in = 1"))
-    Assert.Equal(2D, CDec(Sql("SELECT det_price FROM Detal WHERE det_in = 1")))
-    Assert.Equal("4k7|second", Sql("SELECT det_name2 || '|' || det_text FROM Detal WHERE det_in = 2"))
-    Assert.Equal(3D, CDec(Sql("SELECT det_price FROM Detal WHERE det_in = 2")))
+    Assert.Equal("10k|first", App.Sql("SELECT det_name2 || '|' || det_text FROM Detal WHERE det_in = 1"))
+    Assert.Equal(2D, CDec(App.Sql("SELECT det_price FROM Detal WHERE det_in = 1")))
+    Assert.Equal("4k7|second", App.Sql("SELECT det_name2 || '|' || det_text FROM Detal WHERE det_in = 2"))
+    Assert.Equal(3D, CDec(App.Sql("SELECT det_price FROM Detal WHERE det_in = 2")))
   End Sub
 
   ' Slip 2: the category delete walked the places tree and used the key list of an earlier selection.
   <Fact>
   Public Sub Deleting_a_category_with_this_node_only_removes_its_subtree_and_elements()
-    Dim o_Main As frm1 = Start()
-    o_Main.c_tv_2.SelectedNode = o_Main.c_tv_2.Nodes(0)
-    NewCategory(o_Main, "P")
-    NewCategory(o_Main, "Q")
-    NewCategory(o_Main, "C", "P")
-    SelectCategory(o_Main, "C")
-    AddElement(o_Main, "E")
-    Assert.Equal(1, CInt(Sql("SELECT Count(*) FROM Element")))
-
+    App.Start()
+    AddNode("Tree", 1, "P", 0, 1)
+    AddNode("Tree", 2, "Q", 0, 1)
+    AddNode("Tree", 3, "C", 1, 2)
+    TreeTestDb.AddElement(1, "E", 3, 0)
+    Dim o_Main As frm1 = App.Restart()
     o_Main.c_CBox1.Checked = True
     SelectCategory(o_Main, "Q")
     SelectCategory(o_Main, "P")
-    o_Main.c_tv_1.Focus()
-    Raise(o_Main, "c_CM_tree_Opening", New ComponentModel.CancelEventArgs)
-    Ask(Sub() o_Main.KM_TR_del.PerformClick(), App.Yes, App.Yes)
+    Ask(Sub() TreeMenu(o_Main, o_Main.c_tv_1, FindNode(o_Main.c_tv_1.Nodes, "P"), o_Main.KM_TR_del), App.Yes, App.Yes)
 
     Assert.Equal(" Удалить категорию P ??? ", App.Messages(1))
-    Assert.Equal("Q", Sql("SELECT group_concat(Tr_name) FROM Tree WHERE Tr_in_parent >= 0"))
-    Assert.Equal(0, CInt(Sql("SELECT Count(*) FROM Element")))
+    Assert.Equal("Q", App.Sql("SELECT group_concat(Tr_name) FROM Tree WHERE Tr_in_parent >= 0"))
+    Assert.Equal(0, CInt(App.Sql("SELECT Count(*) FROM Element")))
     Assert.Equal("Q", String.Join(",", o_Main.c_tv_1.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text)))
   End Sub
 
@@ -267,9 +227,9 @@ Public Class SlipTests
     ChangeCount(o_Main, Function(f) f.bt_Min_1, Function(f) f.bt_Min_1, Function(f) f.bt_Min_1)
 
     Assert.Equal("7", o_Main.c_LV_det.Items(0).SubItems(2).Text)
-    Assert.Equal(4, CInt(Sql("SELECT dl_type FROM Detal_LOG ORDER BY dl_in DESC")))
-    Assert.Equal(-3.0, CDbl(Sql("SELECT dl_cnt_edit FROM Detal_LOG ORDER BY dl_in DESC")))
-    Assert.Equal("Расход. Деталь(пакет) : N 1 {R10k} -3", Sql("SELECT dl_zap FROM Detal_LOG ORDER BY dl_in DESC"))
+    Assert.Equal(4, CInt(App.Sql("SELECT dl_type FROM Detal_LOG ORDER BY dl_in DESC")))
+    Assert.Equal(-3.0, CDbl(App.Sql("SELECT dl_cnt_edit FROM Detal_LOG ORDER BY dl_in DESC")))
+    Assert.Equal("Расход. Деталь(пакет) : N 1 {R10k} -3", App.Sql("SELECT dl_zap FROM Detal_LOG ORDER BY dl_in DESC"))
 
     Dim l_Shown As New Collections.Generic.List(Of String)
     Ask(Sub() o_Main.c_Bt_Det_Gurnal.PerformClick(),
@@ -291,15 +251,15 @@ Public Class SlipTests
   ' Slip 4: the trim entry written at start-up with more than 10000 journal rows had no name.
   <Fact>
   Public Sub Start_with_a_full_journal_trims_200_rows_and_journals_it()
-    Start()
-    Sql("INSERT INTO Detal_LOG (dl_in, dl_time, dl_type, dl_zap) WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 10001) SELECT i, Now(), 3, 'x' FROM n")
+    App.Start()
+    App.Sql("INSERT INTO Detal_LOG (dl_in, dl_time, dl_type, dl_zap) WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 10001) SELECT i, Now(), 3, 'x' FROM n")
 
     Kurkulator.My.MyProject.Forms.frm1 = Nothing
     Ask(Sub() Kurkulator.My.MyProject.Forms.frm1.Show(), App.Ok, App.Ok)
 
     Assert.Equal("Переполнение журнала! Удалено 200 записей.", App.Messages(1))
-    Assert.Equal(9802, CInt(Sql("SELECT Count(*) FROM Detal_LOG")))
-    Assert.Equal("10|Удаление 200|Переполнение: Удалено 200 старых записей.", Sql("SELECT dl_type || '|' || dl_det_name || '|' || dl_zap FROM Detal_LOG ORDER BY dl_in DESC"))
+    Assert.Equal(9802, CInt(App.Sql("SELECT Count(*) FROM Detal_LOG")))
+    Assert.Equal("10|Удаление 200|Переполнение: Удалено 200 старых записей.", App.Sql("SELECT dl_type || '|' || dl_det_name || '|' || dl_zap FROM Detal_LOG ORDER BY dl_in DESC"))
   End Sub
 
   ' Slip 6: a total of 1000 or more was written into the SQL with a digit group separator.
@@ -310,7 +270,7 @@ Public Class SlipTests
     ChangeCount(o_Main, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10,
                 Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10)
 
-    Assert.Equal(1250D, CDec(Sql("SELECT el_cost FROM Element")))
+    Assert.Equal(1250D, CDec(App.Sql("SELECT el_cost FROM Element")))
     Assert.Equal("100 дет. \  1250.00", o_Main.c_LV_el_sved.Items(2).SubItems(2).Text)
   End Sub
 
@@ -353,13 +313,13 @@ Public Class SlipTests
     SetValue("")
     Assert.True(App.Messages.Count = 0, String.Join(" | ", App.Messages))
     Assert.Equal("_", o_Main.c_LV_el_sv.Items(0).SubItems(2).Text)
-    Assert.True(IsDBNull(Sql("SELECT es_val_x FROM Element_SV")))
+    Assert.True(IsDBNull(App.Sql("SELECT es_val_x FROM Element_SV")))
   End Sub
 
   ' Slip 8: deleting a marker value renumbered the rest in key order, losing the order set with Up.
   <Fact>
   Public Sub Deleting_a_marker_value_keeps_the_order_set_with_up()
-    Dim o_Main As frm1 = Start()
+    Dim o_Main As frm1 = App.Start()
     Dim Value = Function(s_Name As String) App.Dialog(Of frm_Spr_UK_edit)(Sub(f)
                                                                              f.c_tb_nk.Text = s_Name
                                                                              f.c_tb_nf.Text = s_Name & " text"
@@ -380,13 +340,13 @@ Public Class SlipTests
                                             End Sub),
                   Value("A"), Value("B"), Value("C"), App.Yes)
     Assert.Equal("C,B", s_Order)
-    Assert.Equal("C1,B2", Sql("SELECT group_concat(m_km || m_pr) FROM (SELECT * FROM Marker_E ORDER BY m_pr)"))
+    Assert.Equal("C1,B2", App.Sql("SELECT group_concat(m_km || m_pr) FROM (SELECT * FROM Marker_E ORDER BY m_pr)"))
   End Sub
 
   ' Slip 9: the detail list was built before the marker settings were read, so U1/U2 never showed.
   <Fact>
   Public Sub Detail_list_shows_the_marker_columns_that_are_switched_on()
-    Dim o_Main As frm1 = Start()
+    Dim o_Main As frm1 = App.Start()
     For Each o_Menu As ToolStripMenuItem In {o_Main.menu_2_4, o_Main.menu_2_5}
       Ask(Sub() o_Menu.PerformClick(),
                     App.Dialog(Of frm_Spr_uk)(Sub(f)
@@ -397,7 +357,7 @@ Public Class SlipTests
     Next
     ' A new run of the program starts with no marker settings read.
     ht_MR.Clear()
-    o_Main = Restart()
+    o_Main = App.Restart()
 
     Assert.Equal("in,ДЕТАЛЬ,Кол-во,Корпус,Место,Цена,Прим,U1,U2", String.Join(",", o_Main.c_LV_det.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text)))
   End Sub
@@ -405,7 +365,7 @@ Public Class SlipTests
   ' Slip 10: the units book had no Cancel and no Delete.
   <Fact>
   Public Sub Units_book_cancels_an_entry_and_deletes_a_unit()
-    Dim o_Main As frm1 = Start()
+    Dim o_Main As frm1 = App.Start()
     Dim l_Seen As New Collections.Generic.List(Of String)
     Dim Rows = Function(f As frm_SPR_unit) String.Join(",", f.c_LV_Unit.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
     Ask(Sub() o_Main.menu_2_8.PerformClick(),
@@ -430,7 +390,7 @@ Public Class SlipTests
                   App.Yes)
     Assert.Equal({"-- False True True", "--,V", "-- "}, l_Seen.ToArray)
     Assert.Equal(" Точно удалить ? ", App.Messages(0))
-    Assert.Equal(1, CInt(Sql("SELECT Count(*) FROM Unit")))
+    Assert.Equal(1, CInt(App.Sql("SELECT Count(*) FROM Unit")))
   End Sub
 
 End Class
