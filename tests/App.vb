@@ -112,6 +112,18 @@ Friend Module App
     Assert.True(i_Left = 0, i_Left & " window(s) expected did not open; messages: " & String.Join(" | ", Messages))
   End Sub
 
+  ''' <summary>Runs a form's private event handler, for events with no click path (double-click, keys, a list's click).</summary>
+  Public Sub Raise(ByVal o_Form As Object, ByVal s_Handler As String, Optional ByVal e As EventArgs = Nothing)
+    o_Form.GetType.GetMethod(s_Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(o_Form, {o_Form, e})
+  End Sub
+
+  ''' <summary>Types a value into a box of a dialog and leaves it, as a user does.</summary>
+  Public Sub TypeInto(ByVal o_Box As TextBox, ByVal s_Text As String, ByVal o_Next As Control)
+    o_Box.Focus()
+    o_Box.Text = s_Text
+    o_Next.Focus()
+  End Sub
+
   Public ReadOnly Yes As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Yes
   Public ReadOnly Ok As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
 

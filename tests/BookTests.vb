@@ -17,16 +17,11 @@ Public Class BookTests
     o_Cmd.Connection = o_Old
   End Function
 
-  ''' <summary>Runs a form's private event handler (a list click or double-click has no other path).</summary>
-  Private Shared Sub Raise(ByVal o_Form As Form, ByVal s_Handler As String)
-    o_Form.GetType.GetMethod(s_Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(o_Form, {o_Form, Nothing})
-  End Sub
-
   ''' <summary>Focuses row i of a list, then runs the list's private handler, as a click on the row does.</summary>
   Private Shared Sub ClickRow(ByVal o_Form As Form, ByVal o_LV As ListView, ByVal i As Integer, ByVal s_Handler As String)
     o_LV.Items(i).Focused = True
     o_LV.Items(i).Selected = True
-    Raise(o_Form, s_Handler)
+    App.Raise(o_Form, s_Handler)
   End Sub
 
   Private Shared Function Column(ByVal o_LV As ListView, ByVal i_Col As Integer) As String
@@ -142,7 +137,7 @@ Public Class BookTests
                                                     f.c_CBx_Ksv.SelectedIndex = 2
                                                     s_Group2 = Column(f.c_LV_sv, 2)
                                                     ClickRow(f, f.c_LV_sv, 0, "c_LV_sv_MouseClick")
-                                                    App.Answering(Sub() Raise(f, "c_LV_sv_DoubleClick"),
+                                                    App.Answering(Sub() App.Raise(f, "c_LV_sv_DoubleClick"),
                                                            App.Dialog(Of frm_SPR_Sv_EDIT)(Sub(d)
                                                                                             d.c_tb_text.Text = "body length"
                                                                                             d.c_b_Y.PerformClick()

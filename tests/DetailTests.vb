@@ -64,13 +64,6 @@ Public Class DetailTests
                                           End Sub)
   End Function
 
-  ''' <summary>Types a value into a box of a dialog and leaves it, as a user does.</summary>
-  Private Shared Sub TypeInto(ByVal o_Box As TextBox, ByVal s_Text As String, ByVal o_Next As Control)
-    o_Box.Focus()
-    o_Box.Text = s_Text
-    o_Next.Focus()
-  End Sub
-
   ''' <summary>A new detail "R" + s_Name priced s_Price at the place "Склад", through c_Bt_Det_Add.</summary>
   Private Shared Sub AddDetail(ByVal o_Main As frm1, ByVal s_Name As String, ByVal s_Price As String)
     App.Answering(Sub() o_Main.c_Bt_Det_Add.PerformClick(),

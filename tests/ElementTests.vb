@@ -6,11 +6,6 @@ Imports Kurkulator
 ''' </summary>
 Public Class ElementTests
 
-  ''' <summary>Runs a private handler of a form that has no click path (double-click, mouse click).</summary>
-  Private Shared Sub Raise(ByVal o_Form As Form, ByVal s_Handler As String, ByVal e As EventArgs)
-    o_Form.GetType.GetMethod(s_Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(o_Form, {Nothing, e})
-  End Sub
-
   Private Shared ReadOnly e_Mouse As New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)
 
   ''' <summary>A category made through the tree's context menu, as a user makes the first one.</summary>
@@ -81,7 +76,7 @@ Public Class ElementTests
 
     ' Double-click on the row opens the same dialog on the stored element.
     Dim s_Shown As String = Nothing
-    App.Answering(Sub() Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty),
+    App.Answering(Sub() App.Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty),
            Sub(f)
              s_Shown = DirectCast(f, frm_ELEM_edit).c_tb_E_name.Text
              Fill("R1 4.7k", "carbon")(f)
@@ -127,7 +122,7 @@ Public Class ElementTests
 
   ''' <summary>A description typed in the note editor that the double-click handler opens.</summary>
   Private Shared Sub Note(ByVal o_Main As frm1, ByVal s_Handler As String, ByVal s_Text As String)
-    App.Answering(Sub() Raise(o_Main, s_Handler, EventArgs.Empty),
+    App.Answering(Sub() App.Raise(o_Main, s_Handler, EventArgs.Empty),
            App.Dialog(Of frm_NOTE_edit)(Sub(f)
                                           f.c_RT_edit.Text = s_Text
                                           f.Button2.PerformClick()
@@ -166,7 +161,7 @@ Public Class ElementTests
   ''' <summary>The marker dialog (mode 1): the second value clicked, then OK.</summary>
   Private Shared ReadOnly Mark As Action(Of Form) = App.Dialog(Of frm_Spr_uk)(Sub(f)
                                                                                  f.c_LV_UK.Items(1).Focused = True
-                                                                                 Raise(f, "c_LV_UK_MouseClick", e_Mouse)
+                                                                                 App.Raise(f, "c_LV_UK_MouseClick", e_Mouse)
                                                                                  f.c_Bt_OK.PerformClick()
                                                                                End Sub)
 
@@ -206,7 +201,7 @@ Public Class ElementTests
     App.Answering(Sub() o_Main.c_bt_el_sv_add.PerformClick(),
            App.Dialog(Of frm_SPR_Svoistva)(Sub(f)
                                              f.c_LV_sv.Items(0).Focused = True
-                                             Raise(f, "c_LV_sv_MouseClick", e_Mouse)
+                                             App.Raise(f, "c_LV_sv_MouseClick", e_Mouse)
                                              f.c_b_Y.PerformClick()
                                            End Sub))
     o_Main.c_LV_el_sv.Items(0).Focused = True
@@ -228,13 +223,13 @@ Public Class ElementTests
     Assert.Equal(1, CInt(App.Sql("SELECT Count(*) FROM Element_SV WHERE es_el_in = 1 AND es_sv_in = 1")))
     Assert.Equal("Vmax", o_Main.c_LV_el_sv.Items(0).SubItems(1).Text)
 
-    App.Answering(Sub() Raise(o_Main, "c_LV_el_sv_MouseDoubleClick", e_Mouse),
+    App.Answering(Sub() App.Raise(o_Main, "c_LV_el_sv_MouseDoubleClick", e_Mouse),
            App.Dialog(Of frm_SV_VAL_edit)(Values("10", "50.5", "100")))
     Assert.Equal(50.5, CDbl(App.Sql("SELECT es_val_x FROM Element_SV")))
     Assert.Equal("10 - 50,5 - 100", o_Main.c_LV_el_sv.Items(0).SubItems(2).Text)
 
     o_Main.c_LV_el_sv.Items(0).Focused = True
-    Raise(o_Main, "c_LV_el_sv_MouseClick", e_Mouse)
+    App.Raise(o_Main, "c_LV_el_sv_MouseClick", e_Mouse)
     App.Answering(Sub() o_Main.c_bt_el_sv_del.PerformClick(), App.Yes)
     Assert.Equal(0, CInt(App.Sql("SELECT Count(*) FROM Element_SV")))
     Assert.Equal(0, o_Main.c_LV_el_sv.Items.Count)
@@ -249,7 +244,7 @@ Public Class ElementTests
     Assert.Equal({"Введите наименование !", "ERR-009 - Дубликат. Элемент с таким наименованием существует."}, App.Messages)
 
     App.Answering(Sub() o_Main.c_Bt_El_add.PerformClick(), Fill("C1 100n", ""))
-    App.Answering(Sub() Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty),
+    App.Answering(Sub() App.Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty),
            Refused(Of frm_ELEM_edit)(Sub(f) Typed(f, "R1 10k", "renamed onto the other")))
     Assert.Equal({"ERR-009 - Дубликат. Элемент с таким наименованием существует."}, App.Messages)
 
@@ -269,7 +264,7 @@ Public Class ElementTests
   <Fact>
   Public Sub Value_dialog_refuses_text_and_misordered_range()
     Dim o_Main As frm1 = StartWithProperty()
-    App.Answering(Sub() Raise(o_Main, "c_LV_el_sv_MouseDoubleClick", e_Mouse),
+    App.Answering(Sub() App.Raise(o_Main, "c_LV_el_sv_MouseDoubleClick", e_Mouse),
            Refused(Of frm_SV_VAL_edit)(Values("60", "abc", "100"),
                                        Values("200", "", "100"),
                                        Values("10", "150", "100"),

@@ -40,17 +40,12 @@ Friend Module Pics
     Return s_Dir
   End Function
 
-  ''' <summary>Calls a form's private handler (for events with no click path: double-click, keys).</summary>
-  Public Sub Raise(ByVal o_Form As Object, ByVal s_Method As String, Optional ByVal o_Args As EventArgs = Nothing)
-    o_Form.GetType.GetMethod(s_Method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o_Form, {o_Form, If(o_Args, EventArgs.Empty)})
-  End Sub
-
   ''' <summary>Focuses the picker's row with this text and double-clicks it (or, b_Open False, clicks it).</summary>
   Public Sub Row(ByVal f As frm_OPEN_IMG, ByVal s_Text As String, Optional ByVal b_Open As Boolean = True)
     Dim o_It As ListViewItem = f.c_LV_FS.Items.Cast(Of ListViewItem).First(Function(i) i.Text = s_Text)
     o_It.Focused = True
     o_It.Selected = True
-    Raise(f, If(b_Open, "c_LV_FS_DoubleClick", "c_LV_FS_Click"))
+    App.Raise(f, If(b_Open, "c_LV_FS_DoubleClick", "c_LV_FS_Click"))
   End Sub
 
   ''' <summary>The first failure inside a dialog's answer or steps (they run from its message loop).</summary>
@@ -125,13 +120,13 @@ Public Class PictureTests
     Assert.NotNull(o_Main.c_Pic_SH.Image)
 
     ' caption: double-click the box, type, Enter
-    Raise(o_Main, "c_txt_SH_note_DoubleClick")
+    App.Raise(o_Main, "c_txt_SH_note_DoubleClick")
     o_Main.c_txt_SH_note.Text = "вид сверху"
-    Raise(o_Main, "c_txt_SH_note_KeyDown", New KeyEventArgs(Keys.Enter))
+    App.Raise(o_Main, "c_txt_SH_note_KeyDown", New KeyEventArgs(Keys.Enter))
     Assert.Equal("вид сверху", Sql("SELECT ish_note FROM Element_SH WHERE ish_el_in = 1 AND ish_nom = 2"))
 
     ' the viewer shows it with its caption
-    Answer(Sub() Raise(o_Main, "c_Pic_SH_DoubleClick"), Safe(Of frm_PIC_SHOW1)(
+    Answer(Sub() App.Raise(o_Main, "c_Pic_SH_DoubleClick"), Safe(Of frm_PIC_SHOW1)(
       Sub(f)
         Assert.NotNull(f.c_pb_Pic.Image)
         Assert.Equal("вид сверху", f.c_lb_PS_Note.Text)
@@ -201,12 +196,12 @@ Public Class PictureTests
     Assert.True(IO.File.Exists(App.Folder & "Database/db_FILES/DETAL_SH/" & s_File))
     Assert.NotNull(o_Main.c_Pic_DF.Image)
 
-    Raise(o_Main, "c_txt_DF_note_DoubleClick")
+    App.Raise(o_Main, "c_txt_DF_note_DoubleClick")
     o_Main.c_txt_DF_note.Text = "корпус"
-    Raise(o_Main, "c_txt_DF_note_KeyDown", New KeyEventArgs(Keys.Enter))
+    App.Raise(o_Main, "c_txt_DF_note_KeyDown", New KeyEventArgs(Keys.Enter))
     Assert.Equal("корпус", Sql("SELECT dsh_note FROM Detal_SH WHERE dsh_det_in = 1"))
 
-    Answer(Sub() Raise(o_Main, "c_Pic_DF_DoubleClick"), Safe(Of frm_PIC_SHOW1)(
+    Answer(Sub() App.Raise(o_Main, "c_Pic_DF_DoubleClick"), Safe(Of frm_PIC_SHOW1)(
       Sub(f)
         Assert.NotNull(f.c_pb_Pic.Image)
         Assert.Equal(s_File, f.c_lb_PS_Files.Text)
@@ -225,7 +220,7 @@ Public Class PictureTests
     Dim o_Main As frm1 = MainOnEL1()
     Dim Pick As Action(Of frm_SPR_korpus_2) = Sub(f)
                                                 f.c_LV_KORP.Items(0).Focused = True
-                                                Raise(f, "c_LV_KORP_Click")
+                                                App.Raise(f, "c_LV_KORP_Click")
                                               End Sub
     ' The book's own dialogs (picker, confirmation) open from its buttons, so its steps run Later, from
     ' its message loop, where the next answers reach them.
@@ -257,7 +252,7 @@ Public Class PictureTests
       End Sub))
     Assert.Equal("TO-92", Sql("SELECT det_krp FROM Detal WHERE det_in = 1"))
     Assert.NotNull(o_Main.c_pb_KRP.Image)
-    Answer(Sub() Raise(o_Main, "c_pb_KRP_DoubleClick"), Safe(Of frm_PIC_SHOW1)(
+    Answer(Sub() App.Raise(o_Main, "c_pb_KRP_DoubleClick"), Safe(Of frm_PIC_SHOW1)(
       Sub(f)
         Assert.NotNull(f.c_pb_Pic.Image)
         Assert.True(f.c_bt_PIC2.Visible)

@@ -8,11 +8,6 @@ Imports Kurkulator
 ''' </summary>
 Public Class SlipTests
 
-  ''' <summary>Runs a private handler of a form that has no click path (double-click, key, menu opening).</summary>
-  Private Shared Sub Raise(ByVal o_Form As Form, ByVal s_Handler As String, ByVal e As EventArgs)
-    o_Form.GetType.GetMethod(s_Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(o_Form, {Nothing, e})
-  End Sub
-
   ''' <summary>
   ''' App.Answering, then the program's dialogs are made anew: a dialog closed after ShowDialog is only
   ''' hidden, and App hands each window only once to an answer.
@@ -119,12 +114,6 @@ Public Class SlipTests
                                         End Sub)
   End Function
 
-  Private Shared Sub TypeInto(ByVal o_Box As TextBox, ByVal s_Text As String, ByVal o_Next As Control)
-    o_Box.Focus()
-    o_Box.Text = s_Text
-    o_Next.Focus()
-  End Sub
-
   ''' <summary>A new detail s_Name priced s_Price at the place "Склад", through c_Bt_Det_Add.</summary>
   Private Shared Sub AddDetail(ByVal o_Main As frm1, ByVal s_Name As String, ByVal s_Price As String)
     Ask(Sub() o_Main.c_Bt_Det_Add.PerformClick(),
@@ -167,15 +156,15 @@ Public Class SlipTests
     Dim o_Main As frm1 = StartWithElement()
     AddElement(o_Main, "B")
     SelectElement(o_Main, "R")
-    Ask(Sub() Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty), FillElement("A", "a note"))
+    Ask(Sub() App.Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty), FillElement("A", "a note"))
 
     SelectElement(o_Main, "B")
-    Ask(Sub() Raise(o_Main, "c_rt_EL_text_DoubleClick", EventArgs.Empty), Note("about B"))
+    Ask(Sub() App.Raise(o_Main, "c_rt_EL_text_DoubleClick", EventArgs.Empty), Note("about B"))
     Assert.Equal("about B", o_Main.c_rt_EL_text.Text)
     Assert.Equal("B|B note|about B", App.Sql("SELECT El_name || '|' || El_note || '|' || El_text FROM Element WHERE El_name <> 'A'"))
 
     SelectElement(o_Main, "A")
-    Ask(Sub() Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty), FillElement("A2", "a note"))
+    Ask(Sub() App.Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty), FillElement("A2", "a note"))
     Assert.Equal(1, CInt(App.Sql("SELECT Count(*) FROM Element WHERE El_name = 'A2' AND El_text <> 'about B'")))
   End Sub
 
@@ -187,9 +176,9 @@ Public Class SlipTests
     AddDetail(o_Main, "4k7", "3")
 
     SelectDetail(o_Main, 0)
-    Ask(Sub() Raise(o_Main, "c_rt_DET_text_DoubleClick", EventArgs.Empty), Note("first"))
+    Ask(Sub() App.Raise(o_Main, "c_rt_DET_text_DoubleClick", EventArgs.Empty), Note("first"))
     SelectDetail(o_Main, 1)
-    Ask(Sub() Raise(o_Main, "c_rt_DET_text_DoubleClick", EventArgs.Empty), Note("second"))
+    Ask(Sub() App.Raise(o_Main, "c_rt_DET_text_DoubleClick", EventArgs.Empty), Note("second"))
 
     Assert.Equal("10k|first", App.Sql("SELECT det_name2 || '|' || det_text FROM Detal WHERE det_in = 1"))
     Assert.Equal(2D, CDec(App.Sql("SELECT det_price FROM Detal WHERE det_in = 1")))
@@ -296,12 +285,12 @@ Public Class SlipTests
     Ask(Sub() o_Main.c_bt_el_sv_add.PerformClick(),
                   Later(Of frm_SPR_Svoistva)(Sub(f)
                                                     f.c_LV_sv.Items(0).Focused = True
-                                                    Raise(f, "c_LV_sv_MouseClick", e_Mouse)
+                                                    App.Raise(f, "c_LV_sv_MouseClick", e_Mouse)
                                                     f.c_b_Y.PerformClick()
                                                   End Sub))
     Dim SetValue = Sub(s_Value As String)
                      o_Main.c_LV_el_sv.Items(0).Focused = True
-                     Ask(Sub() Raise(o_Main, "c_LV_el_sv_MouseDoubleClick", e_Mouse),
+                     Ask(Sub() App.Raise(o_Main, "c_LV_el_sv_MouseDoubleClick", e_Mouse),
                                    Later(Of frm_SV_VAL_edit)(Sub(f)
                                                                     f.c_tb_VAL_x.Text = s_Value
                                                                     f.c_b_Y.PerformClick()
@@ -382,7 +371,7 @@ Public Class SlipTests
                                                 l_Seen.Add(Rows(f))
 
                                                 f.c_LV_Unit.Items(1).Focused = True
-                                                Raise(f, "c_LV_Unit_MouseClick", e_Mouse)
+                                                App.Raise(f, "c_LV_Unit_MouseClick", e_Mouse)
                                                 f.c_bt_Delete.PerformClick()
                                                 l_Seen.Add(Rows(f) & " " & f.c_tb_Usm.Text)
                                                 f.c_bt_Exit.PerformClick()
