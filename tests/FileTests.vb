@@ -44,7 +44,7 @@ Public Class FileTests
 
     ' a file from disk, chosen in the system's open dialog (under Mono a modal form of its own: its file
     ' name box gets the path, then its Open button), is copied into ELEMENT_FILES
-    Answer(Sub() o_Main.c_bt_el_File_add.PerformClick(), Safe(Of Form)(
+    App.Answering(Sub() o_Main.c_bt_el_File_add.PerformClick(), App.Dialog(Of Form)(
       Sub(f)
         f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = s_Doc
         CType(f.AcceptButton, Button).PerformClick()
@@ -54,7 +54,7 @@ Public Class FileTests
     Assert.Equal("%PDF-1.4", IO.File.ReadAllText(App.Folder & "Database/db_FILES/ELEMENT_FILES/" & s_File))
 
     ' a link with its comment
-    Answer(Sub() o_Main.c_bt_el_WWW_add.PerformClick(), Safe(Of frm_WWW_edit)(
+    App.Answering(Sub() o_Main.c_bt_el_WWW_add.PerformClick(), App.Dialog(Of frm_WWW_edit)(
       Sub(f)
         f.c_tb_URL.Text = "https://example.com/ds?a=1#p2"
         f.c_tb_URL_coment.Text = "сайт"
@@ -79,7 +79,7 @@ Public Class FileTests
 
     ' EL2 links EL1's file (frm_FILES_SEL lists other elements' files)
     SelectElement(o_Main, "EL2")
-    Answer(Sub() o_Main.c_bt_el_file_sel.PerformClick(), Safe(Of frm_FILES_SEL)(
+    App.Answering(Sub() o_Main.c_bt_el_file_sel.PerformClick(), App.Dialog(Of frm_FILES_SEL)(
       Sub(f)
         Assert.Equal(1, f.c_LV_FS.Items.Count)
         f.c_LV_FS.Items(0).Focused = True
@@ -89,7 +89,7 @@ Public Class FileTests
 
     ' EL2 lets go of it: the row goes, the file stays for EL1
     Focus(o_Main, "F")
-    Answer(Sub() o_Main.c_bt_el_File_del.PerformClick(), App.Yes)
+    App.Answering(Sub() o_Main.c_bt_el_File_del.PerformClick(), App.Yes)
     Assert.Equal(0, o_Main.c_LV_el_files.Items.Count)
     Assert.Equal(0L, CLng(Sql("SELECT Count(*) FROM Element_files WHERE ef_el_in = 2")))
     Assert.True(IO.File.Exists(App.Folder & "Database/db_FILES/ELEMENT_FILES/" & s_File))
@@ -98,7 +98,7 @@ Public Class FileTests
   <Fact>
   Public Sub Help_opens_the_shipped_pdf_or_says_it_is_missing()
     Dim o_Main As frm1 = App.Start()
-    Dim ar_Args() As String = Opened(Sub() Answer(Sub() o_Main.Menu_3_1.PerformClick()))
+    Dim ar_Args() As String = Opened(Sub() App.Answering(Sub() o_Main.Menu_3_1.PerformClick()))
     Assert.Single(ar_Args)
     Assert.True(IO.File.Exists(ar_Args(0)), ar_Args(0))
     Assert.EndsWith("Help/Help1.pdf", ar_Args(0))
@@ -107,7 +107,7 @@ Public Class FileTests
     Dim s_Help As String = App.Folder & "Help/Help1.pdf"
     IO.File.Move(s_Help, s_Help & ".away")
     Try
-      Answer(Sub() o_Main.Menu_3_1.PerformClick(), App.Ok)
+      App.Answering(Sub() o_Main.Menu_3_1.PerformClick(), App.Ok)
       Assert.StartsWith("Не найден файл: ", Assert.Single(App.Messages))
     Finally
       IO.File.Move(s_Help & ".away", s_Help)

@@ -48,53 +48,9 @@ Friend Module Pics
     App.Raise(f, If(b_Open, "c_LV_FS_DoubleClick", "c_LV_FS_Click"))
   End Sub
 
-  ''' <summary>The first failure inside a dialog's answer or steps (they run from its message loop).</summary>
-  Public Failure As Exception
-  Private ReadOnly ar_Answered As New Collections.Generic.List(Of Form)
-
-  ''' <summary>
-  ''' An answer like App.Dialog, but a failure in it is kept and its window closed, so the test fails
-  ''' (in Answer) instead of waiting on a window nobody closes.
-  ''' </summary>
-  Public Function Safe(Of T As Form)(ByVal act As Action(Of T)) As Action(Of Form)
-    Return Sub(f)
-             ar_Answered.Add(f)
-             Try
-               act(DirectCast(f, T))
-             Catch ex As Exception
-               If Failure Is Nothing Then Failure = ex
-               f.Close()
-             End Try
-           End Sub
-  End Function
-
-  ''' <summary>Steps to run from a dialog's own message loop, where the dialogs they open can be answered.</summary>
-  Public Sub Later(ByVal f As Form, ByVal act As Action)
-    f.BeginInvoke(Sub() Safe(Of Form)(Sub(x) act())(f))
-  End Sub
-
-  ''' <summary>
-  ''' App.Answering, then the failure kept by Safe or Later, if any. The program only hides some of its
-  ''' dialogs (frm_PIC_SHOW1, frm_FILES_SEL, frm_WWW_edit) and shows the same instance again, which
-  ''' App would not answer twice; so the answered ones are disposed, and the next is a new one.
-  ''' </summary>
-  Public Sub Answer(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form))
-    Failure = Nothing
-    Try
-      App.Answering(act, answers)
-    Catch ex As Exception When Failure IsNot Nothing
-    Finally
-      For Each o_Form As Form In ar_Answered
-        If Not o_Form.IsDisposed Then o_Form.Dispose()
-      Next
-      ar_Answered.Clear()
-    End Try
-    If Failure IsNot Nothing Then Throw New Exception("In a dialog: " & Failure.Message, Failure)
-  End Sub
-
   ''' <summary>An answer for frm_OPEN_IMG mode 1: from the drive list down to s_File's folder, then picks it.</summary>
   Public Function PickFromDisk(ByVal s_File As String) As Action(Of Form)
-    Return Safe(Of frm_OPEN_IMG)(
+    Return App.Dialog(Of frm_OPEN_IMG)(
       Sub(f)
         Row(f, IO.Directory.GetLogicalDrives()(0))
         For Each s_Part As String In IO.Path.GetDirectoryName(s_File).Split({IO.Path.DirectorySeparatorChar}, StringSplitOptions.RemoveEmptyEntries)
@@ -114,7 +70,7 @@ Public Class PictureTests
     Dim o_Main As frm1 = MainOnEL1()
     o_Main.c_TP_EL.SelectedTab = o_Main.t_TPE_2
     o_Main.c_bt_SH2.PerformClick()
-    Answer(Sub() o_Main.c_bt_SH_add.PerformClick(), PickFromDisk(IO.Path.Combine(s_Dir, "b.jpg")))
+    App.Answering(Sub() o_Main.c_bt_SH_add.PerformClick(), PickFromDisk(IO.Path.Combine(s_Dir, "b.jpg")))
     Dim s_File As String = Sql("SELECT ish_files FROM Element_SH WHERE ish_el_in = 1 AND ish_nom = 2")
     Assert.True(IO.File.Exists(App.Folder & "Database/db_FILES/ELEMENT_SH/" & s_File))
     Assert.NotNull(o_Main.c_Pic_SH.Image)
@@ -126,7 +82,7 @@ Public Class PictureTests
     Assert.Equal("вид сверху", Sql("SELECT ish_note FROM Element_SH WHERE ish_el_in = 1 AND ish_nom = 2"))
 
     ' the viewer shows it with its caption
-    Answer(Sub() App.Raise(o_Main, "c_Pic_SH_DoubleClick"), Safe(Of frm_PIC_SHOW1)(
+    App.Answering(Sub() App.Raise(o_Main, "c_Pic_SH_DoubleClick"), App.Dialog(Of frm_PIC_SHOW1)(
       Sub(f)
         Assert.NotNull(f.c_pb_Pic.Image)
         Assert.Equal("вид сверху", f.c_lb_PS_Note.Text)
@@ -136,7 +92,7 @@ Public Class PictureTests
     ' EL2 reuses EL1's picture (mode 2 lists the other elements' pictures)
     SelectElement(o_Main, "EL2")
     o_Main.c_bt_SH1.PerformClick()
-    Answer(Sub() o_Main.c_bt_SH_sel.PerformClick(), Safe(Of frm_OPEN_IMG)(
+    App.Answering(Sub() o_Main.c_bt_SH_sel.PerformClick(), App.Dialog(Of frm_OPEN_IMG)(
       Sub(f)
         Assert.Equal({"EL1"}, f.c_LV_FS.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         Row(f, "EL1", False)
@@ -149,7 +105,7 @@ Public Class PictureTests
     ' delete it from EL1; EL2 keeps the file
     SelectElement(o_Main, "EL1")
     o_Main.c_bt_SH2.PerformClick()
-    Answer(Sub() o_Main.c_bt_SH_del.PerformClick(), App.Yes)
+    App.Answering(Sub() o_Main.c_bt_SH_del.PerformClick(), App.Yes)
     Assert.Equal(0L, CLng(Sql("SELECT Count(*) FROM Element_SH WHERE ish_el_in = 1")))
     Assert.Null(o_Main.c_Pic_SH.Image)
     Assert.True(IO.File.Exists(App.Folder & "Database/db_FILES/ELEMENT_SH/" & s_File))
@@ -162,7 +118,7 @@ Public Class PictureTests
     Dim o_Main As frm1 = MainOnEL1()
     o_Main.c_TP_EL.SelectedTab = o_Main.t_TPE_2
     o_Main.c_bt_SH1.PerformClick()
-    Answer(Sub() o_Main.c_bt_SH_add.PerformClick(), Safe(Of frm_OPEN_IMG)(
+    App.Answering(Sub() o_Main.c_bt_SH_add.PerformClick(), App.Dialog(Of frm_OPEN_IMG)(
       Sub(f)
         Dim Names As Func(Of String()) = Function() f.c_LV_FS.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray
         Assert.Equal(IO.Directory.GetLogicalDrives(), Names())
@@ -191,7 +147,7 @@ Public Class PictureTests
     o_Main.c_LV_det.Items(0).Selected = True
     o_Main.c_TP_DET.SelectedTab = o_Main.t_TPD_4
     o_Main.c_bt_DF3.PerformClick()
-    Answer(Sub() o_Main.c_bt_DF_add.PerformClick(), PickFromDisk(IO.Path.Combine(s_Dir, "a.png")))
+    App.Answering(Sub() o_Main.c_bt_DF_add.PerformClick(), PickFromDisk(IO.Path.Combine(s_Dir, "a.png")))
     Dim s_File As String = Sql("SELECT dsh_files FROM Detal_SH WHERE dsh_det_in = 1 AND dsh_nom = 3")
     Assert.True(IO.File.Exists(App.Folder & "Database/db_FILES/DETAL_SH/" & s_File))
     Assert.NotNull(o_Main.c_Pic_DF.Image)
@@ -201,7 +157,7 @@ Public Class PictureTests
     App.Raise(o_Main, "c_txt_DF_note_KeyDown", New KeyEventArgs(Keys.Enter))
     Assert.Equal("корпус", Sql("SELECT dsh_note FROM Detal_SH WHERE dsh_det_in = 1"))
 
-    Answer(Sub() App.Raise(o_Main, "c_Pic_DF_DoubleClick"), Safe(Of frm_PIC_SHOW1)(
+    App.Answering(Sub() App.Raise(o_Main, "c_Pic_DF_DoubleClick"), App.Dialog(Of frm_PIC_SHOW1)(
       Sub(f)
         Assert.NotNull(f.c_pb_Pic.Image)
         Assert.Equal(s_File, f.c_lb_PS_Files.Text)
@@ -209,7 +165,7 @@ Public Class PictureTests
       End Sub))
 
     o_Main.c_bt_DF3.PerformClick()
-    Answer(Sub() o_Main.c_bt_DF_del.PerformClick(), App.Yes)
+    App.Answering(Sub() o_Main.c_bt_DF_del.PerformClick(), App.Yes)
     Assert.Equal(0L, CLng(Sql("SELECT Count(*) FROM Detal_SH")))
     Assert.False(IO.File.Exists(App.Folder & "Database/db_FILES/DETAL_SH/" & s_File))
   End Sub
@@ -222,11 +178,10 @@ Public Class PictureTests
                                                 f.c_LV_KORP.Items(0).Focused = True
                                                 App.Raise(f, "c_LV_KORP_Click")
                                               End Sub
-    ' The book's own dialogs (picker, confirmation) open from its buttons, so its steps run Later, from
-    ' its message loop, where the next answers reach them.
+    ' The book's own dialogs (picker, confirmation) open from its buttons and take the next answers.
     Dim ar_Seen As New Collections.Generic.List(Of Object)
-    Answer(Sub() o_Main.menu_2_1.PerformClick(), Safe(Of frm_SPR_korpus_2)(
-      Sub(f) Later(f, Sub()
+    App.Answering(Sub() o_Main.menu_2_1.PerformClick(), App.Dialog(Of frm_SPR_korpus_2)(
+      Sub(f)
                              f.c_bt_KRP_new.PerformClick()
                              f.c_tb_Name_1.Text = "TO-92"
                              f.c_bt_SK_sel.PerformClick()
@@ -237,7 +192,7 @@ Public Class PictureTests
                              f.c_bt_SK_sel.PerformClick()
                              ar_Seen.AddRange({f.c_Pic_s.Image IsNot Nothing, f.c_Lb_FNs.Text, f.c_Lb_FNb.Text})
                              f.c_bt_SK_exit.PerformClick()
-                           End Sub)),
+                           End Sub),
       PickFromDisk(IO.Path.Combine(s_Dir, "a.png")), PickFromDisk(IO.Path.Combine(s_Dir, "b.jpg")))
     Assert.Equal({True, "k_1_K0.png", "k_1_K1.jpg"}, ar_Seen)
     Assert.True(IO.File.Exists(App.Folder & "Database/Korpus/Korp_img/k_1_K0.png"))
@@ -245,14 +200,14 @@ Public Class PictureTests
 
     ' the detail takes the enclosure (SK_Reg 1), shows its picture, and the viewer shows both
     o_Main.c_TP_DET.SelectedTab = o_Main.t_TPD_2
-    Answer(Sub() o_Main.c_bt_KRP_sel.PerformClick(), Safe(Of frm_SPR_korpus_2)(
+    App.Answering(Sub() o_Main.c_bt_KRP_sel.PerformClick(), App.Dialog(Of frm_SPR_korpus_2)(
       Sub(f)
         Pick(f)
         f.c_bt_SK_sel.PerformClick()
       End Sub))
     Assert.Equal("TO-92", Sql("SELECT det_krp FROM Detal WHERE det_in = 1"))
     Assert.NotNull(o_Main.c_pb_KRP.Image)
-    Answer(Sub() App.Raise(o_Main, "c_pb_KRP_DoubleClick"), Safe(Of frm_PIC_SHOW1)(
+    App.Answering(Sub() App.Raise(o_Main, "c_pb_KRP_DoubleClick"), App.Dialog(Of frm_PIC_SHOW1)(
       Sub(f)
         Assert.NotNull(f.c_pb_Pic.Image)
         Assert.True(f.c_bt_PIC2.Visible)
@@ -262,14 +217,14 @@ Public Class PictureTests
       End Sub))
 
     ' remove the small picture again: the file goes with it, and the detail shows none
-    Answer(Sub() o_Main.menu_2_1.PerformClick(), Safe(Of frm_SPR_korpus_2)(
-      Sub(f) Later(f, Sub()
+    App.Answering(Sub() o_Main.menu_2_1.PerformClick(), App.Dialog(Of frm_SPR_korpus_2)(
+      Sub(f)
                              Pick(f)
                              f.c_bt_KrpEdit.PerformClick()
                              f.c_bt_DelPic_0.PerformClick()
                              f.c_bt_SK_sel.PerformClick()
                              f.c_bt_SK_exit.PerformClick()
-                           End Sub)), App.Yes)
+                           End Sub), App.Yes)
     Assert.False(IO.File.Exists(App.Folder & "Database/Korpus/Korp_img/k_1_K0.png"))
     Assert.Null(o_Main.c_pb_KRP.Image)
   End Sub

@@ -8,45 +8,6 @@ Imports Kurkulator
 ''' </summary>
 Public Class SlipTests
 
-  ''' <summary>
-  ''' App.Answering, then the program's dialogs are made anew: a dialog closed after ShowDialog is only
-  ''' hidden, and App hands each window only once to an answer.
-  ''' </summary>
-  Private Shared Sub Ask(ByVal act As Action, ByVal ParamArray answers() As Action(Of Form))
-    o_Error = Nothing
-    Try
-      App.Answering(act, answers)
-    Finally
-      Anew()
-    End Try
-    If o_Error IsNot Nothing Then Throw New Exception("In a dialog: " & o_Error.Message, o_Error)
-  End Sub
-
-  Private Shared o_Error As Exception
-
-  ''' <summary>
-  ''' An answer for a dialog that itself opens modal windows: it runs from the dialog's message loop,
-  ''' not inside App's timer tick (Mono raises no tick while one runs), so those windows are answered too.
-  ''' </summary>
-  Private Shared Function Later(Of T As Form)(ByVal act As Action(Of T)) As Action(Of Form)
-    Return Sub(f) f.BeginInvoke(New MethodInvoker(Sub()
-                                                    Try
-                                                      act(DirectCast(f, T))
-                                                    Catch ex As Exception
-                                                      o_Error = ex
-                                                      f.Close()
-                                                    End Try
-                                                  End Sub))
-  End Function
-
-  Private Shared Sub Anew()
-    With Kurkulator.My.MyProject.Forms
-      .frm_ELEM_edit = Nothing : .frm_NOTE_edit = Nothing : .frm_DETAL_edit = Nothing : .frm_TREE_select = Nothing
-      .frm_DETAL_ex = Nothing : .frm_TV_Edit = Nothing : .frm_SV_VAL_edit = Nothing : .frm_SPR_Svoistva = Nothing
-      .frm_Spr_uk = Nothing : .frm_Spr_UK_edit = Nothing : .frm_DETAL_log = Nothing : .frm_SPR_unit = Nothing
-    End With
-  End Sub
-
   Private Shared ReadOnly e_Mouse As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
 
   Private Shared Function FindNode(ByVal o_Nodes As TreeNodeCollection, ByVal s_Text As String) As TreeNode
@@ -60,7 +21,7 @@ Public Class SlipTests
 
   ''' <summary>A category made through the tree's context menu, under the selected one when s_Parent is given.</summary>
   Private Shared Sub NewCategory(ByVal o_Main As frm1, ByVal s_Name As String, Optional ByVal s_Parent As String = Nothing)
-    Ask(Sub() TreeMenu(o_Main, o_Main.c_tv_1, If(s_Parent Is Nothing, Nothing, FindNode(o_Main.c_tv_1.Nodes, s_Parent)), o_Main.KM_TR_new),
+    App.Answering(Sub() TreeMenu(o_Main, o_Main.c_tv_1, If(s_Parent Is Nothing, Nothing, FindNode(o_Main.c_tv_1.Nodes, s_Parent)), o_Main.KM_TR_new),
                   App.Dialog(Of frm_TV_Edit)(Sub(f)
                                                f.c_tb_node.Text = s_Name
                                                f.c_bt_ESave.PerformClick()
@@ -85,7 +46,7 @@ Public Class SlipTests
   End Function
 
   Private Shared Sub AddElement(ByVal o_Main As frm1, ByVal s_Name As String)
-    Ask(Sub() o_Main.c_Bt_El_add.PerformClick(), FillElement(s_Name, s_Name & " note"))
+    App.Answering(Sub() o_Main.c_Bt_El_add.PerformClick(), FillElement(s_Name, s_Name & " note"))
   End Sub
 
   ''' <summary>Fresh databases, a category "R" with the place "Склад", and one element "R" selected.</summary>
@@ -116,8 +77,8 @@ Public Class SlipTests
 
   ''' <summary>A new detail s_Name priced s_Price at the place "Склад", through c_Bt_Det_Add.</summary>
   Private Shared Sub AddDetail(ByVal o_Main As frm1, ByVal s_Name As String, ByVal s_Price As String)
-    Ask(Sub() o_Main.c_Bt_Det_Add.PerformClick(),
-                  Later(Of frm_DETAL_edit)(Sub(f)
+    App.Answering(Sub() o_Main.c_Bt_Det_Add.PerformClick(),
+                  App.Dialog(Of frm_DETAL_edit)(Sub(f)
                                                   TypeInto(f.c_tb_DET_name, s_Name, f.c_tb_D_note)
                                                   TypeInto(f.c_tb_D_price, s_Price, f.c_tb_Korp)
                                                   f.c_bt_Tree_SEL.PerformClick()
@@ -132,7 +93,7 @@ Public Class SlipTests
 
   ''' <summary>The quantity dialog (c_Bt_Det_cnt, det_exe 0) on the selected detail: steps clicked, then Save.</summary>
   Private Shared Sub ChangeCount(ByVal o_Main As frm1, ByVal ParamArray ar_Steps() As Func(Of frm_DETAL_ex, Button))
-    Ask(Sub() o_Main.c_Bt_Det_cnt.PerformClick(),
+    App.Answering(Sub() o_Main.c_Bt_Det_cnt.PerformClick(),
                   App.Dialog(Of frm_DETAL_ex)(Sub(f)
                                                 For Each o_Step In ar_Steps
                                                   o_Step(f).PerformClick()
@@ -156,15 +117,15 @@ Public Class SlipTests
     Dim o_Main As frm1 = StartWithElement()
     AddElement(o_Main, "B")
     SelectElement(o_Main, "R")
-    Ask(Sub() App.Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty), FillElement("A", "a note"))
+    App.Answering(Sub() App.Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty), FillElement("A", "a note"))
 
     SelectElement(o_Main, "B")
-    Ask(Sub() App.Raise(o_Main, "c_rt_EL_text_DoubleClick", EventArgs.Empty), Note("about B"))
+    App.Answering(Sub() App.Raise(o_Main, "c_rt_EL_text_DoubleClick", EventArgs.Empty), Note("about B"))
     Assert.Equal("about B", o_Main.c_rt_EL_text.Text)
     Assert.Equal("B|B note|about B", App.Sql("SELECT El_name || '|' || El_note || '|' || El_text FROM Element WHERE El_name <> 'A'"))
 
     SelectElement(o_Main, "A")
-    Ask(Sub() App.Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty), FillElement("A2", "a note"))
+    App.Answering(Sub() App.Raise(o_Main, "c_LV_elem_DoubleClick", EventArgs.Empty), FillElement("A2", "a note"))
     Assert.Equal(1, CInt(App.Sql("SELECT Count(*) FROM Element WHERE El_name = 'A2' AND El_text <> 'about B'")))
   End Sub
 
@@ -176,9 +137,9 @@ Public Class SlipTests
     AddDetail(o_Main, "4k7", "3")
 
     SelectDetail(o_Main, 0)
-    Ask(Sub() App.Raise(o_Main, "c_rt_DET_text_DoubleClick", EventArgs.Empty), Note("first"))
+    App.Answering(Sub() App.Raise(o_Main, "c_rt_DET_text_DoubleClick", EventArgs.Empty), Note("first"))
     SelectDetail(o_Main, 1)
-    Ask(Sub() App.Raise(o_Main, "c_rt_DET_text_DoubleClick", EventArgs.Empty), Note("second"))
+    App.Answering(Sub() App.Raise(o_Main, "c_rt_DET_text_DoubleClick", EventArgs.Empty), Note("second"))
 
     Assert.Equal("10k|first", App.Sql("SELECT det_name2 || '|' || det_text FROM Detal WHERE det_in = 1"))
     Assert.Equal(2D, CDec(App.Sql("SELECT det_price FROM Detal WHERE det_in = 1")))
@@ -198,7 +159,7 @@ Public Class SlipTests
     o_Main.c_CBox1.Checked = True
     SelectCategory(o_Main, "Q")
     SelectCategory(o_Main, "P")
-    Ask(Sub() TreeMenu(o_Main, o_Main.c_tv_1, FindNode(o_Main.c_tv_1.Nodes, "P"), o_Main.KM_TR_del), App.Yes, App.Yes)
+    App.Answering(Sub() TreeMenu(o_Main, o_Main.c_tv_1, FindNode(o_Main.c_tv_1.Nodes, "P"), o_Main.KM_TR_del), App.Yes, App.Yes)
 
     Assert.Equal(" Удалить категорию P ??? ", App.Messages(1))
     Assert.Equal("Q", App.Sql("SELECT group_concat(Tr_name) FROM Tree WHERE Tr_in_parent >= 0"))
@@ -221,7 +182,7 @@ Public Class SlipTests
     Assert.Equal("Расход. Деталь(пакет) : N 1 {R10k} -3", App.Sql("SELECT dl_zap FROM Detal_LOG ORDER BY dl_in DESC"))
 
     Dim l_Shown As New Collections.Generic.List(Of String)
-    Ask(Sub() o_Main.c_Bt_Det_Gurnal.PerformClick(),
+    App.Answering(Sub() o_Main.c_Bt_Det_Gurnal.PerformClick(),
                   App.Dialog(Of frm_DETAL_log)(Sub(f)
                                                  Try
                                                    l_Shown.Add(f.c_BT_fin.Text & " " & f.c_LV_log.Items.Count)
@@ -244,7 +205,7 @@ Public Class SlipTests
     App.Sql("INSERT INTO Detal_LOG (dl_in, dl_time, dl_type, dl_zap) WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 10001) SELECT i, Now(), 3, 'x' FROM n")
 
     Kurkulator.My.MyProject.Forms.frm1 = Nothing
-    Ask(Sub() Kurkulator.My.MyProject.Forms.frm1.Show(), App.Ok, App.Ok)
+    App.Answering(Sub() Kurkulator.My.MyProject.Forms.frm1.Show(), App.Ok, App.Ok)
 
     Assert.Equal("Переполнение журнала! Удалено 200 записей.", App.Messages(1))
     Assert.Equal(9802, CInt(App.Sql("SELECT Count(*) FROM Detal_LOG")))
@@ -282,16 +243,16 @@ Public Class SlipTests
     o_Main.c_TP_EL.SelectedTab = o_Main.t_TPE_3
     Application.DoEvents()
 
-    Ask(Sub() o_Main.c_bt_el_sv_add.PerformClick(),
-                  Later(Of frm_SPR_Svoistva)(Sub(f)
+    App.Answering(Sub() o_Main.c_bt_el_sv_add.PerformClick(),
+                  App.Dialog(Of frm_SPR_Svoistva)(Sub(f)
                                                     f.c_LV_sv.Items(0).Focused = True
                                                     App.Raise(f, "c_LV_sv_MouseClick", e_Mouse)
                                                     f.c_b_Y.PerformClick()
                                                   End Sub))
     Dim SetValue = Sub(s_Value As String)
                      o_Main.c_LV_el_sv.Items(0).Focused = True
-                     Ask(Sub() App.Raise(o_Main, "c_LV_el_sv_MouseDoubleClick", e_Mouse),
-                                   Later(Of frm_SV_VAL_edit)(Sub(f)
+                     App.Answering(Sub() App.Raise(o_Main, "c_LV_el_sv_MouseDoubleClick", e_Mouse),
+                                   App.Dialog(Of frm_SV_VAL_edit)(Sub(f)
                                                                     f.c_tb_VAL_x.Text = s_Value
                                                                     f.c_b_Y.PerformClick()
                                                                     If f.Visible Then f.Close()
@@ -315,8 +276,8 @@ Public Class SlipTests
                                                                              f.c_b_Y.PerformClick()
                                                                            End Sub)
     Dim s_Order As String = ""
-    Ask(Sub() o_Main.menu_2_2.PerformClick(),
-                  Later(Of frm_Spr_uk)(Sub(f)
+    App.Answering(Sub() o_Main.menu_2_2.PerformClick(),
+                  App.Dialog(Of frm_Spr_uk)(Sub(f)
                                               For i = 1 To 3
                                                 f.c_b_ADD.PerformClick()
                                                 Kurkulator.My.MyProject.Forms.frm_Spr_UK_edit = Nothing
@@ -337,7 +298,7 @@ Public Class SlipTests
   Public Sub Detail_list_shows_the_marker_columns_that_are_switched_on()
     Dim o_Main As frm1 = App.Start()
     For Each o_Menu As ToolStripMenuItem In {o_Main.menu_2_4, o_Main.menu_2_5}
-      Ask(Sub() o_Menu.PerformClick(),
+      App.Answering(Sub() o_Menu.PerformClick(),
                     App.Dialog(Of frm_Spr_uk)(Sub(f)
                                                 f.c_tb_UK_Name.Text = "Цвет"
                                                 f.c_cb_UK_set.Checked = True
@@ -357,8 +318,8 @@ Public Class SlipTests
     Dim o_Main As frm1 = App.Start()
     Dim l_Seen As New Collections.Generic.List(Of String)
     Dim Rows = Function(f As frm_SPR_unit) String.Join(",", f.c_LV_Unit.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
-    Ask(Sub() o_Main.menu_2_8.PerformClick(),
-                  Later(Of frm_SPR_unit)(Sub(f)
+    App.Answering(Sub() o_Main.menu_2_8.PerformClick(),
+                  App.Dialog(Of frm_SPR_unit)(Sub(f)
                                                 f.c_bt_New.PerformClick()
                                                 f.c_tb_Usm.Text = "V"
                                                 f.c_bt_Cancel.PerformClick()
