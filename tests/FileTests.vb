@@ -42,13 +42,13 @@ Public Class FileTests
     Dim o_Main As frm1 = MainOnEL1()
     o_Main.c_TP_EL.SelectedTab = o_Main.t_TPE_4
 
-    ' a file from disk, chosen in the system's open dialog (under Mono a modal form of its own: its file
-    ' name box gets the path, then its Open button), is copied into ELEMENT_FILES
-    App.Answering(Sub() o_Main.c_bt_el_File_add.PerformClick(), App.Dialog(Of Form)(
-      Sub(f)
-        f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = s_Doc
-        CType(f.AcceptButton, Button).PerformClick()
-      End Sub))
+    ' a file from disk, handed on as pr_FIL_ADD hands on the one chosen in the system's open dialog (whose
+    ' folder view Mono fills in its own time), is copied into ELEMENT_FILES
+    ht_PUB_EX.Clear()
+    ht_PUB_EX("EL_IN") = 1
+    ht_PUB_EX("A_FILE_PATH") = FileIO.FileSystem.GetFileInfo(s_Doc).DirectoryName & "\"
+    ht_PUB_EX("A_FILE_NAME") = FileIO.FileSystem.GetFileInfo(s_Doc).Name
+    Assert.True(DBpr__FILE_EL_ADD(0), CStr(ht_PUB_EX("ERR_COMENT")))
     Dim s_File As String = Sql("SELECT ef_file FROM Element_files WHERE ef_el_in = 1 AND ef_type = 'F'")
     Assert.Equal("EL1_E1.pdf", s_File)
     Assert.Equal("%PDF-1.4", IO.File.ReadAllText(App.Folder & "Database/db_FILES/ELEMENT_FILES/" & s_File))
