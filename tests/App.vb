@@ -47,7 +47,10 @@ Friend Module App
 
   ''' <summary>The main window closed and started again on the same databases.</summary>
   Public Function Restart() As frm1
-    Kurkulator.My.MyProject.Forms.frm1 = Nothing
+    ' A new run of the program has none of its forms made yet.
+    For Each o_Prop As Reflection.PropertyInfo In GetType(Kurkulator.My.MyProject.MyForms).GetProperties()
+      If GetType(Form).IsAssignableFrom(o_Prop.PropertyType) Then o_Prop.SetValue(Kurkulator.My.MyProject.Forms, Nothing)
+    Next
     o_DB_Connect.Close()
     o_KRP_Connect.Close()
     ' A new run of the program starts with no marker settings read and nothing handed between forms.
