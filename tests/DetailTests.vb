@@ -1,5 +1,48 @@
 Imports Kurkulator
 
+''' <summary>Detail steps as a user takes them from the main window, shared by the detail and slip tests.</summary>
+Friend Module DetailSteps
+  ''' <summary>The answer for frm_TREE_select: picks the node of that name and saves.</summary>
+  Public Function PickPlace(ByVal s_Name As String) As Action(Of Form)
+    Return App.Dialog(Of frm_TREE_select)(Sub(f)
+                                            f.c_tv_Kat_S.ExpandAll()
+                                            Dim o_Node As TreeNode = f.c_tv_Kat_S.Nodes.Find("n" & CStr(App.Sql("SELECT tr_in FROM Tree2 WHERE tr_name = ?", s_Name)), True)(0)
+                                            f.c_tv_Kat_S.SelectedNode = o_Node
+                                            f.c_bt_ESave.PerformClick()
+                                          End Sub)
+  End Function
+
+  ''' <summary>A new detail "R" + s_Name priced s_Price at the place "Склад", through c_Bt_Det_Add.</summary>
+  Public Sub AddDetail(ByVal o_Main As frm1, ByVal s_Name As String, ByVal s_Price As String)
+    App.Answering(Sub() o_Main.c_Bt_Det_Add.PerformClick(),
+                  App.Dialog(Of frm_DETAL_edit)(Sub(f)
+                                                  TypeInto(f.c_tb_DET_name, s_Name, f.c_tb_D_note)
+                                                  TypeInto(f.c_tb_D_price, s_Price, f.c_tb_Korp)
+                                                  f.c_bt_Tree_SEL.PerformClick()
+                                                  f.c_bt_ESave.PerformClick()
+                                                End Sub),
+                  PickPlace("Склад"))
+  End Sub
+
+  ''' <summary>Quantity dialog (c_Bt_Det_cnt) on the selected detail: the step buttons clicked, then Save.</summary>
+  Public Sub Receive(ByVal o_Main As frm1, ByVal ParamArray ar_Steps() As Func(Of frm_DETAL_ex, Button))
+    App.Answering(Sub() o_Main.c_Bt_Det_cnt.PerformClick(),
+                  App.Dialog(Of frm_DETAL_ex)(Sub(f)
+                                                For Each o_Step In ar_Steps
+                                                  o_Step(f).PerformClick()
+                                                Next
+                                                f.c_bt_ESave.PerformClick()
+                                              End Sub))
+  End Sub
+
+  Public Sub SelectDetail(ByVal o_Main As frm1, ByVal i_Row As Integer)
+    o_Main.c_LV_det.Focus()
+    o_Main.c_LV_det.Items(i_Row).Focused = True
+    o_Main.c_LV_det.Items(i_Row).Selected = True
+    Application.DoEvents()
+  End Sub
+End Module
+
 ''' <summary>
 ''' Details (stock batches) of an element and their journal, run from the main window as a user does:
 ''' a category, an element and the details are made through the program's own routines and dialogs.
@@ -53,46 +96,6 @@ Public Class DetailTests
     Assert.Equal(1, o_Main.c_LV_elem.Items.Count)
     Return o_Main
   End Function
-
-  ''' <summary>The answer for frm_TREE_select: picks the node of that name and saves.</summary>
-  Private Shared Function PickPlace(ByVal s_Name As String) As Action(Of Form)
-    Return App.Dialog(Of frm_TREE_select)(Sub(f)
-                                            f.c_tv_Kat_S.ExpandAll()
-                                            Dim o_Node As TreeNode = f.c_tv_Kat_S.Nodes.Find("n" & CStr(App.Sql("SELECT tr_in FROM Tree2 WHERE tr_name = ?", s_Name)), True)(0)
-                                            f.c_tv_Kat_S.SelectedNode = o_Node
-                                            f.c_bt_ESave.PerformClick()
-                                          End Sub)
-  End Function
-
-  ''' <summary>A new detail "R" + s_Name priced s_Price at the place "Склад", through c_Bt_Det_Add.</summary>
-  Private Shared Sub AddDetail(ByVal o_Main As frm1, ByVal s_Name As String, ByVal s_Price As String)
-    App.Answering(Sub() o_Main.c_Bt_Det_Add.PerformClick(),
-                  App.Dialog(Of frm_DETAL_edit)(Sub(f)
-                                                  TypeInto(f.c_tb_DET_name, s_Name, f.c_tb_D_note)
-                                                  TypeInto(f.c_tb_D_price, s_Price, f.c_tb_Korp)
-                                                  f.c_bt_Tree_SEL.PerformClick()
-                                                  f.c_bt_ESave.PerformClick()
-                                                End Sub),
-                  PickPlace("Склад"))
-  End Sub
-
-  ''' <summary>Quantity dialog (c_Bt_Det_cnt) on the selected detail: the step buttons clicked, then Save.</summary>
-  Private Shared Sub Receive(ByVal o_Main As frm1, ByVal ParamArray ar_Steps() As Func(Of frm_DETAL_ex, Button))
-    App.Answering(Sub() o_Main.c_Bt_Det_cnt.PerformClick(),
-                  App.Dialog(Of frm_DETAL_ex)(Sub(f)
-                                                For Each o_Step In ar_Steps
-                                                  o_Step(f).PerformClick()
-                                                Next
-                                                f.c_bt_ESave.PerformClick()
-                                              End Sub))
-  End Sub
-
-  Private Shared Sub SelectDetail(ByVal o_Main As frm1, ByVal i_Row As Integer)
-    o_Main.c_LV_det.Focus()
-    o_Main.c_LV_det.Items(i_Row).Focused = True
-    o_Main.c_LV_det.Items(i_Row).Selected = True
-    Application.DoEvents()
-  End Sub
 
   Private Shared Sub DoubleClickDetail(ByVal o_Main As frm1)
     GetType(frm1).GetMethod("c_LV_det_DoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(o_Main, {o_Main.c_LV_det, EventArgs.Empty})

@@ -75,41 +75,6 @@ Public Class SlipTests
                                         End Sub)
   End Function
 
-  ''' <summary>A new detail s_Name priced s_Price at the place "Склад", through c_Bt_Det_Add.</summary>
-  Private Shared Sub AddDetail(ByVal o_Main As frm1, ByVal s_Name As String, ByVal s_Price As String)
-    App.Answering(Sub() o_Main.c_Bt_Det_Add.PerformClick(),
-                  App.Dialog(Of frm_DETAL_edit)(Sub(f)
-                                                  TypeInto(f.c_tb_DET_name, s_Name, f.c_tb_D_note)
-                                                  TypeInto(f.c_tb_D_price, s_Price, f.c_tb_Korp)
-                                                  f.c_bt_Tree_SEL.PerformClick()
-                                                  f.c_bt_ESave.PerformClick()
-                                                End Sub),
-                  App.Dialog(Of frm_TREE_select)(Sub(f)
-                                                   f.c_tv_Kat_S.ExpandAll()
-                                                   f.c_tv_Kat_S.SelectedNode = FindNode(f.c_tv_Kat_S.Nodes, "Склад")
-                                                   f.c_bt_ESave.PerformClick()
-                                                 End Sub))
-  End Sub
-
-  ''' <summary>The quantity dialog (c_Bt_Det_cnt, det_exe 0) on the selected detail: steps clicked, then Save.</summary>
-  Private Shared Sub ChangeCount(ByVal o_Main As frm1, ByVal ParamArray ar_Steps() As Func(Of frm_DETAL_ex, Button))
-    App.Answering(Sub() o_Main.c_Bt_Det_cnt.PerformClick(),
-                  App.Dialog(Of frm_DETAL_ex)(Sub(f)
-                                                For Each o_Step In ar_Steps
-                                                  o_Step(f).PerformClick()
-                                                Next
-                                                f.c_bt_ESave.PerformClick()
-                                              End Sub))
-  End Sub
-
-  Private Shared Sub SelectDetail(ByVal o_Main As frm1, ByVal i_Row As Integer)
-    o_Main.c_LV_det.Focus()
-    o_Main.c_LV_det.Items(i_Row).Focused = True
-    o_Main.c_LV_det.Items(i_Row).Selected = True
-    Application.DoEvents()
-  End Sub
-
-  ''' <summary>App.Start with the shared tables and marker settings empty, as in a new run of the program.</summary>
   ' Slip 1: the description save took the keys an element edit had left in ht_PUB_EX, and the
   ' element edit took those a description save had left.
   <Fact>
@@ -173,8 +138,8 @@ Public Class SlipTests
   Public Sub Issue_is_journaled_with_its_amount_and_the_journal_filters_combine()
     Dim o_Main As frm1 = StartWithElement()
     AddDetail(o_Main, "10k", "2")
-    ChangeCount(o_Main, Function(f) f.bt_Pl_10)
-    ChangeCount(o_Main, Function(f) f.bt_Min_1, Function(f) f.bt_Min_1, Function(f) f.bt_Min_1)
+    Receive(o_Main, Function(f) f.bt_Pl_10)
+    Receive(o_Main, Function(f) f.bt_Min_1, Function(f) f.bt_Min_1, Function(f) f.bt_Min_1)
 
     Assert.Equal("7", o_Main.c_LV_det.Items(0).SubItems(2).Text)
     Assert.Equal(4, CInt(App.Sql("SELECT dl_type FROM Detal_LOG ORDER BY dl_in DESC")))
@@ -217,7 +182,7 @@ Public Class SlipTests
   Public Sub Element_cost_of_1000_or_more_is_saved()
     Dim o_Main As frm1 = StartWithElement()
     AddDetail(o_Main, "10k", "12,5")
-    ChangeCount(o_Main, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10,
+    Receive(o_Main, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10,
                 Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10, Function(f) f.bt_Pl_10)
 
     Assert.Equal(1250D, CDec(App.Sql("SELECT el_cost FROM Element")))
