@@ -363,7 +363,7 @@ Partial Module DB_exe
 
     End Sub
     ''' <summary>
-    ''' Replaces the set of markers linked to item MR_ED_IN. It reads codes from keys MR_1_IN ..
+    ''' Replaces the values of marker MR_UN linked to item MR_ED_IN. It reads codes from keys MR_1_IN ..
     ''' MR_&lt;MR_Count&gt;_IN and inserts one row per key that is present.
     ''' </summary>
     Function DBpr__MR_SPR_SELECT(ByVal sh_EXP1 As Int16) As Boolean
@@ -422,13 +422,17 @@ Partial Module DB_exe
 
 
             EX_SQLtxt = "DELETE FROM " & ht_PUB_EX("MR_VAL_TABL") &
-                        " WHERE ed_in = " & CLng(ht_PUB_EX("MR_ED_IN"))
+                        " WHERE ed_in = " & CLng(ht_PUB_EX("MR_ED_IN")) &
+                        " AND mr_in IN (SELECT m_in FROM " & ht_PUB_EX("MR_SPR_TABL") & " WHERE m_un = ?)"
 
-            ' All earlier links for the item are deleted first, so the saved set is exactly the
-            ' markers passed in, and MR_Count = 0 clears the item.
+            ' The item's earlier links to values of this marker (MR_UN) are deleted first, so the
+            ' saved set is exactly the markers passed in, MR_Count = 0 clears this marker, and the
+            ' other marker sharing the link table keeps its links.
             EX_command_1.CommandText = EX_SQLtxt
+            EX_PRM_set(ht_PUB_EX("MR_UN").ToString)
 
             i_Rec_cnt = EX_command_1.ExecuteNonQuery  'Выполним
+            EX_command_1.Parameters.Clear()
 
             DB__LOG_FILE_WriteText(3, ht_PUB_EX("MR_VAL_TABL"), _
                "Delete record - ", i_Rec_cnt.ToString)

@@ -182,7 +182,7 @@ Partial Public Class frm1
             Me.col_EL_PAGE_BUT("P0").Visible = True
         End If
 
-        Me.col_EL_PAGE_BUT("P10").Visible = Me.col_EL_PAGE_BUT("P6").Visible
+        Me.col_EL_PAGE_BUT("P10").Visible = (i1_0 + 7 < Me.i_EL_PAGE_count)
 
         ' Активируем текущую
         Me.col_EL_PAGE_BUT("P" & CStr(Me.i_EL_PAGE_sel - (i1_0 - 1))).BackColor = Color.Yellow

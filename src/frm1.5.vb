@@ -68,7 +68,7 @@ Partial Public Class frm1
                 db_KRP_Reader = db_KRP_Command.ExecuteReader
                 If db_KRP_Reader.Read Then
                     If IsDBNull(db_KRP_Reader.Item("Krp_IMG_small")) Then
-
+                        c_pb_KRP.Image = Nothing
                     Else
                         s_DB_File = db_KRP_Reader.Item("Krp_IMG_small")
                         ' The folder and file name are joined without a separator, so

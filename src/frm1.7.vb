@@ -199,6 +199,7 @@ Partial Public Class frm1
         Dim v_type_file As String
 
         If c_LV_el_files.Items.Count = 0 Then Exit Sub
+        If c_LV_el_files.FocusedItem Is Nothing Then Exit Sub
 
         ' The row is deleted only after the user confirms.
         If MessageBox.Show("УДАЛИТЬ !?", "  ! ?? !", MessageBoxButtons.YesNo) = System.Windows.Forms.DialogResult.Yes Then

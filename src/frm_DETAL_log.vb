@@ -202,6 +202,7 @@ Public Class frm_DETAL_log
         Dim s_TMP As String
 
         SQL_IN = ""
+        i__PAGE_sel = 1     ' A changed filter starts again at page 1
 
         ' A stored part number of 0 means no part filter.
         If b_F_din_ON = True And ht_PUB_tmp.Item("det_in") = 0 Then b_F_din_ON = False
@@ -305,7 +306,7 @@ Public Class frm_DETAL_log
         End If
 
         'right button
-        col_EL_PAGE_BUT("P10").Visible = col_EL_PAGE_BUT("P6").Visible 
+        col_EL_PAGE_BUT("P10").Visible = (ii + 7 < i__PAGE_count)
 
         '________________________________________________
         '       подсвечиваем желтую клетку

@@ -160,6 +160,9 @@ Public Class frm_SPR_Svoistva
         If c_LV_sv.Items.Count = 0 Then
             c_b_DEL.Enabled = False
             c_b_Y.Enabled = False
+        Else
+            c_b_DEL.Enabled = (ht_PUB_tmp.Item("SV_REG") = 0)
+            c_b_Y.Enabled = True
         End If
 
     End Sub

@@ -841,6 +841,8 @@ Public Class frm_Spr_uk
                 ' call still runs.
                 ht_PUB_EX("MR_VAL_TABL") = ht_PUB_tmp("OTM_tabl")
                 ht_PUB_EX("MR_ED_IN") = ht_PUB_tmp("ed_in")
+                ht_PUB_EX("MR_SPR_TABL") = ht_PUB_tmp("MR_tabl")
+                ht_PUB_EX("MR_UN") = ht_PUB_tmp("MR_kod")
                 '
                 i_URow = 0
                 ht_PUB_EX("MR_Count") = 0
@@ -977,6 +979,7 @@ Public Class frm_Spr_uk
             pr_1_SetUK(i_URow)
             i_URow = i_URow + 1
         Loop
+        b_EX_SET = True     ' Обновление таблицы
         '
     End Sub
 

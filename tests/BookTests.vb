@@ -143,20 +143,15 @@ Public Class BookTests
                                                                                             d.c_b_Y.PerformClick()
                                                                                           End Sub))
                                                     s_AfterEdit = Column(f.c_LV_sv, 5)
+                                                    ' The book opened empty; Delete is offered once it lists rows.
+                                                    f.c_CBx_Ksv.SelectedIndex = 0
+                                                    ClickRow(f, f.c_LV_sv, 1, "c_LV_sv_MouseClick")
+                                                    App.Answering(Sub() f.c_b_DEL.PerformClick(), App.Yes)
                                                     f.c_b_N.PerformClick()
                                                   End Sub))
     Assert.Equal("Len,Ucc", s_All)
     Assert.Equal("Len", s_Group2)
     Assert.Equal("body length", s_AfterEdit)
-    ' Delete is offered once the book opens on a list that is not empty.
-    App.Answering(Sub() o_Main.menu_2_6.PerformClick(),
-                  App.Dialog(Of frm_SPR_Svoistva)(Sub(f)
-                                                    ClickRow(f, f.c_LV_sv, 1, "c_LV_sv_MouseClick")
-                                                    App.Answering(Sub() f.c_b_DEL.PerformClick(), App.Yes)
-                                                    s_All = Column(f.c_LV_sv, 2)
-                                                    f.c_b_N.PerformClick()
-                                                  End Sub))
-    Assert.Equal("Len", s_All)
     Assert.Equal("Len|body length|2", Scalar(o_DB_Connect, "SELECT group_concat(sv_name_k || '|' || sv_name_f || '|' || sv_sk_in) FROM Svoistva"))
   End Sub
 

@@ -236,8 +236,9 @@ Public Class DetailTests
                                   Assert.True(f.c_bt_P2.Visible)
                                   f.c_bt_P2.PerformClick()
                                   Assert.Equal(3, f.c_LV_log.Items.Count)
-                                  f.c_bt_P1.PerformClick()
+                                  ' A filter starts again at page 1.
                                   f.c_CB0.Checked = True
+                                  Assert.Equal(Drawing.Color.Yellow, f.c_bt_P1.BackColor)
                                   Assert.Equal("R4k7|R10k", f.c_LV_log.Items(0).SubItems(4).Text & "|" & f.c_LV_log.Items(1).SubItems(4).Text)
                                   f.c_CB0.Checked = False
                                   f.c_tb_Dtxt.Text = "4k"

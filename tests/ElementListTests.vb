@@ -66,6 +66,11 @@ Public Class ElementListTests
     o_Main.c_bt_P_Back.PerformClick()
     Assert.Equal("E08", Names(o_Main.c_LV_elem))
     Assert.Equal(Drawing.Color.Yellow, o_Main.c_bt_P8.BackColor)
+
+    ' With 7 pages no page follows the buttons' pages, so ">" is hidden.
+    Sql("DELETE FROM Element WHERE El_in > 7")
+    o_Main.c_bt_P1.PerformClick()
+    Assert.Equal("P1*=1,P2=2,P3=3", Shown())
   End Sub
 
   <Fact>

@@ -174,6 +174,17 @@ Public Class ElementTests
     Assert.Equal(2, CInt(App.Sql("SELECT mr_in FROM Element_MR WHERE ed_in = 1")))
     Assert.Equal("OLD", o_Main.c_LV_el_sved.Items(4).SubItems(2).Text)
 
+    ' The second marker shares Element_MR: marking with it, or clearing it, leaves the first's mark.
+    NewMarker(o_Main, "EM2", "Marker_E", o_Main.menu_2_3)
+    App.Answering(Sub() o_Main.c_Bt_UE2.PerformClick(), Mark)
+    Assert.Equal(6, CInt(App.Sql("SELECT Sum(mr_in) FROM Element_MR WHERE ed_in = 1")))
+    App.Answering(Sub() o_Main.c_Bt_UE2.PerformClick(), App.Dialog(Of frm_Spr_uk)(Sub(f)
+                                                                                f.c_Bt_Clear.PerformClick()
+                                                                                f.c_Bt_OK.PerformClick()
+                                                                              End Sub))
+    Assert.Equal(2, CInt(App.Sql("SELECT Sum(mr_in) FROM Element_MR WHERE ed_in = 1")))
+    Assert.Equal("OLD", o_Main.c_LV_el_sved.Items(4).SubItems(2).Text)
+
     NewDetail(o_Main)
     NewMarker(o_Main, "DM1", "Marker_D", o_Main.menu_2_4)
     App.Answering(Sub() o_Main.c_Bt_UD1.PerformClick(), Mark)

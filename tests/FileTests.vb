@@ -93,6 +93,14 @@ Public Class FileTests
     Assert.Equal(0, o_Main.c_LV_el_files.Items.Count)
     Assert.Equal(0L, CLng(Sql("SELECT Count(*) FROM Element_files WHERE ef_el_in = 2")))
     Assert.True(IO.File.Exists(App.Folder & "Database/db_FILES/ELEMENT_FILES/" & s_File))
+
+    ' EL1 lets go of its link; "-" again, with no row chosen in the refilled list, asks nothing
+    SelectElement(o_Main, "EL1")
+    Focus(o_Main, "W")
+    App.Answering(Sub() o_Main.c_bt_el_File_del.PerformClick(), App.Yes)
+    App.Answering(Sub() o_Main.c_bt_el_File_del.PerformClick())
+    Assert.Empty(App.Messages)
+    Assert.Equal("F", Sql("SELECT group_concat(ef_type) FROM Element_files WHERE ef_el_in = 1"))
   End Sub
 
   <Fact>

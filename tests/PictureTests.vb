@@ -185,6 +185,9 @@ Public Class PictureTests
                              f.c_bt_KRP_new.PerformClick()
                              f.c_tb_Name_1.Text = "TO-92"
                              f.c_bt_SK_sel.PerformClick()
+                             f.c_bt_KRP_new.PerformClick()
+                             f.c_tb_Name_1.Text = "ZIP-8"
+                             f.c_bt_SK_sel.PerformClick()
                              Pick(f)
                              f.c_bt_KrpEdit.PerformClick()
                              f.c_bt_NewPic_0.PerformClick()
@@ -200,11 +203,13 @@ Public Class PictureTests
 
     ' the detail takes the enclosure (SK_Reg 1), shows its picture, and the viewer shows both
     o_Main.c_TP_DET.SelectedTab = o_Main.t_TPD_2
-    App.Answering(Sub() o_Main.c_bt_KRP_sel.PerformClick(), App.Dialog(Of frm_SPR_korpus_2)(
+    Dim Take As Action(Of Integer) = Sub(i) App.Answering(Sub() o_Main.c_bt_KRP_sel.PerformClick(), App.Dialog(Of frm_SPR_korpus_2)(
       Sub(f)
-        Pick(f)
+        f.c_LV_KORP.Items(i).Focused = True
+        App.Raise(f, "c_LV_KORP_Click")
         f.c_bt_SK_sel.PerformClick()
       End Sub))
+    Take(0)
     Assert.Equal("TO-92", Sql("SELECT det_krp FROM Detal WHERE det_in = 1"))
     Assert.NotNull(o_Main.c_pb_KRP.Image)
     App.Answering(Sub() App.Raise(o_Main, "c_pb_KRP_DoubleClick"), App.Dialog(Of frm_PIC_SHOW1)(
@@ -215,6 +220,10 @@ Public Class PictureTests
         Assert.Equal("k_1_K1.jpg", f.c_lb_PS_Files.Text)
         f.Close()
       End Sub))
+    ' an enclosure with no picture shows none, not the one before
+    Take(1)
+    Assert.Null(o_Main.c_pb_KRP.Image)
+    Take(0)
 
     ' remove the small picture again: the file goes with it, and the detail shows none
     App.Answering(Sub() o_Main.menu_2_1.PerformClick(), App.Dialog(Of frm_SPR_korpus_2)(
