@@ -85,7 +85,7 @@ Partial Module DB_exe
                     GoTo Label_EX
                 End If
 
-            Case 2
+            Case 9
                 If HT_KEY_inspect("SV_VAL_TXT") = False Then
                     DBpr__SV_EL_VALUE = False
                     DB__LOG_FILE_WriteText(8, "", "", "")
@@ -352,7 +352,7 @@ Label_EX:
                 Else
 
                     DB__LOG_FILE_WriteText(3, "Detal_Sv", "EDIT RECORD", i_Rec_cnt.ToString)
-                    DB__LOG_FILE_WriteText(4, "Ds_det_in", ht_PUB_EX("DET_IN"), s_EL_Name)
+                    DB__LOG_FILE_WriteText(4, "Ds_det_in", ht_PUB_EX("DET_IN"), s_DET_NameF)
 
                     DB__LOG_FILE_WriteText(4, "Ds_sv_in", ht_PUB_EX("SV_IN"), s_DT_Name)
                     DB__LOG_FILE_WriteText(5, "Ds_val_i1", ht_PUB_EX("SV_VAL1"), "")
