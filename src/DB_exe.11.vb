@@ -507,6 +507,9 @@ Partial Module DB_exe
                         b_ret = False
                         ht_PUB_EX("ERR_COMENT") = "ERR-011 - Не удалось добавить\изменить запись . "
                     End If
+                Else
+                    b_ret = False
+                    ht_PUB_EX("ERR_COMENT") = "ERR-008 - Не удалось сгенерировать новое ключевое поле IN "
                 End If
             Else
                 ht_PUB_EX("ERR_COMENT") = "ERR-009 - Дубликат. Такая единица измерения существует "
@@ -580,11 +583,10 @@ Partial Module DB_exe
                 EX_Reader_1 = EX_command_1.ExecuteReader
                 If EX_Reader_1.Read = True Then
 
-                    ' A NULL in any of these columns makes the String conversion throw, which ends
-                    ' in ERR-100.
-                    Dim u_sm_OLD As String = EX_Reader_1.Item("u_sm")
-                    Dim u_un_OLD As String = EX_Reader_1.Item("u_un")
-                    Dim u_txt_OLD As String = EX_Reader_1.Item("u_txt")
+                    ' A NULL in any of these columns is read as an empty string.
+                    Dim u_sm_OLD As String = EX_Reader_1.Item("u_sm").ToString
+                    Dim u_un_OLD As String = EX_Reader_1.Item("u_un").ToString
+                    Dim u_txt_OLD As String = EX_Reader_1.Item("u_txt").ToString
 
                     ' Closed before the UPDATE, because the connection allows only one open reader
                     ' at a time. The not-found branch closes it too.
