@@ -563,6 +563,7 @@ Partial Module DB_exe
         Catch ex As Exception
             b_RET = False
             ht_PUB_EX.Item("ERR_COMENT") = "ERR-100 - \ HT_KEY_inspect \ " & ex.Message
+            If EX_Reader_INSP IsNot Nothing Then EX_Reader_INSP.Close()
         End Try
 
         Return b_RET
