@@ -387,7 +387,7 @@ M99_Exit551:
 
                 EX_command_1.CommandText = "SELECT Count(*) FROM Element WHERE el_name = ? AND El_in <> ?"
                 EX_command_1.Parameters.Clear()
-                EX_command_1.Parameters.AddWithValue("@El_name", Convert.ToString(ht_PUB_tmp("el_Name")))
+                EX_command_1.Parameters.AddWithValue("@El_name", Convert.ToString(ht_PUB_EX("EL_NAME")))
                 EX_command_1.Parameters.AddWithValue("@El_in", ht_PUB_EX("EL_IN"))
                 i_Rec_cnt = EX_command_1.ExecuteScalar
                 EX_command_1.Parameters.Clear()
