@@ -313,19 +313,29 @@ Partial Module DB_exe
                 ' name is "Bolt M8_E12_n3.jpg".
                 s_file_name_new = s_EL_Name + "_E" + ht_PUB_EX.Item("EL_IN").ToString + "_n" & ht_PUB_EX.Item("PIC_EN")
 
-                ' The characters \ / : < > are replaced with "_". Without this, the element name
+                ' The characters \ / : < > ? * | " are replaced with "_". Without this, the element name
                 ' could not be used as part of a file name.
                 s_file_name_new = Replace(s_file_name_new, "\", "_")
                 s_file_name_new = Replace(s_file_name_new, "/", "_")
                 s_file_name_new = Replace(s_file_name_new, ":", "_")
                 s_file_name_new = Replace(s_file_name_new, "<", "_")
                 s_file_name_new = Replace(s_file_name_new, ">", "_")
+                s_file_name_new = Replace(s_file_name_new, "?", "_")
+                s_file_name_new = Replace(s_file_name_new, "*", "_")
+                s_file_name_new = Replace(s_file_name_new, "|", "_")
+                s_file_name_new = Replace(s_file_name_new, """", "_")
 
                 ' Extension includes the leading dot, for example ".jpg". It is empty when the
                 ' source name has none.
                 s_ext = FileIO.FileSystem.GetFileInfo(ht_PUB_EX.Item("A_FILE_PATH") & ht_PUB_EX.Item("A_FILE_NAME")).Extension
 
                 s_file_name_new = s_file_name_new + s_ext
+
+                ' The copy runs before the row is inserted. File.Copy without overwrite throws if
+                ' the target name already exists. The Catch then returns False with ERR-100,
+                ' and no Element_SH row is written.
+                File.Copy(ht_PUB_EX.Item("A_FILE_PATH") & ht_PUB_EX.Item("A_FILE_NAME"), s_DB_E_pic_path + s_file_name_new)
+                DB__LOG_FILE_WriteText(2, "Copy file: {" & ht_PUB_EX.Item("A_FILE_PATH") & ht_PUB_EX.Item("A_FILE_NAME") & "} --> {" & s_DB_E_pic_path & s_file_name_new & "}", "", "")
 
                 EX_SQLtxt = "INSERT INTO Element_SH (ish_in, ish_el_in, ish_nom, ish_note, ish_files) VALUES (" & i_new_IN.ToString & ", " & ht_PUB_EX.Item("EL_IN").ToString & ", " & ht_PUB_EX.Item("PIC_EN") & ", '', ?) "
                 EX_command_1.CommandText = EX_SQLtxt
@@ -338,11 +348,6 @@ Partial Module DB_exe
                     DB__LOG_FILE_WriteText(5, "ish_el_in", ht_PUB_EX.Item("EL_IN"), s_EL_Name)
                     DB__LOG_FILE_WriteText(5, "ish_nom", ht_PUB_EX.Item("PIC_EN"), "")
                     DB__LOG_FILE_WriteText(5, "ish_files", s_file_name_new, "")
-                    ' The row is inserted before the copy. File.Copy without overwrite throws if
-                    ' the target name already exists. The Catch then returns False with ERR-100,
-                    ' but the new Element_SH row stays in the table.
-                    File.Copy(ht_PUB_EX.Item("A_FILE_PATH") & ht_PUB_EX.Item("A_FILE_NAME"), s_DB_E_pic_path + s_file_name_new)
-                    DB__LOG_FILE_WriteText(2, "Copy file: {" & ht_PUB_EX.Item("A_FILE_PATH") & ht_PUB_EX.Item("A_FILE_NAME") & "} --> {" & s_DB_E_pic_path & s_file_name_new & "}", "", "")
                 Else
                     DBpr__PIC_EL_ADD = False
                     ht_PUB_EX.Item("ERR_COMENT") = "ERR-011 - Не удалось добавить\изменить запись. "
