@@ -190,8 +190,8 @@ Partial Module DB_exe
 
 
     ''' <summary>
-    ''' Adds picture PIC_DN to part DET_IN. It inserts a Detal_SH row and then copies A_FILE_PATH
-    ''' &amp; A_FILE_NAME into the part picture folder under a generated name.
+    ''' Adds picture PIC_DN to part DET_IN. It copies A_FILE_PATH
+    ''' &amp; A_FILE_NAME into the part picture folder under a generated name, then inserts a Detal_SH row.
     ''' </summary>
     Public Function DBpr__PIC_DET_ADD(ByVal sh_EXP1 As Short) As Boolean
         DBpr__PIC_DET_ADD = True
@@ -238,18 +238,27 @@ Partial Module DB_exe
             i_new_IN = 0 : i_new_IN = fn_New_IN("Detal_SH", "dsh_in")
             If (i_new_IN > 0) Then
                 ' Example: element "A/B", DET_IN 12, PIC_DN 3 and source ".jpg" give
-                ' "A_B_D12_n3.jpg". Only \ / : < > are replaced.
+                ' "A_B_D12_n3.jpg". The characters \ / : < > ? * | " are replaced.
                 s_file_new_name = (s_EL_Name & "_D" + (ht_PUB_EX.Item("DET_IN")).ToString & "_n" & (ht_PUB_EX.Item("PIC_DN")))
                 s_file_new_name = Replace(s_file_new_name, "\", "_")
                 s_file_new_name = Replace(s_file_new_name, "/", "_")
                 s_file_new_name = Replace(s_file_new_name, ":", "_")
                 s_file_new_name = Replace(s_file_new_name, "<", "_")
                 s_file_new_name = Replace(s_file_new_name, ">", "_")
+                s_file_new_name = Replace(s_file_new_name, "?", "_")
+                s_file_new_name = Replace(s_file_new_name, "*", "_")
+                s_file_new_name = Replace(s_file_new_name, "|", "_")
+                s_file_new_name = Replace(s_file_new_name, """", "_")
                 '--- better: use ext file
                 s_file_ext = My.Computer.FileSystem.GetFileInfo(ht_PUB_EX.Item("A_FILE_PATH") & ht_PUB_EX.Item("A_FILE_NAME")).Extension
 
                 ' Extension includes its leading dot and keeps the source file's case.
                 s_file_new_name = s_file_new_name & s_file_ext
+
+                '-- COPY FILE..!!!!
+                ' The copy runs before the row is inserted, so a failed copy leaves no Detal_SH row.
+                System.IO.File.Copy(ht_PUB_EX.Item("A_FILE_PATH") & ht_PUB_EX.Item("A_FILE_NAME"), s_DB_D_pic_path & s_file_new_name)
+                Call DB__LOG_FILE_WriteText(2, "Copy file: {" & ht_PUB_EX.Item("A_FILE_PATH") & ht_PUB_EX.Item("A_FILE_NAME") & "} --> {" & s_DB_D_pic_path & s_file_new_name & "}", "", "")
 
                 EX_SQLtxt = "INSERT INTO Detal_SH" _
                                                 & " (dsh_in, dsh_det_in, dsh_nom, dsh_note, dsh_files)" _
@@ -270,11 +279,6 @@ Partial Module DB_exe
                     Call DB__LOG_FILE_WriteText(5, "dsh_det_in", (ht_PUB_EX.Item("DET_IN")), s_DET_NameF)
                     Call DB__LOG_FILE_WriteText(5, "dsh_nom", (ht_PUB_EX.Item("PIC_DN")), "")
                     Call DB__LOG_FILE_WriteText(5, "dsh_files", (s_file_new_name), "")
-
-                    '----------------------------------------
-                    '-- COPY FILE..!!!!
-                    System.IO.File.Copy(ht_PUB_EX.Item("A_FILE_PATH") & ht_PUB_EX.Item("A_FILE_NAME"), s_DB_D_pic_path & s_file_new_name)
-                    Call DB__LOG_FILE_WriteText(2, "Copy file: {" & ht_PUB_EX.Item("A_FILE_PATH") & ht_PUB_EX.Item("A_FILE_NAME") & "} --> {" & s_DB_D_pic_path & s_file_new_name & "}", "", "")
 
 
                 Else
@@ -431,6 +435,7 @@ Partial Module DB_exe
             DBpr__PIC_DET_DELETE = False
             ht_PUB_EX.Item("ERR_COMENT") = "ERR-100 - \  DBpr__PIC_DET_DELETE \" + ex.Message
         Finally
+            If EX_Reader_1 IsNot Nothing Then EX_Reader_1.Close()
             If EX_command_1 IsNot Nothing Then EX_command_1.Parameters.Clear()
             If DBpr__PIC_DET_DELETE Then
                 Call DB__LOG_FILE_WriteText(9, "", "", "")
