@@ -252,6 +252,7 @@ zzErr:
             ht_PUB_EX("ERR_COMENT") = "ERR-100 - \ DBpr__SV_EDIT \" + ex.Message
 
         Finally
+            If EX_Reader_1 IsNot Nothing Then EX_Reader_1.Close()
             If DBpr__SV_EDIT = True Then DB__LOG_FILE_WriteText(9, "", "", "")
             If DBpr__SV_EDIT = False Then DB__LOG_FILE_WriteText(8, "", "", "")
         End Try
