@@ -64,11 +64,16 @@ Module Module1
                         db_M1_command.CommandText = "SELECT " + s_ni_Index + " As in_II FROM " + s_ni_Table + " ORDER BY " + s_ni_Index
                         db_M1_Reader = db_M1_command.ExecuteReader
                         Dim dc_Rez As Decimal = 1
-                        db_M1_Reader.Read()
-                        While dc_Rez = db_M1_Reader.Item("in_II")
-                            dc_Rez = dc_Rez + 1
+                        Try
                             db_M1_Reader.Read()
-                        End While
+                            While dc_Rez = db_M1_Reader.Item("in_II")
+                                dc_Rez = dc_Rez + 1
+                                db_M1_Reader.Read()
+                            End While
+                        Finally
+                            db_M1_Reader.Close()
+                        End Try
+                        fn_New_IN = CInt(dc_Rez)
                     Else
                         ' For example, Max = 41 gives 42.
                         fn_New_IN = CInt(dc_ni_Count + 1)
