@@ -393,7 +393,7 @@ Partial Public Class frm1
         Catch ex As Exception
             ' Returning False instead of rethrowing is what lets re_LOAD_form trigger the tree
             ' reconstruction.
-            db_Reader_1.Close()
+            If db_Reader_1 IsNot Nothing Then db_Reader_1.Close()
             Return False
         End Try
     End Function
