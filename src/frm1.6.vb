@@ -68,25 +68,25 @@ Partial Public Class frm1
             Select Case db_Reader_2("ish_nom")
                 Case 1
                     If i_PIC_sel_SH = 1 Then
-                        PICsh_show(db_Reader_2("ish_files"))
+                        PICsh_show(db_Reader_2("ish_files").ToString)
                     Else
                         c_bt_SH1.BackColor = Color.LimeGreen
                     End If
                 Case 2
                     If i_PIC_sel_SH = 2 Then
-                        PICsh_show(db_Reader_2("ish_files"))
+                        PICsh_show(db_Reader_2("ish_files").ToString)
                     Else
                         c_bt_SH2.BackColor = Color.LimeGreen
                     End If
                 Case 3
                     If i_PIC_sel_SH = 3 Then
-                        PICsh_show(db_Reader_2("ish_files"))
+                        PICsh_show(db_Reader_2("ish_files").ToString)
                     Else
                         c_bt_SH3.BackColor = Color.LimeGreen
                     End If
                 Case 4
                     If i_PIC_sel_SH = 4 Then
-                        PICsh_show(db_Reader_2("ish_files"))
+                        PICsh_show(db_Reader_2("ish_files").ToString)
                     Else
                         c_bt_SH4.BackColor = Color.LimeGreen
                     End If
@@ -444,19 +444,19 @@ Partial Public Class frm1
             Select Case db_Reader_2("dsh_nom")
                 Case 1
                     If i_PIC_DF_sel = 1 Then
-                        PIC_DF_show(db_Reader_2("dsh_files"))
+                        PIC_DF_show(db_Reader_2("dsh_files").ToString)
                     Else
                         c_bt_DF1.BackColor = Color.LimeGreen
                     End If
                 Case 2
                     If i_PIC_DF_sel = 2 Then
-                        PIC_DF_show(db_Reader_2("dsh_files"))
+                        PIC_DF_show(db_Reader_2("dsh_files").ToString)
                     Else
                         c_bt_DF2.BackColor = Color.LimeGreen
                     End If
                 Case 3
                     If i_PIC_DF_sel = 3 Then
-                        PIC_DF_show(db_Reader_2("dsh_files"))
+                        PIC_DF_show(db_Reader_2("dsh_files").ToString)
                     Else
                         c_bt_DF3.BackColor = Color.LimeGreen
                     End If
