@@ -240,6 +240,9 @@ Public Class frm_DETAL_ex
 
             '// Читаем новый 2-Дерево
             ht_PUB_tmp.Item("tr2_in_1") = CInt(Mid(ht_PUB_tmp.Item("TS_NodeSel"), 2))
+            ' A batch chosen for the previous place does not belong to the new one.
+            ht_PUB_tmp.Item("det_in_2") = 0
+            ht_PUB_tmp.Item("det_name2_2") = ""
             ' Removing the key keeps a later cancelled pick from reusing this selection.
             ht_PUB_tmp.Remove("TS_NodeSel")
             db_DET_Command.CommandText = "SELECT tr_Name FROM Tree2 WHERE tr_in = " & ht_PUB_tmp.Item("tr2_in_1")
