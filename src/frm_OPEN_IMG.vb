@@ -173,8 +173,12 @@ Public Class frm_OPEN_IMG
                 c_lb_PATH.Text = s_Path_A
             End If
         Catch ex As Exception
-            ' Returns to the previous path so the next step starts from a folder that was listed.
-            s_Path_A = s_Path_Back
+            ' Returns to the previous path and lists it again, so the next step starts from a folder that was listed.
+            MsgBox(ex.Message)
+            If s_Path_A <> s_Path_Back Then
+                s_Path_A = s_Path_Back
+                LV_FS_Populate_R1()
+            End If
         End Try
     End Sub
     '************************************************************************************
@@ -274,6 +278,9 @@ Public Class frm_OPEN_IMG
     '*  
     '************************************************************************************
     Private Sub LV_ENTER()
+        If IsNothing(c_LV_FS.FocusedItem) = True Then
+            Exit Sub
+        End If
         ' Saved before changing s_Path_A, so a failed listing can fall back to it.
         s_Path_Back = s_Path_A
         Select Case CInt(c_LV_FS.FocusedItem.SubItems(2).Text)
