@@ -89,4 +89,12 @@ Public Class frm_PIC_SHOW1
             c_pb_Pic.SizeMode = PictureBoxSizeMode.Zoom
         End If
     End Sub
+
+    Private Sub frm_PIC_SHOW1_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        ' Image.FromFile keeps the file locked until the image is disposed; Load shows it again.
+        If Not IsNothing(c_pb_Pic.Image) Then
+            c_pb_Pic.Image.Dispose()
+            c_pb_Pic.Image = Nothing
+        End If
+    End Sub
 End Class
