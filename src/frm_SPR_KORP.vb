@@ -545,7 +545,7 @@ Public Class frm_SPR_korp
                 s_Rc = SK_Command_1.ExecuteScalar
 
                 ' Releases the displayed image so the old file can be deleted below.
-                p_PIC_VIS("", 3)                         ' закрыть Pict, чтобы файл был
+                p_PIC_VIS("", 4)                         ' закрыть Pict, чтобы файл был
                 If s_Rc > 1 Then           ' много id тычется - выбор
                     If MessageBox.Show(" Старая картинка используется другими записями. Для изменения картинки для всех записей нажмите YES. Для Изменения картинки только для текущей записи нажмите NO", "-!!!-", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
                         p_PIC_DELETE(s_PIC__b, 2)
@@ -573,7 +573,7 @@ Public Class frm_SPR_korp
         Dim s_Rec As Integer
 
         If MessageBox.Show(" УДАЛИТЬ ? ", "-???-", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
-            p_PIC_VIS("", 3)       ' срочно закрываем картинку
+            p_PIC_VIS("", 4)       ' срочно закрываем картинку
             Application.DoEvents()
 
             If s_PIC__b = "" Then
@@ -641,6 +641,7 @@ Public Class frm_SPR_korp
         ' Modes 1 and 3 show a picture; modes 2 and 4 below clear it. Small or big was chosen
         ' above.
         If i_Exe = 1 Or i_Exe = 3 Then                    ' net-kopki
+            If Not IsNothing(PIC_I.Image) Then PIC_I.Image.Dispose() : PIC_I.Image = Nothing
             If s_File = "" Then
 
                 PIC_I.Image = Image.FromFile((s_PRG_set_path & "PIC_none.png").Replace("\"c, IO.Path.DirectorySeparatorChar))
@@ -720,6 +721,7 @@ Public Class frm_SPR_korp
 
             End Try
         End While
+        If i_intCT = 30 Then MessageBox.Show(" НЕМОГУ УДАЛИТЬ ! ", "-???-")
         ' Restores the label colour changed at the start of the delete.
         LB_INF.BackColor = Color.LightCyan : LB_INF.Text = ""
         i_RegSpr = i_STD_FZ : frm_REG_set()
@@ -728,16 +730,16 @@ Public Class frm_SPR_korp
 
     Private Sub c_tb_SEARCH_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_tb_SEARCH.TextChanged
         ' поиск по наименованию
-        c_tb_SEARCH.Text = Trim(c_tb_SEARCH.Text)
+        Dim s_SRCH As String = Trim(c_tb_SEARCH.Text)
 
         ' The filter applies only from two characters on. The pattern wraps the text in %, so "ab"
         ' becomes "%ab%" and matches any name containing it.
-        If Len(c_tb_SEARCH.Text) > 1 Then
+        If Len(s_SRCH) > 1 Then
 
             i_SK_in_SEL = 0
 
             s_SQL_filter_1 = " WHERE krp_name LIKE ? "
-            s_SQL_par_1 = "%" & c_tb_SEARCH.Text & "%"
+            s_SQL_par_1 = "%" & s_SRCH & "%"
  
         Else
             s_SQL_filter_1 = ""
@@ -840,10 +842,14 @@ Public Class frm_SPR_korp
         SK_Command_1.Parameters.Clear()
         SK_Reader_1 = SK_Command_1.ExecuteReader
         If SK_Reader_1.Read() Then
-            ' The focused row is updated in place rather than reloaded, so the list keeps its
-            ' position but is not re-sorted by the new name.
-            c_sLV_KORP.FocusedItem.SubItems(1).Text = SK_Reader_1("krp_name")
-            c_sLV_KORP.FocusedItem.SubItems(2).Text = SK_Reader_1("krp_note")
+            ' The row holding the record's id is updated in place rather than reloaded, so the
+            ' list keeps its position but is not re-sorted by the new name.
+            For Each LVi As ListViewItem In c_sLV_KORP.Items
+                If LVi.SubItems(0).Text = i_SK_in_SEL.ToString Then
+                    LVi.SubItems(1).Text = SK_Reader_1("krp_name")
+                    LVi.SubItems(2).Text = SK_Reader_1("krp_note")
+                End If
+            Next
         End If
         SK_Reader_1.Close()
     End Sub
