@@ -46,7 +46,12 @@ Public Class frm_SPR_Sv_EDIT
             db_SVe_Read = db_SVe_Com.ExecuteReader
             ' Clears the parameter so later statements on this shared command do not carry it.
             db_SVe_Com.Parameters.Clear()
-            db_SVe_Read.Read()
+            If Not db_SVe_Read.Read() Then
+                db_SVe_Read.Close()
+                MsgBox("Запись не найдена")
+                Me.Close()
+                Exit Sub
+            End If
             c_tb_simv.Text = db_SVe_Read("sv_name_k")
             c_tb_text.Text = db_SVe_Read("sv_name_f")
             i_KAT_in = db_SVe_Read("sv_sk_in")
