@@ -130,9 +130,9 @@ Public Class frm_SPR_unit
             db_U_Command.CommandText = "SELECT * FROM Unit WHERE u_in = " & i_U_SEL
             db_U_Read = db_U_Command.ExecuteReader
             If db_U_Read.Read Then
-                c_tb_Usm.Text = db_U_Read("u_sm")
-                c_tb_Uun.Text = db_U_Read("u_un")
-                c_tb_Utxt.Text = db_U_Read("u_txt")
+                c_tb_Usm.Text = db_U_Read("u_sm") & ""
+                c_tb_Uun.Text = db_U_Read("u_un") & ""
+                c_tb_Utxt.Text = db_U_Read("u_txt") & ""
                 c_bt_Edit.Enabled = True
                 c_bt_Delete.Enabled = True
 
