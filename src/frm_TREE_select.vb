@@ -5,6 +5,7 @@ Public Class frm_TREE_select
     Dim s_Node_sel As String
     Dim s_Node_sTEXT As String
     Dim o_Node As TreeNode
+    Dim b_Saved As Boolean
 
     Private Sub frm_TREE_select_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         db_TR_Com.Connection = o_DB_Connect
@@ -69,17 +70,23 @@ Public Class frm_TREE_select
     Private Sub c_tv_Kat_S_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles c_tv_Kat_S.AfterSelect
         s_Node_sel = c_tv_Kat_S.SelectedNode.Name
         s_Node_sTEXT = c_tv_Kat_S.SelectedNode.Text
-        ' The choice is stored on every selection, so Save only closes and Cancel must clear it.
+        ' The choice is stored on every selection, so Save only closes and any other close must clear it.
         ht_PUB_tmp("TS_NodeSel") = s_Node_sel
         c_lb_Tree1.Text = s_Node_sTEXT
     End Sub
 
     Private Sub c_bt_ESave_Click(sender As Object, e As EventArgs) Handles c_bt_ESave.Click
+        b_Saved = True
         Me.Close()
     End Sub
 
     Private Sub c_bt_ECancel_Click(sender As Object, e As EventArgs) Handles c_bt_ECancel.Click
         ht_PUB_tmp("TS_NodeSel") = ""
         Me.Close()
+    End Sub
+
+    Private Sub frm_TREE_select_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+        If Not b_Saved Then ht_PUB_tmp("TS_NodeSel") = ""
+        b_Saved = False
     End Sub
 End Class
