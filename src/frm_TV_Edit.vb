@@ -80,12 +80,13 @@ Public Class frm_TV_Edit
         db_TRe_Com.Parameters.AddWithValue("?", CInt(ht_PUB_tmp("TV_in")))
         db_TRe_Read = db_TRe_Com.ExecuteReader
         '
-        db_TRe_Read.Read()
-        ' Read's result is not checked. If no row matches TV_in, reading the field throws.
-        s_Name_node = db_TRe_Read("tr_name")
-        i_in_Parrent = db_TRe_Read("tr_in_parent")
-        ' The parent of the edited node is written back to TV_in_par.
-        ht_PUB_tmp("TV_in_par") = i_in_Parrent
+        If db_TRe_Read.Read() Then
+            ' If no row matches TV_in, the fields are not read and keep their current values.
+            s_Name_node = db_TRe_Read("tr_name")
+            i_in_Parrent = db_TRe_Read("tr_in_parent")
+            ' The parent of the edited node is written back to TV_in_par.
+            ht_PUB_tmp("TV_in_par") = i_in_Parrent
+        End If
         ' The reader must be closed before Set_name_par, because that runs ExecuteScalar on the
         ' same command. A command with an open reader cannot execute again.
         db_TRe_Read.Close()
@@ -100,10 +101,11 @@ Public Class frm_TV_Edit
         db_TRe_Com.Parameters.AddWithValue("?", CInt(ht_PUB_tmp("TV_in")))
         db_TRe_Read = db_TRe_Com.ExecuteReader
         '
-        db_TRe_Read.Read()
-        s_Name_node = db_TRe_Read("tr_name")
-        i_in_Parrent = db_TRe_Read("tr_in_parent")
-        ht_PUB_tmp("TV_in_par") = i_in_Parrent
+        If db_TRe_Read.Read() Then
+            s_Name_node = db_TRe_Read("tr_name")
+            i_in_Parrent = db_TRe_Read("tr_in_parent")
+            ht_PUB_tmp("TV_in_par") = i_in_Parrent
+        End If
         db_TRe_Read.Close()
         '
         c_tb_node.Text = s_Name_node
