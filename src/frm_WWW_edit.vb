@@ -6,22 +6,24 @@ Public Class frm_WWW_edit
   End Sub
 
   Private Sub c_b_Y_Click(sender As Object, e As System.EventArgs) Handles c_b_Y.Click
-    ht_PUB_tmp("URL") = Trim(c_tb_URL.Text)
-    ht_PUB_tmp("Coment") = Trim(c_tb_URL_coment.Text)
-    ' The boxes show the trimmed values, so a rejected entry matches what was stored.
-    c_tb_URL.Text = ht_PUB_tmp("URL")
-    c_tb_URL_coment.Text = ht_PUB_tmp("Coment")
+    Dim s_URL As String = Trim(c_tb_URL.Text)
+    Dim s_Coment As String = Trim(c_tb_URL_coment.Text)
+    ' The boxes show the trimmed values, so a rejected entry matches what was checked.
+    c_tb_URL.Text = s_URL
+    c_tb_URL_coment.Text = s_Coment
 
-    ' Only the trimmed URL is length-checked, and a rejected URL stays stored.
-    If Len(ht_PUB_tmp("URL")) < 3 Then
+    ' Only the trimmed URL is length-checked, and a rejected URL is not stored.
+    If Len(s_URL) < 3 Then
       MsgBox("Некорректный URL")
       Exit Sub
     End If
-    If Len(ht_PUB_tmp("URL")) > 255 Then
+    If Len(s_URL) > 255 Then
       MsgBox("Длинный текст URL")
       Exit Sub
     End If
 
+    ht_PUB_tmp("URL") = s_URL
+    ht_PUB_tmp("Coment") = s_Coment
     Close()
 
   End Sub
