@@ -21,6 +21,7 @@ Friend Module App
     o_DB_Connect.Close()
     o_KRP_Connect.Close()
     For Each s_Dir As String In {"Database/db_FILES/ELEMENT_SH", "Database/db_FILES/ELEMENT_FILES", "Database/db_FILES/DETAL_SH", "Database/Korpus/Korp_img"}
+      If IO.Directory.Exists(Folder & s_Dir) Then IO.Directory.Delete(Folder & s_Dir, True)
       IO.Directory.CreateDirectory(Folder & s_Dir)
     Next
     MakeDatabase(Folder & "Database/Katalog_1.mdb", Folder & "Database/Katalog_1.sql")

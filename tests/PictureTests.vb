@@ -81,13 +81,15 @@ Public Class PictureTests
     App.Raise(o_Main, "c_txt_SH_note_KeyDown", New KeyEventArgs(Keys.Enter))
     Assert.Equal("вид сверху", Sql("SELECT ish_note FROM Element_SH WHERE ish_el_in = 1 AND ish_nom = 2"))
 
-    ' the viewer shows it with its caption
-    App.Answering(Sub() App.Raise(o_Main, "c_Pic_SH_DoubleClick"), App.Dialog(Of frm_PIC_SHOW1)(
-      Sub(f)
-        Assert.NotNull(f.c_pb_Pic.Image)
-        Assert.Equal("вид сверху", f.c_lb_PS_Note.Text)
-        f.Close()
-      End Sub))
+    ' the viewer shows it with its caption, also when opened again
+    For i = 1 To 2
+      App.Answering(Sub() App.Raise(o_Main, "c_Pic_SH_DoubleClick"), App.Dialog(Of frm_PIC_SHOW1)(
+        Sub(f)
+          Assert.NotNull(f.c_pb_Pic.Image)
+          Assert.Equal("вид сверху", f.c_lb_PS_Note.Text)
+          f.Close()
+        End Sub))
+    Next
 
     ' EL2 reuses EL1's picture (mode 2 lists the other elements' pictures)
     SelectElement(o_Main, "EL2")
@@ -109,6 +111,11 @@ Public Class PictureTests
     Assert.Equal(0L, CLng(Sql("SELECT Count(*) FROM Element_SH WHERE ish_el_in = 1")))
     Assert.Null(o_Main.c_Pic_SH.Image)
     Assert.True(IO.File.Exists(App.Folder & "Database/db_FILES/ELEMENT_SH/" & s_File))
+
+    ' the same picture added to EL1 again cannot be copied over the file EL2 uses, and leaves no row
+    App.Answering(Sub() o_Main.c_bt_SH_add.PerformClick(), PickFromDisk(IO.Path.Combine(s_Dir, "b.jpg")))
+    Assert.Contains("ERR-100", App.Messages(0))
+    Assert.Equal(0L, CLng(Sql("SELECT Count(*) FROM Element_SH WHERE ish_el_in = 1")))
   End Sub
 
   <Fact>
