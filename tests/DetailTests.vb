@@ -210,6 +210,27 @@ Public Class DetailTests
     Assert.Equal(0.0, CDbl(App.Sql("SELECT det_count FROM Detal WHERE det_in = 2")))
     Assert.Equal("1,3,1,6,6,6", Types())
     Assert.Contains("Перенос из этого пакета. Деталь(пакет) : N 2", LastZap())
+
+    ' A batch chosen at one place is dropped when another place is chosen: the piece goes to a new batch there.
+    App.Sql("INSERT INTO Tree2 (Tr_in, Tr_name, Tr_in_parent, Tr_note, Tr_level) VALUES (2, 'Шкаф', 1, '', 2)")
+    SelectDetail(o_Main, 0)
+    App.Answering(Sub() o_Main.c_Bt_Det_Do.PerformClick(),
+                  App.Dialog(Of frm_DETAL_ex)(Sub(f)
+                                                f.c_bt_Det_SEL.PerformClick()
+                                                f.c_bt_M2_SEL.PerformClick()
+                                                Assert.Equal("Шкаф", f.c_lb_DP_Mesto2.Text)
+                                                f.bt_Pl_1.PerformClick()
+                                                f.c_bt_ESave.PerformClick()
+                                              End Sub),
+                  App.Dialog(Of frm_DETAL_select)(Sub(f)
+                                                    f.c_LV_det.Focus()
+                                                    f.c_LV_det.Items(0).Focused = True
+                                                    f.c_LV_det.Items(0).Selected = True
+                                                    f.c_bt_ds_YES.PerformClick()
+                                                  End Sub),
+                  PickPlace("Шкаф"))
+    Assert.Equal(0.0, CDbl(App.Sql("SELECT det_count FROM Detal WHERE det_in = 2")))
+    Assert.Equal(1.0, CDbl(App.Sql("SELECT det_count FROM Detal WHERE det_tr2_in = 2")))
   End Sub
 
   <Fact>
@@ -266,9 +287,16 @@ Public Class DetailTests
                                                   f.c_bt_ESave.PerformClick()
                                                   TypeInto(f.c_tb_D_price, "3", f.c_tb_Korp)
                                                   f.c_bt_ESave.PerformClick()
+                                                  ' A place clicked in the tree, then the window closed without saving, is no place.
+                                                  App.Answering(Sub() f.c_bt_Tree_SEL.PerformClick(),
+                                                                App.Dialog(Of frm_TREE_select)(Sub(t)
+                                                                                                 t.c_tv_Kat_S.SelectedNode = t.c_tv_Kat_S.Nodes(0)
+                                                                                                 t.Close()
+                                                                                               End Sub))
+                                                  f.c_bt_ESave.PerformClick()
                                                   f.c_bt_ECancel.PerformClick()
                                                 End Sub))
-    Assert.Equal({"Проверь цифры !", " Укажите место !"}, App.Messages.ToArray)
+    Assert.Equal({"Проверь цифры !", " Укажите место !", " Укажите место !"}, App.Messages.ToArray)
     Assert.Equal(0, CInt(App.Sql("SELECT Count(*) FROM Detal")))
     Assert.Equal("", Types())
   End Sub
