@@ -474,8 +474,13 @@ DB_pr_EXT:
                 If System.IO.File.Exists(s_DB_FILES_path + s_new_file) Then
                     System.IO.File.Delete(s_DB_FILES_path + s_new_file)
                 End If
-                ' The row is inserted before the file is copied. ef_note is always empty and
-                ' ef_type is always 'F'.
+                '---------------------------------------------
+                ' Копируем файл. FileIO.FileSystem.CopyFile is what My.Computer.FileSystem.CopyFile
+                ' hands on to; under Mono the latter, with a UIOption, copies a directory instead.
+                FileIO.FileSystem.CopyFile(ht_PUB_EX("A_FILE_PATH") & ht_PUB_EX("A_FILE_NAME"), s_DB_FILES_path + s_new_file, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+                DB__LOG_FILE_WriteText(2, "Copy file: {" & ht_PUB_EX("A_FILE_PATH") & ht_PUB_EX("A_FILE_NAME") & "} --> {" & s_DB_FILES_path & s_new_file & "}", "", "")
+                ' The file is copied before the row is inserted, so a failed copy leaves no row.
+                ' ef_note is always empty and ef_type is always 'F'.
                 EX_SQLtxt = "INSERT INTO Element_files (ef_in, ef_file, ef_note, ef_type, ef_el_in) VALUES (?, ?, '', 'F', ? ) "
                 EX_SetCommand(EX_SQLtxt, i_new_IN, s_new_file, ht_PUB_EX("EL_IN"))
                 i_Rec_cnt = EX_command_1.ExecuteNonQuery()
@@ -485,11 +490,6 @@ DB_pr_EXT:
                     DB__LOG_FILE_WriteText(5, "ef_el_in", ht_PUB_EX("EL_IN"), s_EL_Name)
                     DB__LOG_FILE_WriteText(5, "ef_file", s_new_file, "")
                     DB__LOG_FILE_WriteText(5, "ef_type", "F", "")
-                    '---------------------------------------------
-                    ' Копируем файл. FileIO.FileSystem.CopyFile is what My.Computer.FileSystem.CopyFile
-                    ' hands on to; under Mono the latter, with a UIOption, copies a directory instead.
-                    FileIO.FileSystem.CopyFile(ht_PUB_EX("A_FILE_PATH") & ht_PUB_EX("A_FILE_NAME"), s_DB_FILES_path + s_new_file, Microsoft.VisualBasic.FileIO.UIOption.AllDialogs, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
-                    DB__LOG_FILE_WriteText(2, "Copy file: {" & ht_PUB_EX("A_FILE_PATH") & ht_PUB_EX("A_FILE_NAME") & "} --> {" & s_DB_FILES_path & s_new_file & "}", "", "")
                 Else
                     b_ret = False
                     ht_PUB_EX("ERR_COMENT") = "ERR-011 - Не удалось добавить\изменить запись. "
