@@ -1,6 +1,6 @@
 Imports Kurkulator
 
-''' <summary>Detail steps as a user takes them from the main window, shared by the detail and slip tests.</summary>
+''' <summary>Detail steps as a user takes them from the main window, shared by the detail and regression tests.</summary>
 Friend Module DetailSteps
   ''' <summary>The answer for frm_TREE_select: picks the node of that name and saves.</summary>
   Public Function PickPlace(ByVal s_Name As String) As Action(Of Form)

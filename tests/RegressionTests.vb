@@ -1,12 +1,12 @@
 Imports Kurkulator
 
 ''' <summary>
-''' One test for each slip of the first commit that was mended in place, run through the job the slip
+''' One test for each fault that was mended in place, run through the job the fault
 ''' broke: stale keys in descriptions, the category delete, issue journaling, the journal trim, the
 ''' journal filters, an element cost of 1000 or more, an emptied number property, marker order,
 ''' detail marker columns and the units book.
 ''' </summary>
-Public Class SlipTests
+Public Class RegressionTests
 
   Private Shared ReadOnly e_Mouse As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
 
@@ -75,7 +75,7 @@ Public Class SlipTests
                                         End Sub)
   End Function
 
-  ' Slip 1: the description save took the keys an element edit had left in ht_PUB_EX, and the
+  ' The description save took the keys an element edit had left in ht_PUB_EX, and the
   ' element edit took those a description save had left.
   <Fact>
   Public Sub Element_description_save_after_editing_another_element_changes_only_its_text()
@@ -94,7 +94,7 @@ Public Class SlipTests
     Assert.Equal(1, CInt(App.Sql("SELECT Count(*) FROM Element WHERE El_name = 'A2' AND El_text <> 'about B'")))
   End Sub
 
-  ' Slip 1: the detail description save took the suffix, place, price and count of the detail saved before.
+  ' The detail description save took the suffix, place, price and count of the detail saved before.
   <Fact>
   Public Sub Detail_description_save_after_another_detail_changes_only_its_text()
     Dim o_Main As frm1 = StartWithElement()
@@ -112,7 +112,7 @@ Public Class SlipTests
     Assert.Equal(3D, CDec(App.Sql("SELECT det_price FROM Detal WHERE det_in = 2")))
   End Sub
 
-  ' Slip 2: the category delete walked the places tree and used the key list of an earlier selection.
+  ' The category delete walked the places tree and used the key list of an earlier selection.
   <Fact>
   Public Sub Deleting_a_category_with_this_node_only_removes_its_subtree_and_elements()
     App.Start()
@@ -132,7 +132,7 @@ Public Class SlipTests
     Assert.Equal("Q", String.Join(",", o_Main.c_tv_1.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text)))
   End Sub
 
-  ' Slips 3 and 5: an issue was journaled as a receipt without its amount; the journal's detail
+  ' An issue was journaled as a receipt without its amount; the journal's detail
   ' filter ran into the next clause.
   <Fact>
   Public Sub Issue_is_journaled_with_its_amount_and_the_journal_filters_combine()
@@ -163,7 +163,7 @@ Public Class SlipTests
     Assert.Equal({"Включен 3", "4", "1 1"}, l_Shown.ToArray)
   End Sub
 
-  ' Slip 4: the trim entry written at start-up with more than 10000 journal rows had no name.
+  ' The trim entry written at start-up with more than 10000 journal rows had no name.
   <Fact>
   Public Sub Start_with_a_full_journal_trims_200_rows_and_journals_it()
     App.Start()
@@ -177,7 +177,7 @@ Public Class SlipTests
     Assert.Equal("10|Удаление 200|Переполнение: Удалено 200 старых записей.", App.Sql("SELECT dl_type || '|' || dl_det_name || '|' || dl_zap FROM Detal_LOG ORDER BY dl_in DESC"))
   End Sub
 
-  ' Slip 6: a total of 1000 or more was written into the SQL with a digit group separator.
+  ' A total of 1000 or more was written into the SQL with a digit group separator.
   <Fact>
   Public Sub Element_cost_of_1000_or_more_is_saved()
     Dim o_Main As frm1 = StartWithElement()
@@ -189,7 +189,7 @@ Public Class SlipTests
     Assert.Equal("100 дет. \  1250.00", o_Main.c_LV_el_sved.Items(2).SubItems(2).Text)
   End Sub
 
-  ' Slip 7: an emptied number value was saved as 1 (VariantType.Null).
+  ' An emptied number value was saved as 1 (VariantType.Null).
   <Fact>
   Public Sub Emptying_a_number_property_value_saves_null()
     Dim o_Main As frm1 = StartWithElement()
@@ -231,7 +231,7 @@ Public Class SlipTests
     Assert.True(IsDBNull(App.Sql("SELECT es_val_x FROM Element_SV")))
   End Sub
 
-  ' Slip 8: deleting a marker value renumbered the rest in key order, losing the order set with Up.
+  ' Deleting a marker value renumbered the rest in key order, losing the order set with Up.
   <Fact>
   Public Sub Deleting_a_marker_value_keeps_the_order_set_with_up()
     Dim o_Main As frm1 = App.Start()
@@ -258,7 +258,7 @@ Public Class SlipTests
     Assert.Equal("C1,B2", App.Sql("SELECT group_concat(m_km || m_pr) FROM (SELECT * FROM Marker_E ORDER BY m_pr)"))
   End Sub
 
-  ' Slip 9: the detail list was built before the marker settings were read, so U1/U2 never showed.
+  ' The detail list was built before the marker settings were read, so U1/U2 never showed.
   <Fact>
   Public Sub Detail_list_shows_the_marker_columns_that_are_switched_on()
     Dim o_Main As frm1 = App.Start()
@@ -277,7 +277,7 @@ Public Class SlipTests
     Assert.Equal("in,ДЕТАЛЬ,Кол-во,Корпус,Место,Цена,Прим,U1,U2", String.Join(",", o_Main.c_LV_det.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text)))
   End Sub
 
-  ' Slip 10: the units book had no Cancel and no Delete.
+  ' The units book had no Cancel and no Delete.
   <Fact>
   Public Sub Units_book_cancels_an_entry_and_deletes_a_unit()
     Dim o_Main As frm1 = App.Start()
