@@ -168,6 +168,15 @@ Public Class DetailTests
     Assert.Equal(12.0, CDbl(App.Sql("SELECT dl_cnt_new FROM Detal_LOG WHERE dl_type = 3")))
   End Sub
 
+  ''' <summary>The answer for frm_DETAL_select: the one batch it offers, chosen.</summary>
+  Private Shared ReadOnly PickBatch As Action(Of Form) = App.Dialog(Of frm_DETAL_select)(Sub(f)
+                                                                                     Assert.Equal(1, f.c_LV_det.Items.Count)
+                                                                                     f.c_LV_det.Focus()
+                                                                                     f.c_LV_det.Items(0).Focused = True
+                                                                                     f.c_LV_det.Items(0).Selected = True
+                                                                                     f.c_bt_ds_YES.PerformClick()
+                                                                                   End Sub)
+
   <Fact>
   Public Sub Split_and_merge_move_pieces_between_batches_and_are_journaled()
     Dim o_Main As frm1 = StartWithElement()
@@ -199,13 +208,7 @@ Public Class DetailTests
                                                 f.bt_PL_all.PerformClick()
                                                 f.c_bt_ESave.PerformClick()
                                               End Sub),
-                  App.Dialog(Of frm_DETAL_select)(Sub(f)
-                                                    Assert.Equal(1, f.c_LV_det.Items.Count)
-                                                    f.c_LV_det.Focus()
-                                                    f.c_LV_det.Items(0).Focused = True
-                                                    f.c_LV_det.Items(0).Selected = True
-                                                    f.c_bt_ds_YES.PerformClick()
-                                                  End Sub))
+                  PickBatch)
     Assert.Equal(12.0, CDbl(App.Sql("SELECT det_count FROM Detal WHERE det_in = 1")))
     Assert.Equal(0.0, CDbl(App.Sql("SELECT det_count FROM Detal WHERE det_in = 2")))
     Assert.Equal("1,3,1,6,6,6", Types())
@@ -222,12 +225,7 @@ Public Class DetailTests
                                                 f.bt_Pl_1.PerformClick()
                                                 f.c_bt_ESave.PerformClick()
                                               End Sub),
-                  App.Dialog(Of frm_DETAL_select)(Sub(f)
-                                                    f.c_LV_det.Focus()
-                                                    f.c_LV_det.Items(0).Focused = True
-                                                    f.c_LV_det.Items(0).Selected = True
-                                                    f.c_bt_ds_YES.PerformClick()
-                                                  End Sub),
+                  PickBatch,
                   PickPlace("Шкаф"))
     Assert.Equal(0.0, CDbl(App.Sql("SELECT det_count FROM Detal WHERE det_in = 2")))
     Assert.Equal(1.0, CDbl(App.Sql("SELECT det_count FROM Detal WHERE det_tr2_in = 2")))
