@@ -433,7 +433,7 @@ Partial Module DB_exe
                     ' discarded; only a conversion exception marks the value bad.
                     ht_PUB_EX.Item(s_HT_KEY) = Replace(ht_PUB_EX.Item(s_HT_KEY), ",", ".")
                     Try
-                        Dim d_SV_VAL_MIN As Double = Convert.ToDouble(Replace(ht_PUB_EX.Item(s_HT_KEY), ".", ","))
+                        Convert.ToDouble(Replace(ht_PUB_EX.Item(s_HT_KEY), ".", ","))
                     Catch ex As Exception
                         ht_PUB_EX.Item("ERR_COMENT") = "ERR-003 - " & ex.Message
                         b_RET = False
@@ -447,7 +447,7 @@ Partial Module DB_exe
                     Else
                         ht_PUB_EX.Item(s_HT_KEY) = Replace(ht_PUB_EX.Item(s_HT_KEY), ",", ".")
                         Try
-                            Dim d_SV_VAL_MIN As Double = Convert.ToDouble(Replace(ht_PUB_EX.Item(s_HT_KEY), ".", ","))
+                            Convert.ToDouble(Replace(ht_PUB_EX.Item(s_HT_KEY), ".", ","))
                         Catch ex As Exception
                             ht_PUB_EX.Item("ERR_COMENT") = "ERR-003 - " & ex.Message
                             b_RET = False
@@ -456,7 +456,7 @@ Partial Module DB_exe
                 Case "SV_VAL_MAX"
                     ht_PUB_EX.Item(s_HT_KEY) = Replace(ht_PUB_EX.Item(s_HT_KEY), ",", ".")
                     Try
-                        Dim d_SV_VAL_MIN As Double = Convert.ToDouble(Replace(ht_PUB_EX.Item(s_HT_KEY), ".", ","))
+                        Convert.ToDouble(Replace(ht_PUB_EX.Item(s_HT_KEY), ".", ","))
                     Catch ex As Exception
                         ht_PUB_EX.Item("ERR_COMENT") = "ERR-003 - " & ex.Message
                         b_RET = False
