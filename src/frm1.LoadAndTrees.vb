@@ -130,7 +130,7 @@ Partial Public Class frm1
     End Function
 #End Region
 
-#Region "Db_UPDATE"
+#Region "SETTINGS_read"
     Private Sub SETTINGS_read()
 
         db_Command_1.CommandText = "SELECT Value_ FROM Setting WHERE Var_ = 'P_EL_1set'"
