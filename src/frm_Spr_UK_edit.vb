@@ -22,14 +22,11 @@ Public Class frm_Spr_UK_edit
             db_UKe_Com.Parameters.Clear()
             db_UKe_Com.Parameters.AddWithValue("m_in", ht_PUB_tmp("u_in"))
             db_UKe_Read = db_UKe_Com.ExecuteReader
-            Try
-                If db_UKe_Read.Read() Then
-                    c_tb_nk.Text = db_UKe_Read("m_km") & ""
-                    c_tb_nf.Text = db_UKe_Read("m_txt") & ""
-                End If
-            Finally
-                db_UKe_Read.Close()
-            End Try
+            If db_UKe_Read.Read() Then
+                c_tb_nk.Text = db_UKe_Read("m_km") & ""
+                c_tb_nf.Text = db_UKe_Read("m_txt") & ""
+            End If
+            db_UKe_Read.Close()
         End If
 
     End Sub
