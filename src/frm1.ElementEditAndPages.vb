@@ -431,8 +431,8 @@ Partial Public Class frm1
 
         If Me.i_ELEM_Sel = 0 Then Exit Sub
 
-        ' s_SQL_T2 is appended after AND, so it must hold a complete condition.
-        Me.db_Command_1.CommandText = "SELECT * FROM Detal, Tree2 WHERE det_tr2_in = tr_in AND det_el_in = " & CStr(Me.i_ELEM_Sel) & " AND " & Me.s_SQL_T2
+        ' s_SQL_T2 is appended after AND when there is a place condition at all.
+        Me.db_Command_1.CommandText = "SELECT * FROM Detal, Tree2 WHERE det_tr2_in = tr_in AND det_el_in = " & CStr(Me.i_ELEM_Sel) & IIf(Me.s_SQL_T2 = "", "", " AND " & Me.s_SQL_T2)
         Me.db_Reader_1 = db_Command_1.ExecuteReader()
 
         Do While Me.db_Reader_1.Read()

@@ -256,10 +256,10 @@ Partial Public Class frm1
             If (i_EL_PAGE_sel - 1) * i_EL_PAGE_1count < i And i <= i_EL_PAGE_sel * i_EL_PAGE_1count Then
                 ' Count runs first because Sum over no matching rows gives NULL. With zero matches
                 ' n_det_sum stays 0 and the Sum query is skipped.
-                db_Command_2.CommandText = "SELECT " & "Count(*) " & "FROM Detal " & "WHERE det_el_in = " & db_Reader_1("el_in") & " AND " & s_SQL_T2
+                db_Command_2.CommandText = "SELECT " & "Count(*) " & "FROM Detal " & "WHERE det_el_in = " & db_Reader_1("el_in") & IIf(s_SQL_T2 = "", "", " AND " & s_SQL_T2)
                 n_det_sum = db_Command_2.ExecuteScalar()
                 If n_det_sum > 0 Then
-                    db_Command_2.CommandText = "SELECT " & "Sum(Det_count) " & "FROM Detal " & "WHERE det_el_in = " & db_Reader_1("el_in") & " AND " & s_SQL_T2
+                    db_Command_2.CommandText = "SELECT " & "Sum(Det_count) " & "FROM Detal " & "WHERE det_el_in = " & db_Reader_1("el_in") & IIf(s_SQL_T2 = "", "", " AND " & s_SQL_T2)
                     n_det_sum = db_Command_2.ExecuteScalar()
                 End If
                 c_LVE_STR_1(db_Reader_1("el_in"), n_det_sum, True)
@@ -430,7 +430,7 @@ Partial Public Class frm1
 
         If db_Reader_1.Read Then
             c_LV_el_sved.Items(0).SubItems(2).Text = db_Reader_1.Item("el_Name")
-            c_LV_el_sved.Items(3).SubItems(2).Text = db_Reader_1.Item("el_note")
+            c_LV_el_sved.Items(3).SubItems(2).Text = db_Reader_1.Item("el_note") & ""
 
             ' The stored el_count is resynced with the summed Det_count of all details and written
             ' back only when it differs. Count runs first so an element without details gets 0
@@ -502,7 +502,7 @@ Partial Public Class frm1
 
             ' This sum is limited by the location condition. No matching details gives NULL, which
             ' is shown as 0, and the row shows "filtered из total" when the two differ.
-            db_Command_2.CommandText = "SELECT " & "Sum(Det_count) " & "FROM Detal " & "WHERE det_el_in = " & i_ELEM_Sel.ToString & " AND " & s_SQL_T2
+            db_Command_2.CommandText = "SELECT " & "Sum(Det_count) " & "FROM Detal " & "WHERE det_el_in = " & i_ELEM_Sel.ToString & IIf(s_SQL_T2 = "", "", " AND " & s_SQL_T2)
             If IsDBNull(db_Command_2.ExecuteScalar()) Then
                 n_det_sum_act = 0
             Else
@@ -515,7 +515,7 @@ Partial Public Class frm1
                 c_LV_elem.FocusedItem.SubItems(2).Text = n_det_sum_act.ToString + " из " + i_det_count_el.ToString
             End If
 
-            c_LV_elem.FocusedItem.SubItems(3).Text = db_Reader_1.Item("el_note")
+            c_LV_elem.FocusedItem.SubItems(3).Text = db_Reader_1.Item("el_note") & ""
 
             Elem_POP_SHEM()
             c_LV_el_files_POPULATE()
@@ -538,6 +538,7 @@ Partial Public Class frm1
     Private Sub c_LV_elem_KeyUp(sender As Object, e As KeyEventArgs) Handles c_LV_elem.KeyUp 'при нажатии enter элемент готов к редактированию
 
         If e.KeyCode = Keys.Enter Then
+            If IsNothing(c_LV_elem.FocusedItem) Then Exit Sub
             i_ELEM_Sel = c_LV_elem.FocusedItem.SubItems(0).Text
             ELEM_edit()
             pr_ELEM_INIT()

@@ -29,6 +29,16 @@ Public Class ElementListTests
   End Sub
 
   <Fact>
+  Public Sub Enter_in_an_empty_element_list_does_nothing()
+    App.Start()
+    AddNode("Tree", 1, "Пассивные", 0, 1)
+    Dim o_Main As frm1 = Restart()
+    Assert.Equal(0, o_Main.c_LV_elem.Items.Count)
+    o_Main.c_LV_elem.Focus()
+    App.Answering(Sub() Raise(o_Main, "c_LV_elem_KeyUp", New KeyEventArgs(Keys.Enter)))
+  End Sub
+
+  <Fact>
   Public Sub Elements_with_no_detail_in_the_place_show_only_while_the_box_is_checked()
     App.Start()
     AddNode("Tree", 1, "Пассивные", 0, 1)

@@ -185,6 +185,17 @@ Public Class TreeTests
     Assert.Equal(1, Sql("SELECT Count(*) FROM Tree2"))
     Assert.Equal(2, Sql("SELECT det_in FROM Detal"))
     Assert.Equal(1, Sql("SELECT Count(*) FROM Detal_LOG WHERE dl_det_in = 1"))
+
+    ' The last place goes too: the element list and the element's page still fill with no place.
+    App.Answering(Sub() TreeMenu(o_Main, o_Main.c_tv_2, Node(o_Main.c_tv_2, 1), o_Main.KM_TR_del), App.Yes)
+    Assert.Equal(0, Sql("SELECT Count(*) FROM Tree2"))
+    Assert.Equal("R1", Names(o_Main.c_LV_elem))
+    o_Main.c_LV_elem.Focus()
+    o_Main.c_LV_elem.Items(0).Focused = True
+    o_Main.c_LV_elem.Items(0).Selected = True
+    Application.DoEvents()
+    Assert.Equal("R1", o_Main.c_LV_el_sved.Items(0).SubItems(2).Text)
+    Assert.Equal("0", o_Main.c_LV_elem.Items(0).SubItems(2).Text)
   End Sub
 
   <Fact>
