@@ -63,11 +63,11 @@ Partial Module DB_exe
                 ht_PUB_EX("DET_NAME_F") = s_EL_Name & ht_PUB_EX("DET_NAME2")
 
                 ht_PUB_EX("DET_PRICE_0") = EX_Reader_1.Item("Det_price")
-                ht_PUB_EX("TXT_NOTE_0") = Trim(EX_Reader_1.Item("Det_note"))
+                ht_PUB_EX("TXT_NOTE_0") = Trim(EX_Reader_1.Item("Det_note") & "")
                 ht_PUB_EX("KRP_NAME_0") = EX_Reader_1.Item("Det_krp")
                 ht_PUB_EX("TR2_IN_0") = EX_Reader_1.Item("Det_tr2_in")
 
-                ht_PUB_EX("TR2_NAME_0") = Trim(EX_Reader_1.Item("tr_name"))
+                ht_PUB_EX("TR2_NAME_0") = Trim(EX_Reader_1.Item("tr_name") & "")
                 ht_PUB_EX("DET_CNT_0") = EX_Reader_1.Item("Det_count")
                 ' A NULL Det_text is stored as "" so the comparison with DET_TEXT works on
                 ' strings.
@@ -302,10 +302,10 @@ DB_pr_EXT:
                 ht_PUB_EX("DET_NAME2") = s_DET_Name2
                 ht_PUB_EX("DET_NAME_F") = EX_Reader_1.Item("Det_name_full")
                 ht_PUB_EX("DET_PRICE") = EX_Reader_1.Item("Det_price")
-                ht_PUB_EX("TXT_NOTE") = Trim(EX_Reader_1.Item("Det_note"))
+                ht_PUB_EX("TXT_NOTE") = Trim(EX_Reader_1.Item("Det_note") & "")
                 ht_PUB_EX("KRP_NAME") = EX_Reader_1.Item("Det_krp")
                 ht_PUB_EX("TR2_IN") = EX_Reader_1.Item("Det_tr2_in")
-                ht_PUB_EX("TR2_NAME") = Trim(EX_Reader_1.Item("tr_name"))
+                ht_PUB_EX("TR2_NAME") = Trim(EX_Reader_1.Item("tr_name") & "")
                 ht_PUB_EX("DET_CNT") = EX_Reader_1.Item("Det_count")
                 ht_PUB_EX("EL_IN") = EX_Reader_1.Item("Det_el_in")
                 EX_Reader_1.Close()
@@ -459,11 +459,18 @@ DB_pr_EXT:
             i_new_IN = Module1.fn_New_IN("Element_files", "ef_in")
             If i_new_IN > 0 Then
                 ' The stored name is s_EL_Name + "_E" + the new key + the source extension, with
-                ' "\" and ":" replaced by "|". Example: for the key 57 and a source file
+                ' the characters Windows refuses in file names replaced by "_". Example: for the key 57 and a source file
                 ' "plan.pdf", the name ends in "_E57.pdf".
                 s_new_file = s_EL_Name + "_E" + i_new_IN.ToString
-                s_new_file = Replace(s_new_file, "\", "|")
-                s_new_file = Replace(s_new_file, ":", "|")
+                s_new_file = Replace(s_new_file, "\", "_")
+                s_new_file = Replace(s_new_file, "/", "_")
+                s_new_file = Replace(s_new_file, ":", "_")
+                s_new_file = Replace(s_new_file, "<", "_")
+                s_new_file = Replace(s_new_file, ">", "_")
+                s_new_file = Replace(s_new_file, "?", "_")
+                s_new_file = Replace(s_new_file, "*", "_")
+                s_new_file = Replace(s_new_file, "|", "_")
+                s_new_file = Replace(s_new_file, """", "_")
                 ' The path and the name are joined directly, so A_FILE_PATH must already end with
                 ' a separator. Extension includes the leading dot.
                 s_file_ex = FileIO.FileSystem.GetFileInfo(ht_PUB_EX("A_FILE_PATH") & ht_PUB_EX("A_FILE_NAME")).Extension

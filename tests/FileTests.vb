@@ -101,6 +101,17 @@ Public Class FileTests
     App.Answering(Sub() o_Main.c_bt_el_File_del.PerformClick())
     Assert.Empty(App.Messages)
     Assert.Equal("F", Sql("SELECT group_concat(ef_type) FROM Element_files WHERE ef_el_in = 1"))
+
+    ' an element name with "/" and ":" gives a file name with "_" in their place
+    Sql("UPDATE Element SET el_name = 'R 1/4:W' WHERE el_in = 2")
+    ht_PUB_EX.Clear()
+    ht_PUB_EX("EL_IN") = 2
+    ht_PUB_EX("A_FILE_PATH") = FileIO.FileSystem.GetFileInfo(s_Doc).DirectoryName & "\"
+    ht_PUB_EX("A_FILE_NAME") = FileIO.FileSystem.GetFileInfo(s_Doc).Name
+    Assert.True(DBpr__FILE_EL_ADD(0), CStr(ht_PUB_EX("ERR_COMENT")))
+    s_File = Sql("SELECT ef_file FROM Element_files WHERE ef_el_in = 2")
+    Assert.StartsWith("R 1_4_W_E", s_File)
+    Assert.True(IO.File.Exists(App.Folder & "Database/db_FILES/ELEMENT_FILES/" & s_File))
   End Sub
 
   <Fact>
