@@ -142,6 +142,8 @@ Partial Module DB_exe
 
         Finally
 
+            ' The first or last marker, or one not found, leaves the reader open.
+            If EX_Reader_1 IsNot Nothing Then EX_Reader_1.Close()
             ' Early exits above log code 8 themselves; this block logs the end of every run that
             ' reaches the Try, with 9 on success and 8 on failure.
             If DBpr__MR_SPR_UP = True Then
@@ -282,6 +284,7 @@ Partial Module DB_exe
 
         Finally
 
+            If EX_Reader_1 IsNot Nothing Then EX_Reader_1.Close()
             If DBpr__MR_SPR_DOWN = True Then
                 DB__LOG_FILE_WriteText(9, "", "", "")
             Else
