@@ -181,7 +181,7 @@ Public Class frm_SPR_Svoistva
         If i_sv_SEL > 0 Then
             ht_PUB_tmp("SVe_in") = i_sv_SEL
             ht_PUB_tmp("SVe_r") = 1    'norm
-            ht_PUB_tmp("SVe_kat") = ht_cBox(c_LV_sv.FocusedItem.SubItems(6).Text)
+            ht_PUB_tmp("SVe_kat") = CInt(c_LV_sv.FocusedItem.SubItems(7).Text)
             '--------------------
             frm_SPR_Sv_EDIT.ShowDialog()
             LV_s_pop()
