@@ -190,10 +190,7 @@ Public Class TreeTests
     App.Answering(Sub() TreeMenu(o_Main, o_Main.c_tv_2, Node(o_Main.c_tv_2, 1), o_Main.KM_TR_del), App.Yes)
     Assert.Equal(0, Sql("SELECT Count(*) FROM Tree2"))
     Assert.Equal("R1", Names(o_Main.c_LV_elem))
-    o_Main.c_LV_elem.Focus()
-    o_Main.c_LV_elem.Items(0).Focused = True
-    o_Main.c_LV_elem.Items(0).Selected = True
-    Application.DoEvents()
+    SelectElement(o_Main, "R1")
     Assert.Equal("R1", o_Main.c_LV_el_sved.Items(0).SubItems(2).Text)
     Assert.Equal("0", o_Main.c_LV_elem.Items(0).SubItems(2).Text)
   End Sub
