@@ -459,8 +459,8 @@ DB_pr_EXT:
             i_new_IN = Module1.fn_New_IN("Element_files", "ef_in")
             If i_new_IN > 0 Then
                 ' The stored name is s_EL_Name + "_E" + the new key + the source extension, with
-                ' the characters Windows refuses in file names replaced by "_". Example: for the key 57 and a source file
-                ' "plan.pdf", the name ends in "_E57.pdf".
+                ' the characters Windows refuses in file names replaced by "_". Example: for the
+                ' key 57 and a source file "plan.pdf", the name ends in "_E57.pdf".
                 s_new_file = s_EL_Name + "_E" + i_new_IN.ToString
                 s_new_file = Replace(s_new_file, "\", "_")
                 s_new_file = Replace(s_new_file, "/", "_")
